@@ -1,0 +1,116 @@
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.IO
+
+
+''' <summary>
+''' Exports a rendered chart, either as an enhanced metafile saved to a file or put on the
+''' clipboard, or as XML or CSV text written by the control and data objects. The image paths use
+''' the control's screen device context only to create the metafile. They then redraw the chart into
+''' it through GraphProdCharte.afficher, so the export is a vector copy made apart from the
+''' on-screen drawing.
+''' </summary>
+Public Class ExportCharte
+
+    Public Shared Sub saveAsImage(ByRef controle As DSAGraphProd, ByRef charte As GraphProdCharte, ByVal fileName As String, ByVal format As ImageFormat)
+        ' Both objects are required here; the clipboard overload below checks only charte.
+        If charte Is Nothing = False And controle Is Nothing = False Then
+            'On obtient un graphique du controle
+            Dim g As Graphics = controle.CreateGraphics
+
+            ' Create the Metafile
+            Dim hdc As IntPtr = g.GetHdc
+            ' The HDC becomes the metafile's reference device, so the metafile takes the screen's
+            ' resolution; it is released before the control's Graphics is disposed.
+            Dim metaFile As Metafile = New Metafile(hdc, EmfType.EmfOnly)
+            g.ReleaseHdc(hdc)
+
+            'on crée un metafile en dessinnant à l'aide du graphique sous-jacent au controle
+            g.Dispose()
+
+            g = Graphics.FromImage(metaFile)
+
+            ' Draw the vector image to the Metafile
+            Dim rect As New Rectangle(New Point(0, 0), controle.getParametres.getTailleRelative)
+
+            ' The white fill starts 15 pixels before the origin and runs 16 past the far edge on
+            ' each axis, so the border and anything drawn just outside rect land on white.
+            g.FillRectangle(Brushes.White, -15, -15, rect.Width + 31, rect.Height + 31)
+
+            g.DrawRectangle(Pens.Black, rect)
+            charte.afficher(g, rect)
+
+            g.Dispose()
+            ' Save the Metafile to disk
+
+            metaFile.Save(fileName, format)
+
+            metaFile.Dispose()
+
+        Else
+            Throw New Exception("L'objet charte ou le contrôle sont Nothing")
+        End If
+    End Sub
+
+    Public Shared Sub sendToClipboard(ByRef controle As DSAGraphProd, ByRef charte As GraphProdCharte)
+        sendToClipboard(controle, charte, controle.getParametres.getTailleRelative)
+    End Sub
+
+    ''' <summary>
+    ''' taille goes straight to afficher, so callers can copy at a size other than the control's
+    ''' relative size, which the two-argument overload uses.
+    ''' </summary>
+    Public Shared Sub sendToClipboard(ByRef controle As DSAGraphProd, ByRef charte As GraphProdCharte, ByVal taille As Size)
+        If charte Is Nothing = False Then
+
+            'On obtient un graphique du controle
+            Dim g As Graphics = controle.CreateGraphics
+
+            ' Create the Metafile
+            Dim hdc As IntPtr = g.GetHdc
+            Dim metaFile As Metafile = New Metafile(hdc, EmfType.EmfOnly)
+            g.ReleaseHdc(hdc)
+
+            'on crée un metafile en dessinnant à l'aide du graphique sous-jacent au controle
+            g.Dispose()
+            g = Graphics.FromImage(metaFile)
+
+            'on dessine le metafile à l'aide du graphique qui dessine sur le contrôle
+            charte.afficher(g, taille)
+            ' Disposing the Graphics ends the metafile recording, which has to happen before the
+            ' metafile is handed to the clipboard helper.
+            g.Dispose()
+
+
+            ' put the Metafile ' we created earlier on the clipboard, copying the 
+            ' bits from the source 'to the handle as a .emf format image
+            ClipboardMetafileHelper.PutEnhMetafileOnClipboard(controle.Handle, metaFile)
+
+        Else
+            Throw New Exception("L'objet charte est Nothing")
+        End If
+    End Sub
+
+    Public Shared Sub sauvegarderXML(ByVal fichier As String, ByRef dsaCharte As DSAGraphProd)
+        ' File.CreateText replaces any existing file; the control writes its XML into the writer,
+        ' and this method flushes and closes it.
+        Dim output As StreamWriter = File.CreateText(fichier)
+
+        dsaCharte.sauvegarderXML(output)
+
+        output.Flush()
+        output.Close()
+    End Sub
+
+    Public Shared Sub sauvegarderCSV(ByVal fichier As String, ByRef donnees As GraphProdDonnees)
+        ' Same pattern as the XML export: the data object writes its own CSV content, and this
+        ' method only owns the file.
+        Dim output As StreamWriter = File.CreateText(fichier)
+
+        donnees.sauvegarderCSV(output)
+
+        output.Flush()
+        output.Close()
+    End Sub
+
+End Class
