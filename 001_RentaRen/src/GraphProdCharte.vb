@@ -604,3 +604,19 @@ Public Class GraphProdCharte
         Return msg
     End Function
 End Class
+
+''' <summary>
+''' The codes of DSAGraphProd.Categorie, Serie and RegroupementLactationnel, by name.
+''' </summary>
+Public Enum CategorieTemps As Short
+    jourLactation = 1
+    mois = 2
+End Enum
+
+Public Enum TypeSerie As Short
+    animal = 1
+End Enum
+
+Public Enum LactationnelRegroupement As Short
+    trois = 1
+End Enum

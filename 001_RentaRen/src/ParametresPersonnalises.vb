@@ -17,6 +17,17 @@ Public Class ParametresPersonnalises
     Private tailleRelativeFixe As Boolean
     Private tailleRelative As Size
 
+    Public Sub New()
+        reset()
+    End Sub
+
+    ''' <summary>
+    ''' Reads back the Parametres element that genererXML writes.
+    ''' </summary>
+    Public Sub New(ByVal parametreXML As Xml.XmlNode)
+        chargerXml(CType(parametreXML, Xml.XmlElement))
+    End Sub
+
     Public Sub ajouterAxe(ByRef axe As AxeY)
         axesMemorises.Add(axe)
     End Sub

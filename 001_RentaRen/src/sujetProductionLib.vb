@@ -21,6 +21,18 @@ Public Class SujetProduction
     Public Shared L2S As Short = 5
     Public Shared UREE As Short = 6
     Public Shared MATURE As Short = 7
+    ''' <summary>
+    ''' The same seven codes by the letters of the production subjects.
+    ''' </summary>
+    Public Enum enumSujetsProduction As Short
+        L = 1
+        G = 2
+        P = 3
+        C = 4
+        L2S = 5
+        Q = 6
+        M = 7
+    End Enum
 
     Public Sub New(ByVal sujet As Short)
         Me.sujet = sujet

@@ -156,12 +156,12 @@ Public Class ClassGrilleRegie
     Public Sub ChargerLaTable(ByVal dateDebut As String, ByVal dateFin As String, ByVal indexfiltre As Integer)
         ' If REGIE reports that the table is missing, the method leaves quietly and the grid keeps
         ' its current contents.
-        Dim XyZ As New REGIE
+        Dim XyZ As New ClasseDSA.REGIE
         If Not XyZ.TableEXISTE Then
             Exit Sub
         End If
         Try
-            Dim leConnect As OleDb.OleDbConnection = ClassPRIVIVANConnextion.ConnectFichierTroupeauPRIVIVAN(LeTroup)
+            Dim leConnect As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
             Dim ChargeAdaptateur As New OleDb.OleDbDataAdapter
 
             'On pourrait y ajouter la condition que ID soit vide ou possède une date
@@ -333,7 +333,7 @@ Public Class ClassGrilleRegie
     ''' condition.
     ''' </summary>
     Public Sub EffacerTousLesEnregistrements()
-        Dim leConnect As OleDb.OleDbConnection = ClassPRIVIVANConnextion.ConnectFichierTroupeauPRIVIVAN(LeTroup)
+        Dim leConnect As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
         leConnect.Open()
         Dim commande2Sup As New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", leConnect)
         commande2Sup.ExecuteNonQuery()

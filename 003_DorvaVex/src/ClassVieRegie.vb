@@ -164,7 +164,7 @@ Public Class ClassVieRegie
     ''' </summary>
     Public Sub PlacerDansUneVie(ByVal sender As Object)
         Dim LeLodSante As String
-        LeLodSante = Replace(LigneDS, " ", "^")
+        LeLodSante = Replace(ClassEvenementSante.LigneDS, " ", "^")
         Dim o As Object
         Dim DateC, R As String, dtDS, RnDS As String
         Dim An As Integer

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.OleDb
 Imports System.Data.OleDb.OleDbException
-Imports ClassePRIVIVAN.Outils
+Imports ClasseDSA.Outils
 Imports RentaRen
 
 Partial Public Class Form1

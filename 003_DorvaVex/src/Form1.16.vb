@@ -106,7 +106,7 @@ Partial Public Class Form1
     ''' health screen or to DGAnimaux elsewhere.
     ''' </summary>
     Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, CBLookFor.KeyDown
-        If e.KeyValue = CStr(KeyCodeConstants.vbKeyReturn) Then
+        If e.KeyValue = CStr(Keys.Return) Then
             If CBLookFor.Text <> "" Then
                 If (EcranActive = TypeEcranActive.Dossier_Sante Or EcranActive = TypeEcranActive.Dossier_Production Or EcranActive = TypeEcranActive.Dossier_General) Then
                     If UCase(DGAnimaux(DGAnimaux.CurrentRowIndex, CInt(IDIndex))) <> UCase(CBLookFor.Text) Then

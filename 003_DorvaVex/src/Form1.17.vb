@@ -44,8 +44,8 @@ Partial Public Class Form1
 		chaine1 = TexteSQL(chaine1)
 		' Both pickers become Julian day numbers, compared with Evenement.DateE by Between, which
 		' includes both end days.
-		Date1 = ClassPRIVIVANDate.DateToJulien(Me.DTDebut.Text)
-		Date2 = ClassPRIVIVANDate.DateToJulien(Me.DTfin.Text)
+		Date1 = ClassDSADate.DateToJulien(Me.DTDebut.Text)
+		Date2 = ClassDSADate.DateToJulien(Me.DTfin.Text)
 
 		'clause de recherce = Où
 
@@ -422,7 +422,7 @@ Partial Public Class Form1
                 Dim total As Integer
                 ' Today's Julian day minus the event's Julian day, so a result of 30 reads "il y a
                 ' 30 jours".
-                total = ClassPRIVIVANDate.DateToJulien(Format(DateTime.Today, "dd-MM-yyyy")) - ClassPRIVIVANDate.DateToJulien(Me.TBenterDate.Text)
+                total = ClassDSADate.DateToJulien(Format(DateTime.Today, "dd-MM-yyyy")) - ClassDSADate.DateToJulien(Me.TBenterDate.Text)
                 Me.Label27.Text = "L'événement sélectionné s'est produit il y a " + total.ToString + " jours."
             Else
                 Me.Label27.Text = ""
@@ -431,7 +431,7 @@ Partial Public Class Form1
             ' the name instead.
             If Me.TBEnter.Text.StartsWith("\") Then Me.TBEnter.Text = Me.TBEnter.Text.Substring(1)
             Me.codePduDebut = Extraire(Me.TBEnter.Text, "\", 1)
-            Me.DateduDebut = ClassPRIVIVANDate.DateToJulien(Me.TBenterDate.Text)
+            Me.DateduDebut = ClassDSADate.DateToJulien(Me.TBenterDate.Text)
 
             ' An open unevie window gets the same line with spaces turned into "^" and is
             ' positioned on it.

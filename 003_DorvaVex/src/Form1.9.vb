@@ -4,7 +4,7 @@ Imports AxVISMLib.AxVista
 Imports ClassText.Text
 Imports Util.FileManagement
 Imports RentaRen
-Imports Interop.AbaleZipLibrary
+Imports AbaleZipLibrary
 Imports System.Data.OleDb
 Imports System.Math
 Imports System.Threading.Thread

@@ -28,7 +28,7 @@ Public Class FormIdentification
     ''' share it with Syncronisation_Table_Evenement, and that method opens and closes it
     ''' explicitly.
     ''' </summary>
-    Private cnn1 As System.Data.OleDb.OleDbConnection = ClassPRIVIVANConnextion.ConnectFichierTroupeauPRIVIVAN(LeTroup)
+    Private cnn1 As System.Data.OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
 #Region " Windows Form Designer generated code "
 
@@ -162,10 +162,10 @@ Public Class FormIdentification
         ' The bound TBNais holds the stored numeric value. It is converted into display text for
         ' the read-only TBDateNais, and CInt throws if the stored text is not numeric.
         If TBNais.Text <> "" Then
-            TBDateNais.Text = ClassPRIVIVANDate.JulienToDate(CInt(TBNais.Text))
+            TBDateNais.Text = ClassDSADate.JulienToDate(CInt(TBNais.Text))
         End If
         If TBAchat.Text <> "" Then
-            TBDateAchat.Text = ClassPRIVIVANDate.JulienToDate(CInt(TBAchat.Text))
+            TBDateAchat.Text = ClassDSADate.JulienToDate(CInt(TBAchat.Text))
         End If
 
         ' These originals are captured before any edit, so BTOK_Click can detect whether the birth
@@ -272,11 +272,11 @@ Public Class FormIdentification
         ' The display dates are written back into the bound boxes in their numeric form, so the
         ' Animal row receives them when Update runs.
         If TBDateNais.Text <> "" Then
-            TBNais.Text = ClassPRIVIVANDate.DateToJulien(TBDateNais.Text)
+            TBNais.Text = ClassDSADate.DateToJulien(TBDateNais.Text)
         End If
 
         If TBDateAchat.Text <> "" Then
-            TBAchat.Text = ClassPRIVIVANDate.DateToJulien(TBDateAchat.Text)
+            TBAchat.Text = ClassDSADate.DateToJulien(TBDateAchat.Text)
         End If
 
         ' Changing the binding Position makes the binding manager commit the pending bound-box
@@ -296,7 +296,7 @@ Public Class FormIdentification
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             MsgBox(ex.Message & " " & ex.Source)
-            ClassePRIVIVAN.Outils.ErrorLOG(ex.Message & ex.Source & " SQL:pas de sql. Modification de la table animal par l'écran identification")
+            ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " SQL:pas de sql. Modification de la table animal par l'écran identification")
             Exit Sub
         Finally
         End Try
@@ -306,7 +306,7 @@ Public Class FormIdentification
         Dim TTDAT As Integer
         Try
 
-            TTDAT = CInt(ClassPRIVIVANDate.DateToJulien(TBDateNais.Text))
+            TTDAT = CInt(ClassDSADate.DateToJulien(TBDateNais.Text))
         Catch
             Me.Cursor = Cursors.Default
             MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Date erronée")
@@ -407,7 +407,7 @@ Public Class FormIdentification
             Me.Close()
         Catch myerror As OleDb.OleDbException
             MsgBox(myerror.Message & vbCr & myerror.Source, 48, "Erreur")
-            ClassePRIVIVAN.Outils.ErrorLOG(myerror.Message & myerror.Source & " SQL: " & SQLupdateevenement)
+            ClasseDSA.Outils.ErrorLOG(myerror.Message & myerror.Source & " SQL: " & SQLupdateevenement)
         Finally
             Me.cnn1.Close()
         End Try

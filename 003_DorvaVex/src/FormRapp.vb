@@ -18,8 +18,8 @@ Partial Public Class FormRapp
         BT_XML.Visible = True
         ' Both picker texts are converted to Julian values on every call, before the
         ' FlagRAPPaffiche check, so the register always works from the range currently shown.
-        DateDebutRAPP = ClassPRIVIVANDate.DateToJulien(DTDateRapp.Text)
-        DateFinRAPP = ClassPRIVIVANDate.DateToJulien(DTDateRapFin.Text)
+        DateDebutRAPP = ClassDSADate.DateToJulien(DTDateRapp.Text)
+        DateFinRAPP = ClassDSADate.DateToJulien(DTDateRapFin.Text)
         GBDate.Visible = False
         BT_XML.Visible = False
         ' FlagRAPPaffiche is cleared while a report is built. The page-list handler tests it

@@ -137,7 +137,7 @@ Public Class Form_CreerAnimal
         Try
             ' Any exception from the conversion or the CInt is caught, so text that cannot be
             ' turned into a date number is rejected here before anything touches the database.
-            NaisFinale = CInt(ClassPRIVIVANDate.DateToJulien(TBDate.Text))
+            NaisFinale = CInt(ClassDSADate.DateToJulien(TBDate.Text))
         Catch
             Me.Cursor = Cursors.Default
             MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
@@ -152,7 +152,7 @@ Public Class Form_CreerAnimal
         jac = 0
         If CBDateAchat.Checked = True Then
             Try
-                jac = CInt(ClassPRIVIVANDate.DateToJulien(TBdateACH.Text))
+                jac = CInt(ClassDSADate.DateToJulien(TBdateACH.Text))
             Catch
                 Me.Cursor = Cursors.Default
                 MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")

@@ -261,11 +261,11 @@ Public Class Form_Cutane
 
     ' Extraire(text, Chr(1), 2) takes the second Chr(1)-separated field of the chosen item.
     If CBProd1.Text <> "" Then 'on extrait le code du produit pour affichage sur le journal de transactions
-      Produit_avant += Extraire(CBProd1.Text, Chr$(1), 2)
+      Produit_avant += Extraire(CBProd1.Text, Chr(1), 2)
       If TBdose1.Text <> "" Then
         ' A "|" is added only when the product code lacks one, so the dose is always preceded by a
         ' "|" and a space.
-        If InStr(Extraire(CBProd1.Text, Chr$(1), 2), "|") = 0 Then Produit_avant += "|"
+        If InStr(Extraire(CBProd1.Text, Chr(1), 2), "|") = 0 Then Produit_avant += "|"
         Produit_avant += " " & TBdose1.Text
       End If
 
@@ -282,9 +282,9 @@ Public Class Form_Cutane
     End If
 
     If CBProd2.Text <> "" Then 'on extrait le code du produit pour affichage sur le journal de transactions
-      Produit_avant += Extraire(CBProd2.Text, Chr$(1), 2)
+      Produit_avant += Extraire(CBProd2.Text, Chr(1), 2)
       If TBdose2.Text <> "" Then
-        If InStr(Extraire(CBProd2.Text, Chr$(1), 2), "|") = 0 Then Produit_avant += "|"
+        If InStr(Extraire(CBProd2.Text, Chr(1), 2), "|") = 0 Then Produit_avant += "|"
         Produit_avant += " " & TBdose2.Text
       End If
       Produit_avant += "\"
@@ -298,9 +298,9 @@ Public Class Form_Cutane
     End If
 
     If CBProd3.Text <> "" Then 'on extrait le code du produit pour affichage sur le journal de transactions
-      Produit_avant += Extraire(CBProd3.Text, Chr$(1), 2)
+      Produit_avant += Extraire(CBProd3.Text, Chr(1), 2)
       If TBdose3.Text <> "" Then
-        If InStr(Extraire(CBProd3.Text, Chr$(1), 2), "|") = 0 Then Produit_avant += "|"
+        If InStr(Extraire(CBProd3.Text, Chr(1), 2), "|") = 0 Then Produit_avant += "|"
         Produit_avant += " " & TBdose3.Text
       End If
       Produit_avant += "\"

@@ -8,7 +8,7 @@ Partial Public Class Form_EntreesMultiple
     ''' Declared WithEvents so that its events can be handled with Handles clauses on this form; the
     ''' constructor creates it with vertical orientation and an age-in-days setting.
     ''' </summary>
-    Public WithEvents unInfo As ClasseDSA.ClassInfoAnimal
+    Public WithEvents unInfo As ClassInfoAnimal
 
     ''' <summary>
     ''' Created with no select command or connection, so both must be set before any Fill or Update
@@ -47,7 +47,7 @@ Partial Public Class Form_EntreesMultiple
 
         ' Created here rather than in InitializeComponent, so it stays in place if the designer
         ' regenerates that method.
-        Me.unInfo = New ClasseDSA.ClassInfoAnimal(ClasseDSA.ClassInfoAnimal.Orientation.Verticale, ClasseDSA.ClassInfoAnimal.Info5.AgeEnJours)
+        Me.unInfo = New ClassInfoAnimal(ClassInfoAnimal.Orientation.Verticale, ClassInfoAnimal.Info5.AgeEnJours)
         'Add any initialization after the InitializeComponent() call
 
         InitializeComponent()

@@ -60,7 +60,7 @@ Public Class Form_REGIE
             ' The picker text in dd-MM-yyyy is converted to a Julian day number first, so a bad
             ' date stops the handler before anything is built. Any exception restores the cursor,
             ' shows a message and puts focus back on the date.
-            dateJ = CInt(ClassPRIVIVANDate.DateToJulien(DTDate.Text))
+            dateJ = CInt(ClassDSADate.DateToJulien(DTDate.Text))
         Catch
             Cursor = Cursors.Default
             MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
@@ -357,7 +357,7 @@ Public Class Form_REGIE
         If DTDate.Text <> "00-00-0000" Then
             leshowP.dateEntre = DTDate.Text
             Try
-                i = CInt(ClassPRIVIVANDate.DateToJulien(DTDate.Text))
+                i = CInt(ClassDSADate.DateToJulien(DTDate.Text))
             Catch
                 Cursor = Cursors.Default
                 MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")

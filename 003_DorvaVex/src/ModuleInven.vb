@@ -26,7 +26,7 @@ Module ModuleInven
     ''' Graph drawn inside the record: on screen near the top of the sheet, in print at the end. Any
     ''' exception it throws is ignored so that the record still draws.
     ''' </summary>
-    Public GRA As PRIVIVANGraphProd
+    Public GRA As DSAGraphProd
     ''' <summary>
     ''' Animal identifier as text; MDessinDossier_Imprimer reads it through Val, so only its leading
     ''' number counts.
@@ -521,7 +521,7 @@ Module ModuleInven
         ' The 940 px frame starts at G3 = 30 and ends at 970, just above the footer line at y =
         ' 980.
         Gtroupeau.DrawRectangle(p, G2, G3, K1 - G2 * 2, 940) 'Feuillle
-        nbdiv1 = ClassPRIVIVANDate.DateToJulien(Format(Date.Today, "dd-MM-yyyy"))
+        nbdiv1 = ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy"))
         Gtroupeau.DrawString("Dossier de santé", fo, Brushes.Black, G2 + 280, 13, New StringFormat)
 
         '----fin titre-------
@@ -535,7 +535,7 @@ Module ModuleInven
         n = 4 'Regie
 
         'connextion Troupeau
-        cnn = ClassPRIVIVANConnextion.ConnectToTroupeau
+        cnn = ClassDSAConnextion.ConnectToTroupeau
 
         'Declaration des tables (dataSet) du troupeau
         ds = New DataSet
@@ -594,8 +594,8 @@ Module ModuleInven
 
             Gtroupeau.DrawString("Naissance : ", f2, Brushes.Black, G2 + 250, Haut1 + 8)
             ' Birth is stored as a day number and turned into a date by
-            ' ClassPRIVIVANDate.JulienToDate.
-            Gtroupeau.DrawString(ClassPRIVIVANDate.JulienToDate(CInt(dt.Rows(0).Item(5))) & "", f2, Brushes.Black, G2 + 320, Haut1 + 8)
+            ' ClassDSADate.JulienToDate.
+            Gtroupeau.DrawString(ClassDSADate.JulienToDate(CInt(dt.Rows(0).Item(5))) & "", f2, Brushes.Black, G2 + 320, Haut1 + 8)
 
             Gtroupeau.DrawString("Lact. : ", f2, Brushes.Black, G2 + 250, Haut1 + 20)
             Gtroupeau.DrawString(dt.Rows(0).Item(7) & "", f2, Brushes.Black, G2 + 320, Haut1 + 20)

@@ -4,11 +4,11 @@ Imports System.Data.OleDb
 Imports System.Math
 Imports System.Management
 Imports RentaRen
-Imports Interop.VISMLib
+Imports VISMLib
 Imports System.IO.File
 Imports System.Security.Cryptography
 Imports System.Runtime.InteropServices.Marshal
-Imports Interop.AbaleZipLibrary
+Imports AbaleZipLibrary
 
 
 Partial Public Class Form1

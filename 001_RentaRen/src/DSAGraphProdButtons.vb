@@ -1,5 +1,5 @@
 ''' <summary>
-''' Drives a PRIVIVANGraphProd chart assigned through ComposantPRIVIVANGraphProd. Five show/hide
+''' Drives a DSAGraphProd chart assigned through ComposantDSAGraphProd. Five show/hide
 ''' flags are kept locally: a toggle button flips a flag, and its setter writes it to the chart.
 ''' When the chart raises OptionsAffichageModifiees, its values are copied back into the flags with
 ''' writing suspended, so the two sides do not echo into each other. The other buttons use dialogs
@@ -7,23 +7,23 @@
 ''' chart. Save, print and open use the chart without checking it, so it must be assigned before
 ''' those buttons are clicked.
 ''' </summary>
-Public Class PRIVIVANGraphProdButtons
+Public Class DSAGraphProdButtons
 
     ''' <summary>
     ''' WithEvents lets synchroniserAvecCharte handle the chart's OptionsAffichageModifiees event;
     ''' assigning a new chart moves that handler to the new instance.
     ''' </summary>
-    Private WithEvents charte As PRIVIVANGraphProd
+    Private WithEvents charte As DSAGraphProd
 
     ''' <summary>
     ''' With no chart, the getter returns Nothing. The setter resynchronises at once, so the
     ''' buttons' flags match the newly assigned chart; assigning Nothing leaves the flags unchanged.
     ''' </summary>
-    Public Property ComposantPRIVIVANGraphProd() As PRIVIVANGraphProd
+    Public Property ComposantDSAGraphProd() As DSAGraphProd
         Get
             If Not charte Is Nothing Then Return charte
         End Get
-        Set(ByVal Value As PRIVIVANGraphProd)
+        Set(ByVal Value As DSAGraphProd)
             charte = Value
             synchroniserAvecCharte()
         End Set
@@ -209,7 +209,7 @@ Public Class PRIVIVANGraphProdButtons
         ToolTipBoutons.SetToolTip(ButtonGrilleY2, "Afficher un grillage en fonction de l'axe vertical de droite")
     End Sub
 
-    Private Sub PRIVIVANGraphProdButtons_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DSAGraphProdButtons_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.setToolTips()
     End Sub
 

@@ -1,4 +1,4 @@
-Partial Class PRIVIVANGraphProdButtons
+Partial Class DSAGraphProdButtons
     Inherits System.Windows.Forms.UserControl
 
 #Region " Windows Form Designer generated code "
@@ -43,7 +43,7 @@ Partial Class PRIVIVANGraphProdButtons
     Friend WithEvents Label1 As System.Windows.Forms.Label
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(PRIVIVANGraphProdButtons))
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(DSAGraphProdButtons))
         Me.ButtonClipboard = New System.Windows.Forms.Button
         Me.ButtonImprimer = New System.Windows.Forms.Button
         Me.ButtonChangeAxes = New System.Windows.Forms.Button
@@ -207,7 +207,7 @@ Partial Class PRIVIVANGraphProdButtons
         Me.Label3.Text = "-"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'PRIVIVANGraphProdButtons
+        'DSAGraphProdButtons
         '
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
@@ -223,7 +223,7 @@ Partial Class PRIVIVANGraphProdButtons
         Me.Controls.Add(Me.ButtonChangeTitres)
         Me.Controls.Add(Me.ButtonSaveAs)
         Me.Controls.Add(Me.ButtonOpen)
-        Me.Name = "PRIVIVANGraphProdButtons"
+        Me.Name = "DSAGraphProdButtons"
         Me.Size = New System.Drawing.Size(368, 24)
         Me.ResumeLayout(False)
 
