@@ -76,6 +76,14 @@ Public Class DSAGraphProd
     Private regroupementLactationnelCharte As Short
     Private choixLactationCharte As Integer
     ''' <summary>
+    ''' ChoixLactation by name: Naturel (0) picks no particular lactation and is the value a new
+    ''' chart starts with; only grouping 2 reads the choice, which choisirDerniereLactationAnimal
+    ''' or the panel then sets to a real lactation.
+    ''' </summary>
+    Public Enum typeChoixLactation
+        Naturel = 0
+    End Enum
+    ''' <summary>
     ''' Days back from today covered by the chart, recomputed by the Periode setter. The initial
     ''' 183 stands for the default "6 mois" because the setter is not run at construction.
     ''' </summary>
@@ -472,6 +480,13 @@ Public Class DSAGraphProd
         ' The public entry always regenerates, so callers draw a chart built from the current
         ' options.
         Call afficher(destination, zone, True)
+    End Sub
+    ''' <summary>
+    ''' Without a destination the chart is shown in its own PictureBoxGraphique: genererCharte
+    ''' rebuilds it from the current options and repaints it, or the error message.
+    ''' </summary>
+    Public Sub afficher()
+        Call genererCharte()
     End Sub
     Public Sub redessiner() Handles parametres.optionsAffichagesModifiees
         ' Also handles the display-change event of parametres. The chart's popup data is
