@@ -74,8 +74,10 @@ Public Class ClassVie
         Width = 800
         Height = 264
         ' This file becomes the drawing surface. fond and AfficheGraphique call Graphics.FromImage
-        ' on it, so the control cannot draw without it.
-        Image = Image.FromFile("C:\DorvaVex\canvaslong.jpg")
+        ' on it, so the control cannot draw without it. GDI+ reads the file natively, so it gets
+        ' a full path with the system's separator; under Mono that is the C:/DorvaVex folder
+        ' inside the current folder, where MONO_IOMAP finds the other files.
+        Image = Image.FromFile(IO.Path.GetFullPath(Replace("C:\DorvaVex\canvaslong.jpg", "\", IO.Path.DirectorySeparatorChar)))
 
         LB_flot.BackColor = Drawing.Color.White
         LB_dateF.BackColor = Drawing.Color.White
@@ -487,8 +489,9 @@ Public Class ClassVie
     ''' Redraws the whole three-year view: clears old buttons, repaints the background, draws the
     ''' time axis, places each record of Liste in its lane and ends with the legend. vers "Moins"
     ''' moves back a year, any other value moves forward, and a non-zero anneeDepart replaces both.
+    ''' sender and TrackBarValue are not read, so every argument may be left out.
     ''' </summary>
-    Sub AfficheGraphique(ByVal sender As Object, ByVal TrackBarValue As Integer, ByVal vers As String, ByVal anneeDepart As Integer)
+    Sub AfficheGraphique(Optional ByVal sender As Object = Nothing, Optional ByVal TrackBarValue As Integer = 0, Optional ByVal vers As String = "", Optional ByVal anneeDepart As Integer = 0)
         EffacePoints()
 
         Dim DessinerG As Graphics

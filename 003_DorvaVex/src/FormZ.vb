@@ -25,6 +25,51 @@ Public Class FormZ
         AddHandler Me.Load, AddressOf FormZ_Load
     End Sub
 
+    ''' <summary>
+    ''' Lays out the parts: the life graph across the top, the health list below it on the left,
+    ''' and on the right the production list, the code tree and the ID card in one place, the
+    ''' panel buttons showing one at a time (production first). Joins their handlers so that a row
+    ''' chosen in a list finds its point and a point clicked finds its row, then loads all of
+    ''' them for vaani, the graph showing the last three years.
+    ''' </summary>
+    Private Sub FormZ_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        uneVie.Parent = Me
+        unDS.Parent = Me
+        unDS.Top = uneVie.Height
+        unDS.Left = 5
+        Dim panneau As Control
+        For Each panneau In New Control() {lesProd, codeInfo, unInfo}
+            panneau.Parent = Me
+            panneau.Top = uneVie.Height
+            panneau.Left = unDS.Right + 10
+        Next
+        BT_ID_Click(Nothing, Nothing)
+
+        AddHandler unDS.DrawItem, AddressOf unDS.Interne_DrawItem
+        AddHandler lesProd.DrawItem, AddressOf lesProd.Interne_DrawItem
+        AddHandler unDS.SelectedIndexChanged, AddressOf unDS.Interne_SelectedIndexChanged
+        AddHandler lesProd.SelectedIndexChanged, AddressOf lesProd.Interne_SelectedIndexChanged
+        AddHandler unDS.PlacerDansUneVie, AddressOf uneVie.PlacerDansUneVie
+        AddHandler lesProd.PlacerDansUneVie, AddressOf uneVie.PlacerDansUneVie
+        AddHandler uneVie.PlacerDansDossierSante, AddressOf unDS.PlacerDansDossierSante
+        AddHandler uneVie.PlacerDansDossierSanteAprox, AddressOf unDS.PlacerDansDossierSanteAprox
+        AddHandler uneVie.PlacerDansDossierProd, AddressOf lesProd.PlacerDansDossierPROD
+        AddHandler uneVie.MouseMove, AddressOf uneVie.Interne_MouseMove
+        AddHandler uneVie.LB_flot.MouseMove, AddressOf uneVie.Interne_LB_flot_MouseMove
+        AddHandler uneVie.LB_flotProd.MouseMove, AddressOf uneVie.Interne_LB_flot_MouseMove
+
+        ' Ranid is what a right-click on a point hands to Form_Zone.
+        ClassVie.Ranid = vaani
+        Button3.Text = ClassVie.gPoint.ToString
+        Button5.Text = ClassVie.TypeDonnProd.ToString
+        uneVie.ChargerLesInfos(Me, vaani)
+        uneVie.AfficheGraphique(, ClassVie.gPoint, , Year(Today) - 2)
+        unInfo.ChargerLesInfos(vaani)
+        unDS.Faire_Dossier(vaani, ClassEvenementSante.TYPE_DOSSIER.EVENEMENT_SANTE)
+        lesProd.Faire_Dossier(vaani, ClassEvenementSante.TYPE_DOSSIER.DONNEES_PRODUCTION)
+        unDS.Focus()
+    End Sub
+
 #Region "Declaration"
 
     ''' <summary>

@@ -1973,7 +1973,11 @@ aaafin:
                 ItemsCount = UBound(uneListe)
             End Get
         End Property
-        Default Public Overloads ReadOnly Property Item(ByVal ind As Long) As String
+        ''' <summary>
+        ''' Shadows hides ArrayList's Item(Integer), which would otherwise be picked for an Integer
+        ''' index and read the empty ArrayList instead of uneListe.
+        ''' </summary>
+        Default Public Shadows ReadOnly Property Item(ByVal ind As Long) As String
             Get
                 Item = uneListe(ind)
             End Get
