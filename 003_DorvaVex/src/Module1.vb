@@ -15,6 +15,14 @@ Module Module1
     ''' </summary>
     Public LeTroup As String = ""
     Public LePath As String = ""
+    ''' <summary>
+    ''' Set by FormOuvrir when the herd is chosen, with LePath; no code reads it.
+    ''' </summary>
+    Public PassWord As String
+    ''' <summary>
+    ''' Folder of the herd files, where the herd chart (DsaGraphProd1) reads its data.
+    ''' </summary>
+    Public CheminDuDossierDelaProduction As String = "C:\DorvaVex\DB\"
     Public cTrou As ClasseDSA.InfoTroupeau
     Public cSelec As ClasseDSA.Selecteurs
     Public ClassAnimal As New ClasseDSA.ANIMAL
