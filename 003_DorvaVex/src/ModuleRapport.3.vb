@@ -332,4 +332,107 @@ Partial Module ModuleRapport
         RefaireCalculRAPP = False
 
     End Sub
+
+    ''' <summary>
+    ''' Sibling of CalendrierChaleurTaure for the cows: fills TableResulVACHE, which
+    ''' CalendrierMarcel merges with TableResulTAURE, with one "\ID\RanID\day\code\last SAIL"
+    ''' record per cow with Lact above 0, not eliminated, calved (VelaD) at least ChaleurVache days
+    ''' ago, followed by Chr(13) and AJOUT_RX's steps. Only events since that calving count. The
+    ''' day is the latest of the last SAIL (S), the last CHIN, three days later (P), the last CHAL
+    ''' (C; two days earlier when its info holds SPO\, and the SAIL wins when less than four days
+    ''' before it) and the day the last C| value leads to (E); X when there is none. A cow whose
+    ''' last SAILF is later than both her last NGST and AVOR is in calf and left out, and so is a
+    ''' culled (R) cow without a protocol under way. Like its sibling, the array keeps one more
+    ''' slot than records, which the final sort puts first.
+    ''' </summary>
+    Public Sub CalendrierChaleurVache(ByVal canva As PictureBox, ByVal cbpages As ComboBox)
+        Dim Resultat As String = Extraire(Module1.FetchUneLigne("Select ChaleurVache From Selecteurs"), Chr(0), 1)
+        If Resultat = "" Then Exit Sub
+        Dim DateJ As Integer = ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy"))
+        Dim Requete As String = "SELECT A.AnID, A.Statut, V.VelaD"
+        Dim Code As String
+        For Each Code In New String() {"SAIL", "CHIN", "CHAL", "SAILF", "NGST", "AVOR"}
+            Requete &= ", (SELECT Max(E.DateE) FROM Evenement AS E WHERE (E.RAnID=A.AnID) AND (E.Eve='" & Code & "') AND (E.DateE>=V.VelaD)) AS " & Code
+        Next
+        Requete &= ", (SELECT Max(E.DateE) FROM Evenement AS E WHERE (E.RAnID=A.AnID) AND (E.Eve='CHAL') AND (E.DateE>=V.VelaD) AND (E.Info LIKE '%SPO\%')) AS SPO "
+        Requete &= "FROM Animal AS A INNER JOIN VelaD AS V ON A.AnID=V.RAnID WHERE (A.Lact>0) AND (A.Statut<>'E') AND (V.VelaD<=?)"
+        Dim CNN As OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
+        Dim cmdd As New OleDbCommand(Requete, CNN)
+        cmdd.Parameters.AddWithValue("@velad", DateJ - CInt(Resultat))
+        dap1.SelectCommand = cmdd
+        If das1.Tables.Item("ChalVache") IsNot Nothing Then das1.Tables("ChalVache").Clear()
+        dap1.Fill(das1, "ChalVache")
+        ' The latest event since the calving whose info holds a C| value, as in the sibling.
+        Dim cmdC As New OleDbCommand("SELECT TOP 1 DateE, Info FROM Evenement WHERE (RAnID=?) AND (DateE>=?) AND ((Info LIKE '%\C|%') OR (Info LIKE 'C|%')) ORDER BY DateE DESC", CNN)
+
+        ReDim TableResulVACHE(0)
+        Dim Compteur As Integer = 0
+        Dim Vache As DataRow
+        For Each Vache In das1.Tables("ChalVache").Rows
+            Dim Sail As Integer = Val(Vache("SAIL") & "")
+            Dim Chin As Integer = Val(Vache("CHIN") & "")
+            Dim Chal As Integer = Val(Vache("CHAL") & "")
+            If Val(Vache("SAILF") & "") > Val(Vache("NGST") & "") And Val(Vache("SAILF") & "") > Val(Vache("AVOR") & "") Then Continue For
+
+            Dim Jour As Integer = 0, Genre As String = "X"
+            If Sail > Jour Then Jour = Sail : Genre = "S"
+            If Chin > Jour Then Jour = Chin : Genre = "P"
+            If Chal > Jour Then Jour = Chal : Genre = "C"
+            cmdC.Parameters.Clear()
+            cmdC.Parameters.AddWithValue("@ranid", Vache("AnID"))
+            cmdC.Parameters.AddWithValue("@velad", Vache("VelaD"))
+            CNN.Open()
+            Dim rs As OleDbDataReader = cmdC.ExecuteReader
+            If rs.Read Then
+                ' "C|21+3\" gives 21: the value is cut at the first "-", space or "+".
+                Dim S As String = Extraire(Extraire("\" & rs("Info"), "\C|", 2), "\", 1)
+                S = Extraire(Replace(Replace(Replace(S, "-", "@"), " ", "@"), "+", "@"), "@", 1)
+                If IsNumeric(S) AndAlso rs("DateE") + CInt(S) > Jour Then Jour = rs("DateE") + CInt(S) : Genre = "E"
+            End If
+            rs.Close()
+            CNN.Close()
+            If Genre = "C" And Chal < Sail + 4 Then Jour = Sail : Genre = "S"
+            If Genre = "C" And Val(Vache("SPO") & "") = Chal Then Jour = Jour - 2
+            If Genre = "P" Then Jour = Jour + 3
+
+            Dim Zenid As String = AJOUT_RX(Vache("AnID"))
+            If Vache("Statut") & "" = "R" And Zenid = "" Then Continue For
+            ReDim Preserve TableResulVACHE(Compteur + 1)
+            TableResulVACHE(Compteur) = "\" & ClassAnimal.IDSelection(Vache("AnID"), ATQ4, cSelec.Selection) & "\" & Vache("AnID") & "\" & Jour & "\" & Genre & "\" & If(Sail > 0, ClassDSADate.JulienToDate(Sail), "") & Chr(13) & Zenid
+            Compteur = Compteur + 1
+        Next
+        Array.Sort(TableResulVACHE)
+    End Sub
+
+    ''' <summary>
+    ''' The steps still to come of the animal's protocols, as the "|day\code" segments that the
+    ''' heat calendars read after a record's Chr(13). An RX event's info holds the protocol's
+    ''' segments ("RVET|IA;0+21\RVET|PF2A;7"); as in Form_Zone.GestionRX, each RVET code falls on
+    ''' the RX day plus each of its "+"-separated delays, or on the RX day itself without one.
+    ''' Only days from today on are kept, so "" means no protocol under way.
+    ''' </summary>
+    Public Function AJOUT_RX(ByVal ranid As String) As String
+        Dim Resultat As String = ""
+        Dim DateJ As Integer = ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy"))
+        Dim CNN As OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
+        Dim cmdd As New OleDbCommand("SELECT DateE, Info FROM Evenement WHERE (RAnID=?) AND (Eve='RX') ORDER BY DateE", CNN)
+        cmdd.Parameters.AddWithValue("@ranid", CInt(ranid))
+        CNN.Open()
+        Dim rs As OleDbDataReader = cmdd.ExecuteReader
+        While rs.Read
+            Dim Segment, Delai As String
+            For Each Segment In Split(rs("Info") & "", "\")
+                Dim Code As String = Extraire(Extraire(Segment, "|", 2), ";", 1)
+                If Extraire(Segment, "|", 1).ToUpper = "RVET" And Code <> "" Then
+                    For Each Delai In Split(Extraire(Segment, ";", 2), "+")
+                        If Not IsNumeric(Delai) Then Delai = "0"
+                        If rs("DateE") + CInt(Delai) >= DateJ Then Resultat = Resultat & "|" & (rs("DateE") + CInt(Delai)) & "\" & Code
+                    Next
+                End If
+            Next
+        End While
+        rs.Close()
+        CNN.Close()
+        Return Resultat
+    End Function
 End Module
