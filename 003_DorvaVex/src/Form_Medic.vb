@@ -13,6 +13,19 @@ Public Class Form_Medic
         AddHandler MyBase.Load, AddressOf Form_Medic_Load
     End Sub
 
+    ''' <summary>
+    ''' Creates DGMedic where its parameterless constructor puts it, left of the buttons, loads
+    ''' and styles it, and joins its mouse (row selection) and keys (Deplacement).
+    ''' </summary>
+    Private Sub Form_Medic_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        DGMedic = New ClassGrilleMEDIC
+        DGMedic.ChargerLaTable()
+        DGMedic.UnStyle()
+        DGMedic.Parent = Me
+        AddHandler DGMedic.MouseUp, AddressOf DGMedic.MedicMouseUp
+        AddHandler DGMedic.KeyDown, AddressOf Deplacement
+    End Sub
+
     Private Sub BTInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTInsert.Click
         Dim f As New Form_Medic_Edition
         Dim m As String

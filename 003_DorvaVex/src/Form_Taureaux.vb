@@ -15,6 +15,19 @@ Public Class Form_Taureaux
         AddHandler MyBase.Load, AddressOf Form_Taureaux_Load
     End Sub
 
+    ''' <summary>
+    ''' Creates DGTaureaux where its parameterless constructor puts it, left of the buttons, loads
+    ''' and styles it, and joins its mouse (row selection) and keys (Deplacement).
+    ''' </summary>
+    Private Sub Form_Taureaux_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        DGTaureaux = New ClassGrilleTaureaux
+        DGTaureaux.ChargerLaTable()
+        DGTaureaux.UnStyle()
+        DGTaureaux.Parent = Me
+        AddHandler DGTaureaux.MouseUp, AddressOf DGTaureaux.TaureauxMouseUp
+        AddHandler DGTaureaux.KeyDown, AddressOf Deplacement
+    End Sub
+
     Private Sub BTFermer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTFermer.Click
         Me.Close()
     End Sub
