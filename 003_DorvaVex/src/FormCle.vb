@@ -63,7 +63,7 @@ Public Class FormCle
                 ' TB4 is set to upper case by the designer, so letters typed in lower case still
                 ' match.
                 If Not (Not (Mid(CleW, 1, 1) = Lettre1) Or Not (Mid(CleW, 2, 1) = Lettre2) Or Not (Mid(CleW, 3, 1) = Lettre3)) Then
-                    EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "CLE", N1 & "-" & N2 & "-" & N3 & "-" & CleW)
+                    EcrireRegistre("Software\\WELRIMEX\\MILEVEX\\", "CLE", N1 & "-" & N2 & "-" & N3 & "-" & CleW)
                     CleEnregistrement = N1 & "-" & N2 & "-" & N3 & "-" & CleW
                     LaCleESTOK = True
                     ' Exit Sub is needed here; without it, control would fall through to the
