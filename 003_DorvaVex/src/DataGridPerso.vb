@@ -212,6 +212,32 @@ Namespace DataGridBrowser
 End Namespace
 
 '**************************************************************************************
+'   Classe DataGridTextBoxColumnInheritPASCAL : colonne date de la grille de régie
+'       -la sélection d'une ligne se fait comme DataGridNoActiveCellColumn
+'       -une couleur par ligne selon la période de la ligne (colonne Periode) :
+'        passé en rouge orangé comme CBpasse, aujourd'hui en blanc, futur en bleu pâle
+'        comme CBfutur, en texte noir
+'**************************************************************************************
+
+Public Class DataGridTextBoxColumnInheritPASCAL
+    Inherits DataGridBrowser.DataGridNoActiveCellColumn
+
+    Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
+        Select Case CType(source.List(rowNum), DataRowView)("Periode") & ""
+            Case "passe"
+                MyBase.Paint(g, bounds, source, rowNum, Brushes.OrangeRed, Brushes.Black, alignToRight)
+            Case "present"
+                MyBase.Paint(g, bounds, source, rowNum, Brushes.White, Brushes.Black, alignToRight)
+            Case "future"
+                MyBase.Paint(g, bounds, source, rowNum, Brushes.LightBlue, Brushes.Black, alignToRight)
+            Case Else
+                MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
+        End Select
+    End Sub
+
+End Class
+
+'**************************************************************************************
 '   Classe CustomDateTimePicker : Permet de redéfinire la méthode ProcessKeyMessage()
 '**************************************************************************************
 

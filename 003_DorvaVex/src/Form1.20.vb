@@ -400,6 +400,26 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Builds Module1.DGRegie on the grid tab the first time, then reloads it for the days from
+    ''' today minus CBpasse to today plus CBfutur, with the LB_FiltreRegie index as the filter, and
+    ''' refreshes the progress labels.
+    ''' </summary>
+    Private Sub BT_ActualierGrilRegie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_ActualierGrilRegie.Click
+        If Module1.DGRegie Is Nothing Then
+            Module1.DGRegie = New ClassGrilleRegie
+            ' Filling the page under the filter panel; brought to the front so that it is docked
+            ' last and covers the parking panel of the grid buttons.
+            Module1.DGRegie.Parent = TPGrille
+            Module1.DGRegie.Dock = DockStyle.Fill
+            Module1.DGRegie.BringToFront()
+            AddHandler Module1.DGRegie.Resize, AddressOf Module1.DGRegie.DGRegieResize
+            AddHandler Module1.DGRegie.CurrentCellChanged, AddressOf Place_Dans_Grille_Gauche
+        End If
+        Module1.DGRegie.ChargerLaTable(CStr(DateDuJourEnJuline - CInt(CBpasse.Text)), CStr(DateDuJourEnJuline + CInt(CBfutur.Text)), LB_FiltreRegie.SelectedIndex)
+        StatRegie()
+    End Sub
+
 #End Region
 
 #Region "DescolorationBarresEtatClassement"
