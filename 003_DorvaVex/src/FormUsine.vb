@@ -30,6 +30,32 @@ Public Class FormUsine
 
 #End Region
 
+    ''' <summary>
+    ''' Places the timeline on the form, joins its hover labels and the Escape/Ctrl+D keys, then
+    ''' loads the Regie rows of the window and draws page 1.
+    ''' </summary>
+    Private Sub FormUsine_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Cursor = Cursors.WaitCursor
+        Me.BackColor = cool
+        uneRegieVie.Parent = Me
+        uneRegieVie.Top = 10
+        uneRegieVie.Left = 0
+        ' Moving over the background or over the labels hides the labels that a point showed.
+        AddHandler uneRegieVie.MouseMove, AddressOf uneRegieVie.Interne_MouseMove
+        AddHandler uneRegieVie.LB_flot.MouseMove, AddressOf uneRegieVie.Interne_LB_flot_MouseMove
+        AddHandler uneRegieVie.LB_dateF.MouseMove, AddressOf uneRegieVie.Interne_LB_flot_MouseMove
+        ' A point sends Escape back to uneRegieVie, which gets the focus; Escape there closes.
+        AddHandler uneRegieVie.KeyDown, AddressOf FormUsine_KeyDown
+        AddHandler MyBase.KeyDown, AddressOf FormUsine_KeyDown
+
+        uneRegieVie.ChargerLesInfos(Me)
+        ClassVieRegie.Page = 1
+        uneRegieVie.AfficheGraphique(Nothing, ClassVie.gPoint, "", 2006)
+        Label1.Text = ClassVieRegie.Page.ToString + "/" + ClassVieRegie.PageMAX.ToString
+        uneRegieVie.Focus()
+        Me.Cursor = Cursors.Default
+    End Sub
+
     Private Sub FormUsine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Click
     End Sub
 
