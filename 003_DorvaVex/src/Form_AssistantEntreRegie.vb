@@ -279,6 +279,122 @@ Public Class Form_AssistantEntreRegie
         unInfo.Refresh()
     End Sub
     ''' <summary>
+    ''' Prepares the wizard for quelAssistant once the caller has set CodeAentrer, Detail, Datee
+    ''' and anid: the panel of the mode (PanelCH for "CH", PanelRE otherwise) leaves the hidden
+    ''' TabControl for Panel2, the pick lists that the save and the Enter chains read are built
+    ''' under it, and each one is joined to Objets_KeyDown.
+    ''' </summary>
+    Public Sub ConfigureAsssitant()
+        Dim haut As Integer
+        ' Datee comes from the grid as yyyy-mm-dd; the date boxes and DateToJulien use dd-MM-yyyy.
+        TBDate.Text = FormateDate(Datee)
+        TB_CodeAentrer.Text = CodeAentrer
+        ' The save reads the detail box only in RE and RE+VACCIN, and the cancel box only in the
+        ' RX modes.
+        TB_detail.Visible = (quelAssistant = "RE" Or quelAssistant = "RE+VACCIN")
+        Label3.Visible = TB_detail.Visible
+        CheckBox_RX_Annuler.Visible = quelAssistant.StartsWith("RX")
+
+        If quelAssistant = "CH" Then
+            PanelCH.Parent = Panel2
+            PanelCH.Location = New Point(0, 0)
+            ' The bull list sits in GBTaureaux, under the insemination radio that titles it.
+            LIA = New ListeIA("", 22, 8, ListeChoix.Tposition.Haut, GBTaureaux)
+            LIA.Width = GBTaureaux.Width - 16
+            haut = PanelCH.Bottom + 3
+        Else
+            PanelRE.Parent = Panel2
+            PanelRE.Location = New Point(0, 0)
+            ' Cut just under the cancel box, so that the lists fit under it.
+            PanelRE.Height = 125
+            haut = PanelRE.Bottom
+        End If
+
+        ' One list every 37 pixels: its title at the given top, the combo 15 pixels lower.
+        Select Case quelAssistant
+            Case "CH"
+                LPROTOCOLES = New ListePROTOCOLES("Protocole", haut, 5, 280, ListeChoix.Tposition.BAS, Panel2)
+                LCOMM = New ListeCOMM("", "Commentaire", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_CH, LCOMM)
+            Case "RE", "RX"
+                LPROTOCOLES = New ListePROTOCOLES("Protocole", haut, 5, 280, ListeChoix.Tposition.BAS, Panel2)
+            Case "RE+TAR", "RX+TAR"
+                LINFM = New ListeINFM("Infusion mammaire", haut, 5, ListeChoix.Tposition.BAS, Panel2)
+                LCOMM = New ListeCOMM("", "Commentaire", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                If quelAssistant = "RE+TAR" Then
+                    LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_RE_TAR, LCOMM)
+                Else
+                    LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_RX_TAR, LCOMM)
+                End If
+            Case "RE+VACCIN", "RX+VACCIN"
+                LVERM = New ListeVERM("Vermifugation", haut, 5, ListeChoix.Tposition.BAS, Panel2)
+                LVACC = New ListeVACCIN("Vaccination", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                If quelAssistant = "RX+VACCIN" Then
+                    LCOMM = New ListeCOMM("", "Commentaire", haut + 74, 5, ListeChoix.Tposition.BAS, Panel2)
+                    LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_RX_VACC, LCOMM)
+                End If
+            Case "RX+HORMONE"
+                LHORM = New ListeHORMONE("Hormone", haut, 5, ListeChoix.Tposition.BAS, Panel2)
+                LCOMM = New ListeCOMM("", "Commentaire", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_RX_HORM, LCOMM)
+            Case "RX+IA"
+                LIA = New ListeIA("Taureau", haut, 5, ListeChoix.Tposition.BAS, Panel2)
+                LCOMM = New ListeCOMM("", "Commentaire", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                LOV.COMMENTAIRES(ClassListeDeChoix.TYPE_COMM.REGIE_RX_IA, LCOMM)
+            Case "RX+"
+                LPROTOCOLES = New ListePROTOCOLES("Protocole", haut, 5, 280, ListeChoix.Tposition.BAS, Panel2)
+                LIA = New ListeIA("Taureau", haut + 37, 5, ListeChoix.Tposition.BAS, Panel2)
+                LHORM = New ListeHORMONE("Hormone", haut + 74, 5, ListeChoix.Tposition.BAS, Panel2)
+                LVERM = New ListeVERM("Vermifugation", haut + 111, 5, ListeChoix.Tposition.BAS, Panel2)
+                LVACC = New ListeVACCIN("Vaccination", haut + 148, 5, ListeChoix.Tposition.BAS, Panel2)
+                ' Three rows of product, dose and route, one under the other in GBMedic.
+                GBMedic.Parent = Panel2
+                GBMedic.Text = "Médicament"
+                GBMedic.SetBounds(5, haut + 185, 330, 102)
+                LMEDIC1 = New ListeMEDIC("Produit", 14, 6, GBMedic)
+                Dose1 = New Dose("Dose (cc)", 30, 163, GBMedic)
+                Voie1 = New Voie("Voie", 30, 224, GBMedic)
+                LMEDIC2 = New ListeMEDIC("", 53, 6, GBMedic)
+                Dose2 = New Dose("", 53, 163, GBMedic)
+                Voie2 = New Voie("", 53, 224, GBMedic)
+                LMEDIC3 = New ListeMEDIC("", 76, 6, GBMedic)
+                Dose3 = New Dose("", 76, 163, GBMedic)
+                Voie3 = New Voie("", 76, 224, GBMedic)
+                LOV.MEDIC(ClassListeDeChoix.TYPE_MEDIC.STANDARD, LMEDIC1, LMEDIC2, LMEDIC3)
+                For Each uneDose As Dose In New Dose() {Dose1, Dose2, Dose3}
+                    AddHandler uneDose.KeyPress, AddressOf uneDose.LeKeyPress
+                Next
+        End Select
+
+        For Each objet As Control In New Control() {LPROTOCOLES, LIA, LHORM, LVERM, LVACC, LINFM, LCOMM, LMEDIC1, Dose1, Voie1, LMEDIC2, Dose2, Voie2, LMEDIC3, Dose3, Voie3}
+            If Not objet Is Nothing Then AddHandler objet.KeyDown, AddressOf Objets_KeyDown
+        Next
+        ' The lists that can be typed in keep the separators of the entry line out of their text.
+        For Each liste As ListeChoix In New ListeChoix() {LIA, LINFM, LCOMM}
+            If Not liste Is Nothing Then
+                AddHandler liste.KeyPress, AddressOf liste.LeKeyPress
+                AddHandler liste.KeyUp, AddressOf liste.LeKeyUp
+            End If
+        Next
+
+        If quelAssistant = "CH" Then
+            ' Heat dates from 3 days before the planned day (before today when the planned day is
+            ' still to come) up to today; the planned day, or today, is selected, which also gives
+            ' the protocol viewer its date.
+            Dim aujourdhui As Integer = CInt(ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy")))
+            Dim jourChoisi As Integer = Math.Min(CInt(ClassDSADate.DateToJulien(TBDate.Text)), aujourdhui)
+            For jour As Integer = jourChoisi - 3 To aujourdhui
+                CB_DateChal.Items.Add(ClassDSADate.JulienToDate(jour))
+            Next
+            CB_DateChal.SelectedIndex = 3
+            ' Sets the lists enabled for the radio checked at start.
+            RadioButton_CHAL_CheckedChanged(Nothing, Nothing)
+        ElseIf Not LPROTOCOLES Is Nothing Then
+            LPROTOCOLES.datevoir = TBDate.Text
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Turns a year-month-day string into day-month-year by character position (9–10, 6–7, 1–4);
     ''' for example "AAAA-MM-JJ" becomes "JJ-MM-AAAA". The separators in the input are never read.
     ''' </summary>
@@ -865,8 +981,8 @@ Public Class Form_AssistantEntreRegie
         Public Sub New()
         End Sub
         ''' <summary>
-        ''' Public but not tied to any event here; it does what TB_detail_KeyUp does, cleaning the
-        ''' text and putting the caret back.
+        ''' ConfigureAsssitant ties it, with LeKeyPress, to the lists that can be typed in; it does
+        ''' what TB_detail_KeyUp does, cleaning the text and putting the caret back.
         ''' </summary>
         Public Sub LeKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
             Dim t As Integer
@@ -964,7 +1080,7 @@ Public Class Form_AssistantEntreRegie
             ' If the image cannot be loaded, a Webdings glyph is shown instead, so the button is
             ' never blank.
             Try
-                bouton.Image = Image.FromFile("C:\DorvaVex\oeuilAnime.gif")
+                bouton.Image = Image.FromFile(CheminReel("C:\DorvaVex\oeuilAnime.gif"))
             Catch
                 bouton.Font = New Font("Webdings", 18, FontStyle.Regular)
                 bouton.Text = "N"
