@@ -1983,7 +1983,9 @@ aaafin:
                 ItemsCount = UBound(uneListe)
             End Get
         End Property
-        Default Public Overloads ReadOnly Property Item(ByVal ind As Long) As String
+        ' Shadows hides ArrayList's Item(Integer), which an Integer index would otherwise reach,
+        ' reading the empty inherited storage.
+        Default Public Shadows ReadOnly Property Item(ByVal ind As Long) As String
             Get
                 Item = uneListe(ind)
             End Get
