@@ -138,6 +138,16 @@ Module Module1
         Return CDate(resultat)
     End Function
 
+    ''' <summary>
+    ''' A C:\DorvaVex\... path as native code (GDI+) must receive it. On Windows it is returned as
+    ''' is; elsewhere \ becomes / and C: a folder of the current directory, as System.IO sees it
+    ''' under Mono with MONO_IOMAP.
+    ''' </summary>
+    Public Function CheminReel(ByVal chemin As String) As String
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return chemin
+        Return IO.Path.GetFullPath(chemin.Replace("\"c, "/"c))
+    End Function
+
     <STAThread()> _
     Public Sub Main(ByVal args() As String)
         ' Start-up sequence: mark the program as running in the registry, verify the installation
@@ -1981,10 +1991,8 @@ aaafin:
                 ItemsCount = UBound(uneListe)
             End Get
         End Property
-        ''' <summary>
-        ''' Shadows hides ArrayList's Item(Integer), which would otherwise be picked for an Integer
-        ''' index and read the empty ArrayList instead of uneListe.
-        ''' </summary>
+        ' Shadows hides ArrayList's Item(Integer), which an Integer index would otherwise reach,
+        ' reading the empty inherited storage.
         Default Public Shadows ReadOnly Property Item(ByVal ind As Long) As String
             Get
                 Item = uneListe(ind)
