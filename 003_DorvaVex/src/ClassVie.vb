@@ -74,10 +74,9 @@ Public Class ClassVie
         Width = 800
         Height = 264
         ' This file becomes the drawing surface. fond and AfficheGraphique call Graphics.FromImage
-        ' on it, so the control cannot draw without it. GDI+ reads the file natively, so it gets
-        ' a full path with the system's separator; under Mono that is the C:/DorvaVex folder
-        ' inside the current folder, where MONO_IOMAP finds the other files.
-        Image = Image.FromFile(IO.Path.GetFullPath(Replace("C:\DorvaVex\canvaslong.jpg", "\", IO.Path.DirectorySeparatorChar)))
+        ' on it, so the control cannot draw without it. GDI+ reads the file natively, hence
+        ' CheminReel.
+        Image = Image.FromFile(CheminReel("C:\DorvaVex\canvaslong.jpg"))
 
         LB_flot.BackColor = Drawing.Color.White
         LB_dateF.BackColor = Drawing.Color.White
