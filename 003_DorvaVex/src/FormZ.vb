@@ -54,9 +54,12 @@ Public Class FormZ
         AddHandler uneVie.PlacerDansDossierSante, AddressOf unDS.PlacerDansDossierSante
         AddHandler uneVie.PlacerDansDossierSanteAprox, AddressOf unDS.PlacerDansDossierSanteAprox
         AddHandler uneVie.PlacerDansDossierProd, AddressOf lesProd.PlacerDansDossierPROD
+        ' Moving over the background or over the labels hides the labels that a point showed.
         AddHandler uneVie.MouseMove, AddressOf uneVie.Interne_MouseMove
-        AddHandler uneVie.LB_flot.MouseMove, AddressOf uneVie.Interne_LB_flot_MouseMove
-        AddHandler uneVie.LB_flotProd.MouseMove, AddressOf uneVie.Interne_LB_flot_MouseMove
+        Dim etiquette As Label
+        For Each etiquette In New Label() {uneVie.LB_flot, uneVie.LB_dateF, uneVie.LB_flotProd, uneVie.LB_dateFProd}
+            AddHandler etiquette.MouseMove, AddressOf uneVie.Interne_LB_flot_MouseMove
+        Next
 
         ' Ranid is what a right-click on a point hands to Form_Zone.
         ClassVie.Ranid = vaani
