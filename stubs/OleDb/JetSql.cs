@@ -217,6 +217,7 @@ namespace System.Data.OleDb
 
         static List<T> Xlate(List<T> list)
         {
+            list = Aliases(list);
             var r = new List<T>();
             for (int i = 0; i < list.Count; i++)
             {
@@ -246,6 +247,63 @@ namespace System.Data.OleDb
             r = Concatenations(r);
             if (r.Any(t => t.Is("SELECT") || t.Is("UNION")))
                 r = Unions(r);
+            return r;
+        }
+
+        /// <summary>Jet lets an item of a SELECT list use the alias of an earlier item; SQLite does
+        /// not, so the alias is replaced by the aliased expression.</summary>
+        static List<T> Aliases(List<T> list)
+        {
+            var r = new List<T>(list);
+            for (int s = 0; s < r.Count; s++)
+            {
+                if (!r[s].Is("SELECT")) continue;
+                int i = s + 1;
+                if (i < r.Count && (r[i].Is("DISTINCT") || r[i].Is("DISTINCTROW"))) i++;
+                if (i + 1 < r.Count && r[i].Is("TOP")) i += 2;
+                var aliases = new Dictionary<string, List<T>>(StringComparer.OrdinalIgnoreCase);
+                int itemStart = i;
+                for (; i <= r.Count; i++)
+                {
+                    bool end = i == r.Count || r[i].Is("FROM") || r[i].Is("INTO") || r[i].Is("UNION");
+                    if (!end && !r[i].IsOp(",")) continue;
+                    var item = r.GetRange(itemStart, i - itemStart);
+                    int n = item.Count;
+                    if (aliases.Count > 0)
+                    {
+                        var replaced = Replace(n > 2 && item[n - 2].Is("AS") ? item.GetRange(0, n - 2) : item, aliases);
+                        if (n > 2 && item[n - 2].Is("AS")) replaced.AddRange(item.GetRange(n - 2, 2));
+                        r.RemoveRange(itemStart, n);
+                        r.InsertRange(itemStart, replaced);
+                        i += replaced.Count - n;
+                        item = replaced;
+                        n = item.Count;
+                    }
+                    if (n > 2 && item[n - 2].Is("AS") && (item[n - 1].Kind == K.Name || item[n - 1].Kind == K.Word))
+                        aliases[item[n - 1].Text] = item.GetRange(0, n - 2);
+                    itemStart = i + 1;
+                    if (end) break;
+                }
+                s = i;
+            }
+            return r;
+        }
+
+        static List<T> Replace(List<T> items, Dictionary<string, List<T>> aliases)
+        {
+            var r = new List<T>();
+            for (int i = 0; i < items.Count; i++)
+            {
+                T t = items[i];
+                bool qualified = (i > 0 && items[i - 1].IsOp(".")) || (i + 1 < items.Count && items[i + 1].IsOp("."));
+                bool call = i + 1 < items.Count && items[i + 1].Kind == K.Group;
+                if ((t.Kind == K.Word || t.Kind == K.Name) && !qualified && !call && aliases.TryGetValue(t.Text, out List<T> expression))
+                    r.Add(Group(expression));
+                else if (t.Kind == K.Group)
+                    r.Add(Group(Replace(t.Items, aliases)));
+                else
+                    r.Add(t);
+            }
             return r;
         }
 
@@ -310,7 +368,7 @@ namespace System.Data.OleDb
             int amp = list.FindIndex(t => t.IsOp("&"));
             if (amp < 0) return list;
             int start = amp;
-            while (start > 0 && !EndsOperand(list[start - 1])) start--;
+            while (start > 0 && !EndsOperand(list[start - 1]) && !(start > 1 && list[start - 2].Is("TOP"))) start--;
             var args = new List<List<T>> { list.GetRange(start, amp - start) };
             int i = amp;
             while (i < list.Count && list[i].IsOp("&"))

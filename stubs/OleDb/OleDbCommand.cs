@@ -53,11 +53,15 @@ namespace System.Data.OleDb
 
         public override void Cancel() => running?.Cancel();
 
-        /// <summary>Checks the statement as SQLite reads it after translation.</summary>
+        /// <summary>Checks the statement as SQLite compiles it after translation (EXPLAIN compiles
+        /// without running).</summary>
         public override void Prepare()
         {
             using (SqliteCommand command = Translate(out _))
-                Run(command.Prepare);
+            {
+                command.CommandText = "EXPLAIN " + command.CommandText;
+                Run(() => command.ExecuteReader().Dispose());
+            }
         }
 
         protected override DbParameter CreateDbParameter() => new OleDbParameter();

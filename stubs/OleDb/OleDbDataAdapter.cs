@@ -73,9 +73,10 @@ namespace System.Data.OleDb
 
         protected override void SetRowUpdatingHandler(DbDataAdapter adapter)
         {
+            // Called with the new adapter before it becomes DataAdapter, and with the old one after.
             var jet = (OleDbDataAdapter)adapter;
-            if (adapter == base.DataAdapter) jet.RowUpdating += Handler;
-            else jet.RowUpdating -= Handler;
+            if (adapter == base.DataAdapter) jet.RowUpdating -= Handler;
+            else jet.RowUpdating += Handler;
         }
     }
 }
