@@ -5,7 +5,6 @@
 // unbracketed index/desc columns, numeric aliases, "..." strings, ? and @name parameters,
 // parenthesised or ordered parts of a UNION and comparisons with ALL (subquery).
 using System.Collections.Generic;
-using System.Globalization;
 using System.Linq;
 using System.Text;
 
