@@ -23,10 +23,6 @@ Public Class Form_InstalFichier
                 Exit Sub
             End If
         Next
-        If File.Exists("C:\DorvaVex\DB\a" & TBIndicatif.Text & ".dsa") Then
-            MsgBox("Le fichier C:\DorvaVex\DB\a" & TBIndicatif.Text & ".dsa existe déjà.", MsgBoxStyle.Exclamation)
-            Exit Sub
-        End If
 
         Me.Cursor = Cursors.WaitCursor
         Try
@@ -41,10 +37,11 @@ Public Class Form_InstalFichier
     End Sub
 
     ''' <summary>
-    ''' Creates the folders, then C:\DorvaVex\DB\a&lt;Indicatif&gt;.dsa: opening the connection makes the
-    ''' file, each statement of Troupeau.sql runs through its own OleDbCommand, and the InfoTroupeau
-    ''' row gets the values through ClasseDSA.InfoTroupeau. The shared herd file of ClasseDSA points
-    ''' at the new file afterwards, until Module1.start sets the chosen one.
+    ''' Creates the folders, then C:\DorvaVex\DB\a&lt;Indicatif&gt;.dsa as a new empty file (an existing
+    ''' one is refused, never overwritten) in which each statement of Troupeau.sql runs through its
+    ''' own OleDbCommand; the InfoTroupeau row gets the values through ClasseDSA.InfoTroupeau. The
+    ''' shared herd file of ClasseDSA points at the new file afterwards, until Module1.start sets the
+    ''' chosen one.
     ''' </summary>
     Public Sub CreerFichierTroupeau(ByVal Indicatif As String, ByVal NomTroupeau As String, ByVal NomProducteur As String)
         Dim Repertoire As String
@@ -52,35 +49,46 @@ Public Class Form_InstalFichier
             CreeUnRepertoire("C:\DorvaVex\" & Repertoire & "\")
         Next
 
-        ' Sets the shared folder and file name that ConnectToTroupeau and InfoTroupeau use.
-        Dim Troupeau As New ClasseDSA.DSA("C:\DorvaVex\DB\", "a" & Indicatif & ".dsa")
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau
-        Dim cmd As New OleDb.OleDbCommand
-        Dim Instruction As String = ""
-        Dim Ligne As String
-
-        cnx.Open()
-        cmd.Connection = cnx
+        ' The connection opens an existing file only; an empty file is an empty database, which
+        ' the statements below fill.
+        Dim Chemin As String = "C:\DorvaVex\DB\a" & Indicatif & ".dsa"
+        Dim Nouveau As New FileStream(Chemin, FileMode.CreateNew)
+        Nouveau.Close()
         Try
-            ' A statement ends with ";" at the end of a line; lines starting with "--" are
-            ' comments.
-            For Each Ligne In File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Troupeau.sql"))
-                If Not Ligne.Trim.StartsWith("--") Then
-                    Instruction &= Ligne & vbCrLf
-                    If Ligne.TrimEnd.EndsWith(";") Then
-                        cmd.CommandText = Instruction.TrimEnd.TrimEnd(";"c)
-                        cmd.ExecuteNonQuery()
-                        Instruction = ""
-                    End If
-                End If
-            Next
-        Finally
-            cnx.Close()
-        End Try
+            ' Sets the shared folder and file name that ConnectToTroupeau and InfoTroupeau use.
+            Dim Troupeau As New ClasseDSA.DSA("C:\DorvaVex\DB\", "a" & Indicatif & ".dsa")
+            Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau
+            Dim cmd As New OleDb.OleDbCommand
+            Dim Instruction As String = ""
+            Dim Ligne As String
 
-        Dim Infos As New ClasseDSA.InfoTroupeau
-        Infos.Indicatif = Indicatif
-        Infos.NomTroupeau = NomTroupeau
-        Infos.NomProducteur = NomProducteur
+            cnx.Open()
+            cmd.Connection = cnx
+            Try
+                ' A statement ends with ";" at the end of a line; lines starting with "--" are
+                ' comments.
+                For Each Ligne In File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Troupeau.sql"))
+                    If Not Ligne.Trim.StartsWith("--") Then
+                        Instruction &= Ligne & vbCrLf
+                        If Ligne.TrimEnd.EndsWith(";") Then
+                            cmd.CommandText = Instruction.TrimEnd.TrimEnd(";"c)
+                            cmd.ExecuteNonQuery()
+                            Instruction = ""
+                        End If
+                    End If
+                Next
+            Finally
+                cnx.Close()
+            End Try
+
+            Dim Infos As New ClasseDSA.InfoTroupeau
+            Infos.Indicatif = Indicatif
+            Infos.NomTroupeau = NomTroupeau
+            Infos.NomProducteur = NomProducteur
+        Catch
+            ' A half-made file would pass for a herd file at the next start, so it is removed.
+            File.Delete(Chemin)
+            Throw
+        End Try
     End Sub
 End Class

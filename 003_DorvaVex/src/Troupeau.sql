@@ -244,11 +244,10 @@ SELECT RAnID, Max(DateV) AS VelaD,
 FROM Velage
 GROUP BY RAnID;
 
--- Days since the last breeding (SAIL, SAILF, SAILA) after the last calving, as text, the way
--- ClasseDSA.ANIMAL.JDS reads it.
+-- Days since the last breeding (SAIL, SAILF, SAILA) after the last calving.
 CREATE VIEW Inven_JDS AS
 SELECT e.RAnID AS ranid,
-       CAST(CAST(julianday('now', 'localtime') - 2415018.5 AS INTEGER) + 21548 - Max(e.DateE) AS TEXT) AS JDS
+       CAST(julianday('now', 'localtime') - 2415018.5 AS INTEGER) + 21548 - Max(e.DateE) AS JDS
 FROM Evenement AS e LEFT JOIN VelaD AS v ON v.RAnID = e.RAnID
 WHERE e.Eve IN ('SAIL', 'SAILF', 'SAILA') AND (v.VelaD IS NULL OR e.DateE > v.VelaD)
 GROUP BY e.RAnID;
@@ -270,26 +269,26 @@ GROUP BY e.RAnID;
 
 -- Calving intervals: column n holds "start|days|end", from the start of lactation n (the birth for
 -- n = 0, else the calving of lactation n) to the calving of lactation n + 1. An unknown bound stays
--- empty, and "||" marks a lactation without calving.
+-- empty (printf writes a NULL as nothing), and "||" marks a lactation without calving.
 CREATE VIEW IVV AS
 SELECT ranid,
-       COALESCE(S0, '') || '|' || COALESCE(S1 - S0, '') || '|' || COALESCE(S1, '') AS [0],
-       COALESCE(S1, '') || '|' || COALESCE(S2 - S1, '') || '|' || COALESCE(S2, '') AS [1],
-       COALESCE(S2, '') || '|' || COALESCE(S3 - S2, '') || '|' || COALESCE(S3, '') AS [2],
-       COALESCE(S3, '') || '|' || COALESCE(S4 - S3, '') || '|' || COALESCE(S4, '') AS [3],
-       COALESCE(S4, '') || '|' || COALESCE(S5 - S4, '') || '|' || COALESCE(S5, '') AS [4],
-       COALESCE(S5, '') || '|' || COALESCE(S6 - S5, '') || '|' || COALESCE(S6, '') AS [5],
-       COALESCE(S6, '') || '|' || COALESCE(S7 - S6, '') || '|' || COALESCE(S7, '') AS [6],
-       COALESCE(S7, '') || '|' || COALESCE(S8 - S7, '') || '|' || COALESCE(S8, '') AS [7],
-       COALESCE(S8, '') || '|' || COALESCE(S9 - S8, '') || '|' || COALESCE(S9, '') AS [8],
-       COALESCE(S9, '') || '|' || COALESCE(S10 - S9, '') || '|' || COALESCE(S10, '') AS [9],
-       COALESCE(S10, '') || '|' || COALESCE(S11 - S10, '') || '|' || COALESCE(S11, '') AS [10],
-       COALESCE(S11, '') || '|' || COALESCE(S12 - S11, '') || '|' || COALESCE(S12, '') AS [11],
-       COALESCE(S12, '') || '|' || COALESCE(S13 - S12, '') || '|' || COALESCE(S13, '') AS [12],
-       COALESCE(S13, '') || '|' || COALESCE(S14 - S13, '') || '|' || COALESCE(S14, '') AS [13],
-       COALESCE(S14, '') || '|' || COALESCE(S15 - S14, '') || '|' || COALESCE(S15, '') AS [14],
-       COALESCE(S15, '') || '|' || COALESCE(S16 - S15, '') || '|' || COALESCE(S16, '') AS [15],
-       COALESCE(S16, '') || '|' || COALESCE(S17 - S16, '') || '|' || COALESCE(S17, '') AS [16]
+       printf('%s|%s|%s', S0, S1 - S0, S1) AS [0],
+       printf('%s|%s|%s', S1, S2 - S1, S2) AS [1],
+       printf('%s|%s|%s', S2, S3 - S2, S3) AS [2],
+       printf('%s|%s|%s', S3, S4 - S3, S4) AS [3],
+       printf('%s|%s|%s', S4, S5 - S4, S5) AS [4],
+       printf('%s|%s|%s', S5, S6 - S5, S6) AS [5],
+       printf('%s|%s|%s', S6, S7 - S6, S7) AS [6],
+       printf('%s|%s|%s', S7, S8 - S7, S8) AS [7],
+       printf('%s|%s|%s', S8, S9 - S8, S9) AS [8],
+       printf('%s|%s|%s', S9, S10 - S9, S10) AS [9],
+       printf('%s|%s|%s', S10, S11 - S10, S11) AS [10],
+       printf('%s|%s|%s', S11, S12 - S11, S12) AS [11],
+       printf('%s|%s|%s', S12, S13 - S12, S13) AS [12],
+       printf('%s|%s|%s', S13, S14 - S13, S14) AS [13],
+       printf('%s|%s|%s', S14, S15 - S14, S15) AS [14],
+       printf('%s|%s|%s', S15, S16 - S15, S16) AS [15],
+       printf('%s|%s|%s', S16, S17 - S16, S17) AS [16]
 FROM (SELECT a.AnID AS ranid, a.Nais AS S0,
              (SELECT v.DateV FROM Velage AS v WHERE v.RAnID = a.AnID AND v.Lact = 1) AS S1,
              (SELECT v.DateV FROM Velage AS v WHERE v.RAnID = a.AnID AND v.Lact = 2) AS S2,
