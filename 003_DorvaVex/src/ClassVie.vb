@@ -74,9 +74,8 @@ Public Class ClassVie
         Width = 800
         Height = 264
         ' This file becomes the drawing surface. fond and AfficheGraphique call Graphics.FromImage
-        ' on it, so the control cannot draw without it. GDI+ reads the file natively, hence
-        ' CheminReel.
-        Image = Image.FromFile(CheminReel("C:\DorvaVex\canvaslong.jpg"))
+        ' on it, so the control cannot draw without it.
+        Image = Image.FromFile("C:\DorvaVex\canvaslong.jpg")
 
         LB_flot.BackColor = Drawing.Color.White
         LB_dateF.BackColor = Drawing.Color.White

@@ -73,7 +73,7 @@ Public Class ClassVieRegie
 
         Me.Width = 750
         Me.Height = 500
-        Me.BackgroundImage = Image.FromFile(CheminReel("C:\DorvaVex\canvas800_600.jpg"))
+        Me.BackgroundImage = Image.FromFile("C:\DorvaVex\canvas800_600.jpg")
 
         LB_flot.BackColor = Color.White
         LB_dateF.BackColor = Color.White

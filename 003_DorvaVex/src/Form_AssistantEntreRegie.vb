@@ -1080,7 +1080,7 @@ Public Class Form_AssistantEntreRegie
             ' If the image cannot be loaded, a Webdings glyph is shown instead, so the button is
             ' never blank.
             Try
-                bouton.Image = Image.FromFile(CheminReel("C:\DorvaVex\oeuilAnime.gif"))
+                bouton.Image = Image.FromFile("C:\DorvaVex\oeuilAnime.gif")
             Catch
                 bouton.Font = New Font("Webdings", 18, FontStyle.Regular)
                 bouton.Text = "N"

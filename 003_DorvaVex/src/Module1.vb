@@ -138,16 +138,6 @@ Module Module1
         Return CDate(resultat)
     End Function
 
-    ''' <summary>
-    ''' A C:\DorvaVex\... path as native code (GDI+) must receive it. On Windows it is returned as
-    ''' is; elsewhere \ becomes / and C: a folder of the current directory, as System.IO sees it
-    ''' under Mono with MONO_IOMAP.
-    ''' </summary>
-    Public Function CheminReel(ByVal chemin As String) As String
-        If IO.Path.DirectorySeparatorChar = "\"c Then Return chemin
-        Return IO.Path.GetFullPath(chemin.Replace("\"c, "/"c))
-    End Function
-
     <STAThread()> _
     Public Sub Main(ByVal args() As String)
         ' Start-up sequence: mark the program as running in the registry, verify the installation

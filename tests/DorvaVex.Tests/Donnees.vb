@@ -1,0 +1,27 @@
+' The data folder of the tests: a new folder holding C:/DorvaVex/ with the files installed with
+' the program, made the current folder as the start command does, and a herd file made by
+' Form_InstalFichier's own code.
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Donnees
+    Public Function NouveauDossier() As String
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "dorvavex-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(dossier, "C:/DorvaVex"))
+        Dim installes As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../003_DorvaVex/install")
+        For Each f As String In Directory.GetFiles(installes)
+            File.Copy(f, Path.Combine(dossier, "C:/DorvaVex", Path.GetFileName(f)))
+        Next
+        Directory.SetCurrentDirectory(dossier)
+        Return dossier
+    End Function
+
+    ''' <summary>A new data folder with the herd file a&lt;numero&gt;.dsa, chosen as the program's herd.</summary>
+    Public Function NouveauTroupeau(ByVal numero As String) As String
+        Dim dossier As String = NouveauDossier()
+        Call New Form_InstalFichier().CreerFichierTroupeau(numero, "Troupeau " & numero, "Producteur " & numero)
+        Module1.LeTroup = "a" & numero & ".dsa"
+        Return dossier
+    End Function
+End Module
