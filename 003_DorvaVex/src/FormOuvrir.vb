@@ -132,7 +132,6 @@ Public Class FormOuvrir
     ''' </summary>
     Private Sub FormOuvrir_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
-        MyBase.Finalize()
 
         selecTroup = ComboBox1.Text
         LeTroup = ComboBox1.Text
