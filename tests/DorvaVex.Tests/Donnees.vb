@@ -17,11 +17,15 @@ Public Module Donnees
         Return dossier
     End Function
 
-    ''' <summary>A new data folder with the herd file a&lt;numero&gt;.dsa, chosen as the program's herd.</summary>
+    ''' <summary>
+    ''' A new data folder with the herd file a&lt;numero&gt;.dsa, chosen as the program's herd and
+    ''' recorded as its last herd (registry FT), so FormOuvrir preselects it without the one-herd warning.
+    ''' </summary>
     Public Function NouveauTroupeau(ByVal numero As String) As String
         Dim dossier As String = NouveauDossier()
         Call New Form_InstalFichier().CreerFichierTroupeau(numero, "Troupeau " & numero, "Producteur " & numero)
         Module1.LeTroup = "a" & numero & ".dsa"
+        EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
         Return dossier
     End Function
 End Module
