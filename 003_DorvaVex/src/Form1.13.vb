@@ -386,6 +386,9 @@ Partial Public Class Form1
 
         brosse1 = New Pen(Color.Gray, 3)
 
+        ' Form1_Load draws before TCRegie has a window: reading the page's handle then makes Mono
+        ' create the page's window apart from TCRegie's, where it stays. Its first paint draws it.
+        If Not TCRegie.IsHandleCreated Then Exit Sub
         Dim G As Graphics = System.Drawing.Graphics.FromHwnd(TPRoulette.Handle)
         ' Index 0 is empty and the months repeat from 13 to 24, so Month + 11 stays in range: in
         ' November (11) the labels take indexes 11 to 22, Nov through Oct.
