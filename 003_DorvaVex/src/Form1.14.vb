@@ -348,6 +348,9 @@ Partial Public Class Form1
             ' The existing table is cleared first so a reload replaces its rows rather than adding
             ' to them.
             If das1.Tables(nomtable) IsNot Nothing Then
+                ' The grid lets go of the table while it is emptied and filled again, so that it
+                ' never makes a row of the empty table current.
+                Me.DGAnimaux.DataSource = Nothing
                 das1.Tables(nomtable).Clear()
             End If
             dap1.Fill(das1, nomtable)

@@ -4,7 +4,8 @@
  * CreateDirectory, Delete and the native libraries (libgdiplus, SQLite) call the C library
  * directly. Preloaded (LD_PRELOAD) into the program, this maps every path that holds a backslash
  * the same way: each '\' becomes '/', so C:\DorvaVex\DB\a1.dsa is the file C:/DorvaVex/DB/a1.dsa
- * under the current folder. Paths without a backslash pass unchanged.
+ * under the current folder, and the spaces that end it are dropped as Windows drops them. Paths
+ * without a backslash pass unchanged.
  */
 #define _GNU_SOURCE
 #include <dlfcn.h>
@@ -26,6 +27,8 @@ static const char *chemin(const char *p, char *tampon)
 		return p;
 	for (i = 0; p[i]; i++)
 		tampon[i] = p[i] == '\\' ? '/' : p[i];
+	while (i > 0 && tampon[i - 1] == ' ')
+		i--;
 	tampon[i] = 0;
 	return tampon;
 }
