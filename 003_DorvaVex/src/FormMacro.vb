@@ -41,6 +41,14 @@ Partial Public Class FormMacro
         aide.SetHelpKeyword(Me, "Macro")
         aide.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.KeywordIndex)
         aide.SetHelpString(Me, "Macro")
+        ' The panel takes Button1's width and the grid's height and sits beside the grid at its
+        ' top edge, so it fills the area above the export button. It is made before the grid is
+        ' filled, since filling it already moves the current cell, whose handler writes here.
+        infocode = New ClassInfoCodes(Button1.Width, DGMacro.Height, Me.BackColor, "Découpage de la macro")
+        infocode.Parent = Me
+        infocode.BringToFront()
+        infocode.Top = DGMacro.Top
+        infocode.Left = Button1.Left
 
         ' The table must exist before StyleDeLaGrid and AjouterUneRow run, since both work on it
         ' or on its name.
@@ -85,13 +93,6 @@ Partial Public Class FormMacro
         tv.AllowNew = False
         tv.AllowDelete = False
         LoaderLesMacros()
-        ' The panel takes Button1's width and the grid's height and sits beside the grid at its
-        ' top edge, so it fills the area above the export button.
-        infocode = New ClassInfoCodes(Button1.Width, DGMacro.Height, Me.BackColor, "Découpage de la macro")
-        infocode.Parent = Me
-        infocode.BringToFront()
-        infocode.Top = DGMacro.Top
-        infocode.Left = Button1.Left
     End Sub
 
     Private Function FaireTableVirtuelle() As DataTable
