@@ -116,11 +116,21 @@ Public Class FormIdentification
         Me.TBsexe.DataBindings.Add("TEXT", das1, "Animal.Sexe")
         Me.TBPhoto.DataBindings.Add("TEXT", das1, "Animal.Photo")
         Me.TBVelaDepart.DataBindings.Add("TEXT", das1, "Animal.VelaDepart")
+        ' The number boxes that may be empty give the column back its Null, as the Windows binding
+        ' does, so that the form validates and closes.
+        Dim Boite As TextBox
+        For Each Boite In New TextBox() {TBAchat, TBIndexMere, TBIndexPere}
+            AddHandler Boite.DataBindings(0).Parse, AddressOf BoiteVideNulle
+        Next
 
 
         ' LoadMerePere must run after Localvaani is set above, because its query uses that value.
         LoadMerePere()
 
+    End Sub
+
+    Private Sub BoiteVideNulle(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        If TypeOf e.Value Is String AndAlso CStr(e.Value) = "" Then e.Value = DBNull.Value
     End Sub
 
     ''' <summary>
@@ -288,6 +298,13 @@ Public Class FormIdentification
             Me.BindingContext(das1, "Animal").Position -= 1
             Me.BindingContext(das1, "Animal").Position += 1
         End If
+        ' Under Mono an unchanged Position neither reads the boxes nor ends the edit, so both are
+        ' done here.
+        Dim Lien As Binding
+        For Each Lien In Me.BindingContext(das1, "Animal").Bindings
+            Lien.WriteValue()
+        Next
+        Me.BindingContext(das1, "Animal").EndCurrentEdit()
 
         Try
             ' Update sends the UPDATE only for modified rows. On any error the message is shown
