@@ -224,8 +224,8 @@ CREATE TABLE dict (
     Flag TEXT(3));
 
 -- The code dictionary implied by the program's own code: the event codes that ecverif, vali and the
--- assistants write or that the screens read as events, with the detail codes the assistants put
--- in their lines, described by the assistants' captions. mmcode: 1 an event of its own, 0 a
+-- assistants write or that the screens read as events, with the detail codes the assistants and
+-- the protocols put in their lines, described by their captions. mmcode: 1 an event of its own, 0 a
 -- detail of the event before it, 2\A\B\ an event that goes into event A or B of the same day
 -- (MAMM is a reason of REF and ELIM). dict: DYST always goes through it, and a detail that the
 -- program writes alone brings its event (a calf sold at birth, an insemination, parasites).
@@ -356,6 +356,11 @@ INSERT INTO mcode ([Index], [Desc]) VALUES
     ('ONGL', 'Onglon'),
     ('REX', 'Avortement'),
     ('DG29', 'Test DG29'),
+    ('RVET', 'Recommendation'),
+    ('GNRH', 'Hormones'),
+    ('PF2A', 'Hormones'),
+    ('X', 'pour x jours'),
+    ('BID', 'deux fois par jours'),
     ('ANUL', 'Annuler le traitement'),
     ('ACPT', 'Résultat'),
     ('IA', 'Insémination artificielle'),
@@ -490,6 +495,11 @@ INSERT INTO mmcode ([Index], [Desc]) VALUES
     ('ONGL', '0'),
     ('REX', '0'),
     ('DG29', '0'),
+    ('RVET', '0'),
+    ('GNRH', '0'),
+    ('PF2A', '0'),
+    ('X', '0'),
+    ('BID', '0'),
     ('ANUL', '0'),
     ('ACPT', '0');
 
