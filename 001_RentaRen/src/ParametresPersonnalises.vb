@@ -13,9 +13,9 @@ Public Class ParametresPersonnalises
     Private afficherGrilleY1 As Boolean
     Private afficherGrilleY2 As Boolean
 
-    ' options de taille du graphique
+    ' options de taille du graphique : le graphique est dessiné à 800 x 600, puis mis à l'échelle
     Private tailleRelativeFixe As Boolean
-    Private tailleRelative As Size
+    Private tailleRelative As Size = New Size(800, 600)
 
     Public Sub New()
         reset()

@@ -178,7 +178,9 @@ Public Class ClassGrilleProtocol
     End Sub
 
     Sub GetCleActuel()
-        If Me.CurrentRowIndex <> -1 Then
+        ' A current row is the list's position, -1 for an empty list (what .NET's CurrentRowIndex
+        ' reads; Mono's grid answers 0 there).
+        If Me.ListManager IsNot Nothing AndAlso Me.ListManager.Position <> -1 Then
             cleActuel = Me.Item(CurrentRowIndex, 0)
             NomProtocoleActuel = Me.Item(CurrentRowIndex, 1)
             descriptionActuel = Me.Item(CurrentRowIndex, 2)

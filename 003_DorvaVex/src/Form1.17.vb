@@ -341,7 +341,8 @@ Partial Public Class Form1
         Form1_Closed(Nothing, e)
         Try
             Const ls_prog As String = "DorvaVex.exe"
-            System.Diagnostics.Process.Start("C:\DorvaVex\bin\" & ls_prog)
+            ' Full path in the system's separators: Mono drops the drive of a path starting with C:.
+            System.Diagnostics.Process.Start(System.IO.Path.GetFullPath("C:\DorvaVex\bin\" & ls_prog).Replace("\"c, System.IO.Path.DirectorySeparatorChar))
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try

@@ -582,6 +582,8 @@ Public Class FormProduction
         CBListe.DisplayMember = das1.Tables("animal").Columns.Item("ID").ToString
         CBListeCACHEE.DataSource = das1.Tables("animal")
         CBListeCACHEE.DisplayMember = das1.Tables("animal").Columns.Item("LesInfo").ToString
+        ' Sous Mono, la liaison choisit la première ligne sans lever SelectedIndexChanged : vaani en est tiré ici
+        If CBListeCACHEE.SelectedIndex >= 0 Then CBListeCACHEE_SelectedIndexChanged(CBListeCACHEE, EventArgs.Empty)
 
 
         If Barre = True Then

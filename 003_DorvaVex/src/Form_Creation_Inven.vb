@@ -807,7 +807,7 @@ suite:
 				' Sngst and Ssailf must all exist, the last NGST or AVOR date must not be later
 				' than the last SAILA or SAILF date, and velad must not be later than that
 				' service. Otherwise the column is an empty string.
-				fichierSortie.WriteLine("               ,iif((iif((velad.velad is null)or((iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf)))is null),null,iif(velad.velad&gt;(iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf))),null,(iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf)))))) is null,'',Format(CDate(Sdvelap.dvelap-21548),'yyyy-MM-dd')) as [Velage Prevu] ")
+				fichierSortie.WriteLine("               ,iif((iif((velad.velad is null)or((iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf)))is null),null,iif(velad.velad&gt;(iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf))),null,(iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf)))))) is null,'',Format(CDate(Sdvelap.dvelap-21548),'yyyy-MM-dd')) as [Velage Prevu] ")
 				champs = True
 				nombrecol = nombrecol + 1
 				GoTo suite
@@ -829,7 +829,7 @@ suite:
 				End If
 				' Same condition as Velage prevu. The value is the day difference between dvelap
 				' and today, both on the stored scale.
-				fichierSortie.WriteLine("               ,iif((iif((velad.velad is null)or((iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf)))is null),null,iif(velad.velad&gt;(iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf))),null,(iif((Sngst.ngst is null)or(Ssailf.sailf is null),null,iif(sngst.ngst&gt;ssailf.sailf,null,Ssailf.sailf)))))) is null,'',Sdvelap.dvelap-Clng(Date()+21548)) as [JAV]")
+				fichierSortie.WriteLine("               ,iif((iif((velad.velad is null)or((iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf)))is null),null,iif(velad.velad&gt;(iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf))),null,(iif((Sngst.ngst is null)or(Sdvelap.sailf is null),null,iif(sngst.ngst&gt;Sdvelap.sailf,null,Sdvelap.sailf)))))) is null,'',Sdvelap.dvelap-Clng(Date()+21548)) as [JAV]")
 				champs = True
 				nombrecol = nombrecol + 1
 				GoTo suite

@@ -3,7 +3,8 @@
 // SELECT ... INTO, DELETE *, TOP n, & concatenation, TRANSFORM ... PIVOT, IIF/Switch/DLookup,
 // the Access functions (renamed to the JET_ functions of JetFunctions.cs), [Table.Column] names,
 // unbracketed index/desc columns, numeric aliases, "..." strings, ? and @name parameters,
-// parenthesised or ordered parts of a UNION and comparisons with ALL (subquery).
+// parenthesised or ordered parts of a UNION, comparisons with ALL (subquery) and <> Null, which
+// Jet reads as Is Not Null.
 using System.Collections.Generic;
 using System.Linq;
 using System.Text;
@@ -239,6 +240,7 @@ namespace System.Data.OleDb
                     continue;
                 }
                 if (t.Kind == K.Num && r.Count > 0 && r[r.Count - 1].Is("AS")) { r.Add(new T(K.Name, t.Text)); continue; }
+                if (t.IsOp("<>") && next != null && next.Is("NULL")) { r.Add(W("IS")); r.Add(W("NOT")); r.Add(next); i++; continue; }
                 if (t.Is("ALL") && next != null && next.Kind == K.Group && r.Count > 0 && r[r.Count - 1].Kind == K.Op)
                     continue; // x >= ALL (SELECT last(...)) : the subquery gives a single row.
                 r.Add(t);

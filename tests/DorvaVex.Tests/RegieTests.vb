@@ -78,7 +78,11 @@ Public Class RegieTests
         Attendre(200)
         Dim image As New Bitmap(c.Width, c.Height)
         Using g As Graphics = Graphics.FromImage(image)
-            g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
+            Try
+                g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
+            Catch ex As Exception
+                Throw New Exception("DEBUG " & c.PointToScreen(Point.Empty).ToString() & " " & image.Size.ToString() & " " & Screen.PrimaryScreen.Bounds.ToString() & " form " & c.FindForm().Bounds.ToString() & " " & c.FindForm().WindowState.ToString(), ex)
+            End Try
         End Using
         Return image
     End Function
