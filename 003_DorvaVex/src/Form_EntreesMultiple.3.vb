@@ -190,6 +190,9 @@ Partial Public Class Form_EntreesMultiple
         SCM1 = New OleDbCommandBuilder
         ' The builder attached to dap1 derives update commands from the select command.
         SCM1 = New OleDbCommandBuilder(dap1)
+        ' The grid lets go of the table while it is emptied and filled again, so that it never
+        ' makes a row of the half-filled table current (under Mono its current row then stays stuck).
+        DataGrid1.DataSource = Nothing
         ' The existing table is cleared before Fill so a refresh replaces the rows instead of
         ' adding them to the previous list.
         If Not das1.Tables(Table) Is Nothing Then das1.Tables(Table).Clear()

@@ -189,7 +189,9 @@ Partial Public Class Form_EntreesMultiple
 
         If Not (myRanId = "") And Not (DataGrid2.DataSource Is Nothing) Then
 
-            rowNumber = DataGrid2.CurrentRowIndex
+            ' The current row is the list's position, -1 for an empty list (what .NET's CurrentRowIndex
+            ' reads; Mono's grid answers 0 there).
+            rowNumber = BindingContext(DataGrid2.DataSource, DataGrid2.DataMember).Position
             ' Nothing is searched when DataGrid2 has no current row, or when its current row
             ' already shows this animal.
             If (rowNumber <> -1) AndAlso (myRanId <> DataGrid2.Item(rowNumber, 0)) Then
