@@ -375,6 +375,9 @@ Partial Public Class Form1
             ' afficheFiltre is reset before the load and read after it, so GBInven appears only if
             ' the load sets it.
             afficheFiltre = False
+            ' The grid lets go of the table while LireXML_Inventaire empties and fills it again (under
+            ' Mono, given back the same table, it kept the rows of the emptied one).
+            Me.DGInven.DataSource = Nothing
             Me.DGInven.DataSource = LireXML_Inventaire(Me, Me.ListView1.SelectedItems(0).Text & ".xml", Me.CBInven_vaches.Checked, Me.CBInven_taures.Checked, Me.CBInven_Actif.Checked, Me.CBInven_ELIM.Checked, Me.CBInven_ref.Checked)
             ' The count comes from the das1 table named by nomInven, not from the grid.
             Me.DGInven.CaptionText = "Nombre de résultats : " & das1.Tables(nomInven).Rows.Count
