@@ -622,6 +622,7 @@ Public Class AnimalTests
                                                       r.Reponse = DialogResult.Cancel
                                                       m.Bt_trouver.PerformClick()
                                                       trouve = m.DataGrid1.CurrentRowIndex
+                                                      m.RB_Protocoles.Checked = True
                                                       m.CBprotocoles.SelectedIndex = 1
                                                       r.Sur(Of Form_ProtocoelVoir)(Sub(v)
                                                                                        vu = v.Text

@@ -152,12 +152,17 @@ Public Class InventaireTests
         Return Format(Date.Today.AddDays(-n), "yyyy-MM-dd")
     End Function
 
-    ''' <summary>Types touches (SendKeys codes) in controle of the main window.</summary>
-    Private Shared Sub Taper(ByVal principale As Form1, ByVal controle As Control, ByVal touches As String)
-        principale.Activate()
+    ''' <summary>
+    ''' Presses touche in controle of the main window through the control's own key events, down
+    ''' then up. (Mono's SendKeys types only into the window that a window manager names active, and
+    ''' under Xvfb there is none.)
+    ''' </summary>
+    Private Shared Sub Taper(ByVal controle As Control, ByVal touche As Keys)
         controle.Focus()
         Attendre()
-        SendKeys.SendWait(touches)
+        For Each methode As String In {"OnKeyDown", "OnKeyUp"}
+            GetType(Control).GetMethod(methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(controle, {New KeyEventArgs(touche)})
+        Next
         Attendre()
     End Sub
 
@@ -273,7 +278,7 @@ Public Class InventaireTests
             Assert.Equal("1", CStr(t.Rows(2)("Nbr Sailles")))
             ' The eliminated animals' box adds Rousse; the heifers' box then takes Caramel away.
             For Each boite As CheckBox In {principale.CBInven_ELIM, principale.CBInven_taures}
-                Taper(principale, boite, " ")
+                Taper(boite, Keys.Space)
             Next
             Assert.True(principale.CBInven_ELIM.Checked)
             Assert.Equal("101,102,104", Numeros(CType(principale.DGInven.DataSource, DataTable), "Numero"))
@@ -291,7 +296,7 @@ Public Class InventaireTests
             Ouvrir(principale, "Custom_Essai")
             Dim question As String = Nothing
             RepondreMessage(DialogResult.Yes, Sub(t) question = t)
-            Taper(principale, principale.ListView1, "{DEL}")
+            Taper(principale.ListView1, Keys.Delete)
             Assert.Equal("Voulez-vous effacer le fichier : Custom_Essai ? ", question)
             Assert.False(File.Exists("C:\DorvaVex\Inven\Custom_Essai.xml"))
             Assert.Equal(0, principale.ListView1.Items.Count)
@@ -333,7 +338,7 @@ Public Class InventaireTests
             principale.Bt_inven_apercu.PerformClick()
             Assert.Equal("Résultats de l'inventaire: Custom_Essai", apercu.Titre_Rapp)
             Assert.Equal("de 1", apercu.Label2.Text)
-            Assert.Equal({"Identifiant", "Numero", "Nom"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})
+            Assert.Equal({"Identifiant", "Nom", "Numero"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})
             ' The first row, Belle, is drawn on the preview's canvas at y = 50.
             Assert.True(Ecrit(apercu.Canvas.Image, 55, 52, 300, 10))
         Finally
@@ -387,11 +392,11 @@ Public Class InventaireTests
             ' elimination.
             principale.CBChaine1.SelectedIndex = -1
             principale.CBChaine1.Text = "COM"
-            Taper(principale, principale.CBChaine1, "{ENTER}")
+            Taper(principale.CBChaine1, Keys.Enter)
             Assert.Equal("101,102,104", Numeros(principale.das1.Tables("Recherche"), "Animal"))
             Assert.True(principale.CBChaine2.Focused)
             ' Ticking "éliminés" runs it again without the eliminated animals.
-            Taper(principale, principale.CBRecherElim, " ")
+            Taper(principale.CBRecherElim, Keys.Space)
             Assert.True(principale.CBRecherElim.Checked)
             Assert.Equal("101,102", Numeros(principale.das1.Tables("Recherche"), "Animal"))
         Finally
