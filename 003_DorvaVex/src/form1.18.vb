@@ -475,6 +475,9 @@ Partial Public Class Form1
             ' key, so the same index may now hold a different animal.
             DGAnimaux.CurrentRowIndex = IndexVaani
         End If
+        ' Let go of here: under Mono, finalized later, it lets go of the message boxes it owns and lays
+        ' itself out again with its fonts already finalized, which ends the program.
+        FAC.Dispose()
         CBfiltre.SelectedIndex = 0
         Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
         DGAnimaux.Focus()
