@@ -95,8 +95,9 @@ Public Class FormReservoir
         Flag_FristRun = True
         'positionne la grille sur la derniere date
         With ds.Tables("Reservoir")
-            ' The rows are ordered by dateR ascending, so the last row is the most recent month.
-            DGReservoir.CurrentRowIndex = .Rows.Count - 1
+            ' The rows are ordered by dateR ascending, so the last row is the most recent month. An
+            ' empty table has no row to choose (Mono's grid fails on row -1, which Windows ignores).
+            If .Rows.Count > 0 Then DGReservoir.CurrentRowIndex = .Rows.Count - 1
         End With
 
 

@@ -97,22 +97,46 @@ Public Class ProductionTests
         AddHandler Application.Idle, guetteur
     End Sub
 
-    ' Closes the main window with the dialogs it opened (Mono would otherwise finalize them after it,
-    ' on the finalizer thread, and end the process).
-    Private Shared Sub Fermer(ByVal principale As Form1)
-        For Each f As Form In principale.OwnedForms
+    ' The dialogs that the test answered. Mono's ShowDialog makes the active window their owner
+    ' without listing them in its OwnedForms; one left to the finalizer lays out its owner there,
+    ' whose fonts may already be finalized, and the exception ends the process.
+    Private ReadOnly dialogues As New List(Of Form)
+
+    ''' <summary>Fenetres.Repondre, keeping the dialog to dispose of when the test ends.</summary>
+    Private Sub Dialogue(Of T As Form)(ByVal action As Action(Of T))
+        Repondre(Of T)(Sub(f)
+                           dialogues.Add(f)
+                           action(f)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The main window as a new program opens it: no Régie grid, animal or finished loading left in
+    ''' Module1 by an earlier window of this process.
+    ''' </summary>
+    Private Shared Function Ouvrir() As Form1
+        Module1.DGRegie = Nothing
+        Module1.FinDeLoader = False
+        Form1.vaani = Nothing
+        Return OuvrirForm1()
+    End Function
+
+    ' Closes the dialogs, then the main window, and leaves no grid of it in Module1.
+    Private Sub Fermer(ByVal principale As Form1)
+        For Each f As Form In dialogues
             f.Dispose()
         Next
         principale.Dispose()
+        Module1.DGRegie = Nothing
     End Sub
 
     <Fact>
     Public Sub Un_controle_s_enregistre_et_s_efface_depuis_la_fenetre_principale()
         TroupeauDeProduction()
-        Dim principale As Form1 = OuvrirForm1()
+        Dim principale As Form1 = Ouvrir()
         Try
             ' Entrée > croissance/production: a test of cow 101 today, 100 days after her calving.
-            Repondre(Of FormProduction)(Sub(f)
+            Dialogue(Of FormProduction)(Sub(f)
                                             f.CBListe.Focus()
                                             f.CBListe.Text = "101"
                                             f.TBLait.Focus()
@@ -133,7 +157,7 @@ Public Class ProductionTests
             principale.BTEntre.PerformClick()
             Attendre()
             Assert.Equal("40", CStr(principale.DGProduction.Item(0, 3)))
-            Repondre(Of FormProduction)(Sub(f)
+            Dialogue(Of FormProduction)(Sub(f)
                                             RepondreMessage(DialogResult.Yes)
                                             f.BTSupprimer.PerformClick()
                                             f.BTAnnuler.PerformClick()
@@ -149,7 +173,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Une_analyse_du_reservoir_s_enregistre_se_modifie_et_s_efface()
         TroupeauDeProduction()
-        Dim principale As Form1 = OuvrirForm1()
+        Dim principale As Form1 = Ouvrir()
         Dim mois As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "01-MM-yyyy")))
         Dim lignes As New List(Of String)
         Dim lireMois As Action = Sub()
@@ -160,14 +184,17 @@ Public Class ProductionTests
                                  End Sub
         Try
             ' Entrée > réservoir: this month's analysis is added, then changed, then removed.
-            Repondre(Of FormReservoir)(Sub(f)
+            Dialogue(Of FormReservoir)(Sub(f)
                                            f.TBLait.Text = "5400"
                                            f.TBGras.Text = "3.9"
                                            f.TBProteine.Text = "3.2"
                                            f.TBCCS.Text = "210"
                                            f.BTEnregistrer.PerformClick()
                                            lireMois()
+                                           ' The month typed again in the date box, which loads it on leaving.
+                                           f.TBDate.Focus()
                                            f.TBDate.Text = Format(Today, "01-MM-yyyy")
+                                           f.TBLait.Focus()
                                            f.TBLait.Text = "5500"
                                            f.BTEnregistrer.PerformClick()
                                            lireMois()
@@ -186,10 +213,9 @@ Public Class ProductionTests
     <Fact>
     Public Sub Le_graphique_du_troupeau_moyenne_le_lait_par_dizaine_de_jours_en_lait()
         TroupeauDeProduction()
-        Dim principale As Form1 = OuvrirForm1()
+        Dim principale As Form1 = Ouvrir()
         Try
             principale.BTGraph.PerformClick()
-            Console.Error.WriteLine("DBG form " & principale.Size.ToString & " g1 " & principale.DsaGraphProd1.Size.ToString & " pb " & principale.DsaGraphProd1.PictureBoxGraphique.Size.ToString & " g2 " & principale.DsaGraphProd2.PictureBoxGraphique.Size.ToString & " vis " & principale.DsaGraphProd2.Visible & " PAgraph " & principale.PAgraph.Size.ToString & " P6 " & principale.Panel6.Size.ToString)
             Attendre()
             ' Last year's tests (all but the two of 480 and 450 days ago), by JEL in steps of 10.
             Assert.Equal(New String() {"0:10=28.5/2", "0:40=33/2", "0:70=36/1", "0:90=27/1"}, Points(principale.DsaGraphProd1).ToArray())
@@ -201,7 +227,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Le_graphique_de_l_animal_montre_sa_derniere_lactation()
         TroupeauDeProduction()
-        Dim principale As Form1 = OuvrirForm1()
+        Dim principale As Form1 = Ouvrir()
         Try
             principale.DGAnimaux.CurrentRowIndex = 0
             principale.TabControl2.SelectedIndex = 1
