@@ -184,22 +184,21 @@ Partial Module ModuleRapport
 
         For I = 0 To myTable.Rows.Count - 1
 
-            ' Columns are read by position here, so these indexes must match myTable's column
-            ' order. Cutting "SAIL(45100):x" after "(" and then before ")" gives "45100"; the
-            ' "():" default gives "".
-            rEveNAIS = (myTable.Rows(I).Item(5))
+            ' Columns are read by the names they were filled under. Cutting "SAIL(45100):x" after
+            ' "(" and then before ")" gives "45100"; the "():" default gives "".
+            rEveNAIS = (myTable.Rows(I).Item("NAIS"))
             rEveNAIS = Extraire(rEveNAIS, "(", 2)
             rEveNAIS = Extraire(rEveNAIS, ")", 1)
-            rEveSAIL = (myTable.Rows(I).Item(6))
+            rEveSAIL = (myTable.Rows(I).Item("SAIL"))
             rEveSAIL = Extraire(rEveSAIL, "(", 2)
             rEveSAIL = Extraire(rEveSAIL, ")", 1)
-            rEveSAILF = (myTable.Rows(I).Item(7))
+            rEveSAILF = (myTable.Rows(I).Item("SAILF"))
             rEveSAILF = Extraire(rEveSAILF, "(", 2)
             rEveSAILF = Extraire(rEveSAILF, ")", 1)
-            rEveCHIN = (myTable.Rows(I).Item(8))
+            rEveCHIN = (myTable.Rows(I).Item("chin"))
             rEveCHIN = Extraire(rEveCHIN, "(", 2)
             rEveCHIN = Extraire(rEveCHIN, ")", 1)
-            rEveREF = (myTable.Rows(I).Item(2))
+            rEveREF = (myTable.Rows(I).Item("REF"))
             rEveREF = Extraire(rEveREF, "(", 2)
             rEveREF = Extraire(rEveREF, ")", 1)
             rEveSTATUT = (myTable.Rows(I).Item(1))

@@ -53,15 +53,35 @@ Public Class RapportTests
         Return dossier
     End Function
 
-    ''' <summary>Opens the main window on herd 710 and goes to the reports screen (BTRapp, F10).</summary>
+    ''' <summary>
+    ''' Opens the main window on herd 710 and goes to the reports screen (BTRapp, F10). The window
+    ''' opens as in a new program: no Régie grid or finished loading left in Module1 by an earlier
+    ''' window of this process.
+    ''' </summary>
     Private Shared Function OuvrirRapports() As Form1
         ' The registry is shared: the herd last opened is this one, so FormOuvrir warns of nothing.
         EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", "a710.dsa")
+        Module1.DGRegie = Nothing
+        Module1.FinDeLoader = False
         Dim principale As Form1 = OuvrirForm1()
         principale.BTRapp.PerformClick()
         Attendre()
         Return principale
     End Function
+
+    ' The dialogs that the test answered. Mono's ShowDialog makes the active window their owner
+    ' without listing them in its OwnedForms; one left to the finalizer lays out its owner there,
+    ' whose fonts may already be finalized, and the exception ends the process.
+    Private ReadOnly dialogues As New List(Of Form)
+
+    ''' <summary>Closes the dialogs, then the main window, and leaves no grid of it in Module1.</summary>
+    Private Sub Fermer(ByVal principale As Form1)
+        For Each f As Form In dialogues
+            f.Dispose()
+        Next
+        principale.Dispose()
+        Module1.DGRegie = Nothing
+    End Sub
 
     ''' <summary>A control of the main window by name (FormRapp's controls are borrowed there).</summary>
     Private Shared Function Controle(Of T As Control)(ByVal principale As Form1, ByVal nom As String) As T
@@ -118,13 +138,16 @@ Public Class RapportTests
         Return False
     End Function
 
-    ''' <summary>The rows drawn on a list page: DessinCanvas writes row k at y = 50 + 15 k.</summary>
+    ''' <summary>
+    ''' The rows drawn on a list page, up to the last one inked: DessinCanvas writes row k at
+    ''' y = 50 + 15 k, and the register leaves an empty row under each heading.
+    ''' </summary>
     Private Shared Function LignesDessinees(ByVal principale As Form1) As Integer
-        Dim k As Integer = 0
-        While k < 60 AndAlso Encre(principale, 55, 675, 50 + 15 * k + 3, 50 + 15 * k + 12)
-            k += 1
-        End While
-        Return k
+        Dim n As Integer = 0
+        For k As Integer = 0 To 59
+            If Encre(principale, 55, 675, 50 + 15 * k + 3, 50 + 15 * k + 12) Then n = k + 1
+        Next
+        Return n
     End Function
 
     ''' <summary>The rows drawn on a heat calendar: AfficheChaleur writes the animal of row k at y = 104 + 18 k.</summary>
@@ -154,7 +177,7 @@ Public Class RapportTests
             Assert.Equal(New String() {Nothing, "\201\4\" & Jour(5) & "\C\|" & Jour(-4) & "\PF2A"}, ModuleRapport.TableResul)
             Assert.Equal(1, AnimauxDessines(principale))
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -167,7 +190,7 @@ Public Class RapportTests
             Assert.Equal(New String() {Nothing, "\101\1\" & Jour(20) & "\S\" & Format(Date.Today.AddDays(-20), "dd-MM-yyyy"), "\102\2\" & Jour(12) & "\C\"}, ModuleRapport.TableResul)
             Assert.Equal(2, AnimauxDessines(principale))
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -190,7 +213,7 @@ Public Class RapportTests
             Assert.Equal(13, registre.Count)
             Assert.Equal(13, LignesDessinees(principale))
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -216,7 +239,7 @@ Public Class RapportTests
             Next
             Assert.Equal(liste.Count, LignesDessinees(principale))
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -236,7 +259,7 @@ Public Class RapportTests
             Assert.DoesNotContain(registre, Function(l) l.StartsWith("20|"))
             Assert.Equal(2, registre.FindAll(Function(l) l.StartsWith("50|")).Count)
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -260,7 +283,7 @@ Public Class RapportTests
             Attendre()
             Assert.Equal(76 - (pages.Items.Count - 1) * parPage, LignesDessinees(principale))
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -293,7 +316,7 @@ Public Class RapportTests
             Assert.Equal(ModuleRapport.das1.Tables("Tout").Rows.Count, ModuleRapport.IndRowIMP)
             Assert.Equal(2, ModuleRapport.NoDePage)
         Finally
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
@@ -312,7 +335,10 @@ Public Class RapportTests
         Try
             Choisir(principale, 2)
             Dim messages As New List(Of String)
-            Repondre(Of FormXML)(Sub(f) f.BtOK.PerformClick())
+            Repondre(Of FormXML)(Sub(f)
+                                      dialogues.Add(f)
+                                      f.BtOK.PerformClick()
+                                  End Sub)
             Dim erreur As EventHandler = Nothing
             ' Yes to showing the file; a message after that would be an error.
             Dim question As EventHandler = RepondreMessage(DialogResult.Yes, Sub(t)
@@ -350,7 +376,7 @@ Public Class RapportTests
             Assert.Equal(2, xml.SelectNodes("/Interface/Males").Count)
         Finally
             Environment.SetEnvironmentVariable("PATH", chemin)
-            principale.Dispose()
+            Fermer(principale)
         End Try
     End Sub
 
