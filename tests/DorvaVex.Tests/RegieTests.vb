@@ -347,8 +347,6 @@ Public Class RegieTests
     <Fact>
     Public Sub L_assistant_inscrit_la_chaleur_et_l_annulation_aux_animaux_coches()
         TroupeauRegie("GRILLE")
-        ' The dictionary entries of the codes saved here: each one an event of its own.
-        Executer("INSERT INTO mmcode ([Index], [Desc]) VALUES (?, '1')", {"CHAL"}, {"ANUL"})
         Executer("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'OvSynch', 'Synchronisation', ?)", {"GNRH\X|7\PF2A\X|2\GNRH\"})
         Dim principale As Form1 = OuvrirForm1()
         Try
@@ -382,7 +380,8 @@ Public Class RegieTests
             Assert.StartsWith("Complété", CStr(Module1.DGRegie(2, 6)))
             Assert.Equal("Complété", principale.Label30.Text)
 
-            ' Yesterday's protocol, cancelled for 102 and for 103 checked as well.
+            ' Yesterday's protocol, cancelled for 102 and for 103 checked as well: the herd's code
+            ' dictionary makes ANUL a detail (mmcode 0), kept under POUB as no event holds it.
             Repondre(Of Form_AssistantEntreRegie)(
                 Sub(a)
                     a.CheckBox_RX_Annuler.Checked = True
@@ -392,7 +391,9 @@ Public Class RegieTests
             Module1.DGRegie.CurrentCell = New DataGridCell(0, 1)
             principale.BTRegieAssistant.PerformClick()
             For Each ranid As Integer In {2, 3}
-                Assert.Equal("ANUL", Module1.FetchUneLigne("SELECT Eve FROM Evenement WHERE RAnID = " & ranid & " AND DateE = " & (Aujourdhui - 1)).TrimEnd(vbNullChar))
+                Dim annulation As String() = Module1.FetchUneLigne("SELECT Eve, Info FROM Evenement WHERE RAnID = " & ranid & " AND DateE = " & (Aujourdhui - 1)).Split(vbNullChar)
+                Assert.Equal("POUB", annulation(0))
+                Assert.StartsWith("ANUL|", annulation(1))
             Next
             Assert.Equal("Régie complété à 100% ", principale.Label24.Text)
         Finally
