@@ -73,16 +73,16 @@ Public Class RegieTests
         Return New MouseEventArgs(bouton, clics, x, y, 0)
     End Function
 
-    ''' <summary>What the screen shows of a control.</summary>
+    ''' <summary>
+    ''' What the screen shows of a control, its window brought to the screen's corner first: each new
+    ''' window of the test process opens further down and right, partly off the screen.
+    ''' </summary>
     Private Shared Function Ecran(ByVal c As Control) As Bitmap
+        c.FindForm().Location = Point.Empty
         Attendre(200)
         Dim image As New Bitmap(c.Width, c.Height)
         Using g As Graphics = Graphics.FromImage(image)
-            Try
-                g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
-            Catch ex As Exception
-                Throw New Exception("DEBUG " & c.PointToScreen(Point.Empty).ToString() & " " & image.Size.ToString() & " " & Screen.PrimaryScreen.Bounds.ToString() & " form " & c.FindForm().Bounds.ToString() & " " & c.FindForm().WindowState.ToString(), ex)
-            End Try
+            g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
         End Using
         Return image
     End Function
