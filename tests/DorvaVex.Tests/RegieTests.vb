@@ -73,16 +73,16 @@ Public Class RegieTests
         Return New MouseEventArgs(bouton, clics, x, y, 0)
     End Function
 
-    ''' <summary>What the screen shows of a control.</summary>
+    ''' <summary>
+    ''' What the screen shows of a control, its window brought to the screen's corner first: each new
+    ''' window of the test process opens further down and right, partly off the screen.
+    ''' </summary>
     Private Shared Function Ecran(ByVal c As Control) As Bitmap
+        c.FindForm().Location = Point.Empty
         Attendre(200)
         Dim image As New Bitmap(c.Width, c.Height)
         Using g As Graphics = Graphics.FromImage(image)
-            Try
-                g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
-            Catch ex As Exception
-                Throw New Exception("DEBUG " & c.PointToScreen(Point.Empty).ToString() & " " & image.Size.ToString() & " " & Screen.PrimaryScreen.Bounds.ToString() & " form " & c.FindForm().Bounds.ToString() & " " & c.FindForm().WindowState.ToString(), ex)
-            End Try
+            g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, image.Size)
         End Using
         Return image
     End Function
@@ -347,8 +347,6 @@ Public Class RegieTests
     <Fact>
     Public Sub L_assistant_inscrit_la_chaleur_et_l_annulation_aux_animaux_coches()
         TroupeauRegie("GRILLE")
-        ' The dictionary entries of the codes saved here: each one an event of its own.
-        Executer("INSERT INTO mmcode ([Index], [Desc]) VALUES (?, '1')", {"CHAL"}, {"ANUL"})
         Executer("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'OvSynch', 'Synchronisation', ?)", {"GNRH\X|7\PF2A\X|2\GNRH\"})
         Dim principale As Form1 = OuvrirForm1()
         Try
@@ -382,7 +380,8 @@ Public Class RegieTests
             Assert.StartsWith("Complété", CStr(Module1.DGRegie(2, 6)))
             Assert.Equal("Complété", principale.Label30.Text)
 
-            ' Yesterday's protocol, cancelled for 102 and for 103 checked as well.
+            ' Yesterday's protocol, cancelled for 102 and for 103 checked as well: the herd's code
+            ' dictionary makes ANUL a detail (mmcode 0), kept under POUB as no event holds it.
             Repondre(Of Form_AssistantEntreRegie)(
                 Sub(a)
                     a.CheckBox_RX_Annuler.Checked = True
@@ -392,7 +391,9 @@ Public Class RegieTests
             Module1.DGRegie.CurrentCell = New DataGridCell(0, 1)
             principale.BTRegieAssistant.PerformClick()
             For Each ranid As Integer In {2, 3}
-                Assert.Equal("ANUL", Module1.FetchUneLigne("SELECT Eve FROM Evenement WHERE RAnID = " & ranid & " AND DateE = " & (Aujourdhui - 1)).TrimEnd(vbNullChar))
+                Dim annulation As String() = Module1.FetchUneLigne("SELECT Eve, Info FROM Evenement WHERE RAnID = " & ranid & " AND DateE = " & (Aujourdhui - 1)).Split(vbNullChar)
+                Assert.Equal("POUB", annulation(0))
+                Assert.StartsWith("ANUL|", annulation(1))
             Next
             Assert.Equal("Régie complété à 100% ", principale.Label24.Text)
         Finally
