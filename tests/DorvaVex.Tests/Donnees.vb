@@ -14,6 +14,7 @@ Public Module Donnees
             File.Copy(f, Path.Combine(dossier, "C:/DorvaVex", Path.GetFileName(f)))
         Next
         Directory.SetCurrentDirectory(dossier)
+        GarderDesFinaliseurs()
         Return dossier
     End Function
 

@@ -20,6 +20,23 @@ Public Module Fenetres
         AddHandler Application.Idle, guetteur
     End Sub
 
+    Private guetteurFinaliseurs As EventHandler
+
+    ''' <summary>
+    ''' Keeps every window that opens from its finalizer. The tests leave dialogs undisposed once
+    ''' their main window is gone; Mono's finalizer then lays such a window out with fonts already
+    ''' finalized, and the GDI+ error ends the test process.
+    ''' </summary>
+    Public Sub GarderDesFinaliseurs()
+        If guetteurFinaliseurs IsNot Nothing Then Exit Sub
+        guetteurFinaliseurs = Sub()
+                                  For Each f As Form In Application.OpenForms
+                                      GC.SuppressFinalize(f)
+                                  Next
+                              End Sub
+        AddHandler Application.Idle, guetteurFinaliseurs
+    End Sub
+
     ''' <summary>Lets the windows' pending events and paints run.</summary>
     Public Sub Attendre(Optional ByVal millisecondes As Integer = 200)
         Dim fin As Date = Date.Now.AddMilliseconds(millisecondes)
@@ -34,6 +51,9 @@ Public Module Fenetres
     ''' its OK button, and shows it.
     ''' </summary>
     Public Function OuvrirForm1() As Form1
+        ' One main window per run in the program: the Régie grid of an earlier test's window goes.
+        Module1.DGRegie = Nothing
+        Module1.FinDeLoader = False
         Repondre(Of FormOuvrir)(Sub(f) f.Button1.PerformClick())
         Dim principale As New Form1
         principale.Show()
