@@ -305,8 +305,9 @@ Partial Public Class FormMacro
     ''' Saves all thirty rows back to the file in grid order, then closes the form.
     ''' </summary>
     Private Sub BTOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTOK.Click
-        ' Commits a cell still being edited, so the value being typed is part of what gets saved.
-        DGMacro.EndEdit(Nothing, DGMacro.CurrentRowIndex, False)
+        ' Commits the cell still being edited, so the value being typed is part of what gets saved;
+        ' the grid is given the column of the current cell, which Mono's grid needs.
+        DGMacro.EndEdit(DGMacro.TableStyles("Macros").GridColumnStyles(DGMacro.CurrentCell.ColumnNumber), DGMacro.CurrentRowIndex, False)
         Try
 
             ' The file is deleted and then appended to, so it is rewritten from scratch with
@@ -356,7 +357,7 @@ Partial Public Class FormMacro
     Private Sub Deplacement(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown, DGMacro.KeyDown, BTOK.KeyDown
         If e.KeyValue = 27 Then
             If sender Is DGMacro Then
-                DGMacro.EndEdit(Nothing, DGMacro.CurrentRowIndex, False)
+                DGMacro.EndEdit(DGMacro.TableStyles("Macros").GridColumnStyles(DGMacro.CurrentCell.ColumnNumber), DGMacro.CurrentRowIndex, False)
             End If
             Btanuler.Focus()
         End If
