@@ -48,6 +48,9 @@ Public Class ClassGrilleProtocol
                                                   ",'Non') as [Flag]  FROM Protocole ORDER BY Nom ", tgtCo)
 
             If das1.Tables(NomDelaTable) IsNot Nothing Then
+                ' The grid lets go of the table while it is emptied and filled again, so that it
+                ' never makes a row current in the middle of the reload.
+                DataSource = Nothing
                 das1.Tables(NomDelaTable).Clear()
                 das1.Tables(NomDelaTable).Rows.Clear()
                 das1.Tables(NomDelaTable).Columns.Clear()
