@@ -45,7 +45,8 @@ Public Class Form_InstalFichier
     ''' </summary>
     Public Sub CreerFichierTroupeau(ByVal Indicatif As String, ByVal NomTroupeau As String, ByVal NomProducteur As String)
         Dim Repertoire As String
-        For Each Repertoire In New String() {"DB", "Inven", "Photos", "Notes", "Synchro", "zda", "xml"}
+        ' Notes is left to the notes manager, which makes it with its sample note on first use.
+        For Each Repertoire In New String() {"DB", "Inven", "Photos", "Synchro", "zda", "xml"}
             CreeUnRepertoire("C:\DorvaVex\" & Repertoire & "\")
         Next
 
