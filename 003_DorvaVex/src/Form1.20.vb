@@ -503,7 +503,13 @@ Partial Public Class Form1
                 Me.Cursor = Cursors.WaitCursor
                 ' Passing a file path to Process.Start opens the file through the shell's
                 ' association; errors such as a missing association are shown in a message box.
-                System.Diagnostics.Process.Start(MaNoteDialog.FileName)
+                ' Mono's shell hands a document to no program, so under Mono the note goes to the
+                ' desktop's opener, xdg-open, by its real path.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", """" & Path.GetFullPath(MaNoteDialog.FileName).Replace("\", "/") & """")
+                Else
+                    System.Diagnostics.Process.Start(MaNoteDialog.FileName)
+                End If
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 MessageBox.Show(ex.Message)

@@ -21,13 +21,18 @@ Public Class Form1_Conteneur
 
     ''' <summary>
     ''' Whatever TB_URL holds is handed to Process.Start, so the system opens it with its default
-    ''' handler; any exception is shown in a message box.
+    ''' handler (under Mono, whose shell opens nothing, the desktop's opener xdg-open); any
+    ''' exception is shown in a message box.
     ''' </summary>
     Sub BT_web_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_web.Click
         Try
             Cursor = Cursors.WaitCursor
 
-            Process.Start(Me.TB_URL.Text)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & Me.TB_URL.Text & """")
+            Else
+                Process.Start(Me.TB_URL.Text)
+            End If
 
             Cursor = Cursors.Default
         Catch ex As Exception

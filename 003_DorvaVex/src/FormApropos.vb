@@ -50,8 +50,13 @@ Public Class FormApropos
 		Try
 			Me.Cursor = Cursors.WaitCursor
 			' The label holds the assembly's Product value, which the shell opens with its default
-			' handler, the browser for a web address.
-			Process.Start(LaSiteweb.Text)
+			' handler, the browser for a web address (under Mono, whose shell opens nothing, through
+			' the desktop's opener xdg-open).
+			If Environment.OSVersion.Platform = PlatformID.Unix Then
+				Process.Start("xdg-open", """" & LaSiteweb.Text & """")
+			Else
+				Process.Start(LaSiteweb.Text)
+			End If
 		    Me.Cursor = Cursors.Default
 		Catch ex As Exception
 			MessageBox.Show(ex.Message)
