@@ -1,8 +1,8 @@
 ' The jobs of the Outils, Aide and Écrans menus, the web screen and the TIP transfer, each run from
 ' the main window on a herd made here. Every message box that opens is answered with Reponse and
-' its text kept in Messages. What the program hands to the default program (Process.Start, through
-' xdg-open) goes to a small script named by BROWSER that writes it down: nothing is opened and no
-' outside host is contacted.
+' its text kept in Messages. What the program hands to the desktop's opener (xdg-open) goes to a
+' small script, set as the browser and as the default program, that writes it down: nothing is
+' opened and no outside host is contacted.
 Imports System.Drawing
 Imports System.IO
 Imports System.Linq
@@ -95,7 +95,8 @@ Public Class OutilsTests
 
     ''' <summary>
     ''' Makes a script that writes what it is given to the returned file both the web browser
-    ''' (BROWSER) and the program of text files (the user's mimeapps.list) that xdg-open uses.
+    ''' (BROWSER) and the program of text files, web pages and web addresses (the user's
+    ''' mimeapps.list) that xdg-open uses, so no real program of the machine is opened.
     ''' </summary>
     Private Shared Function NoterLesOuvertures() As String
         Dim dossier As String = Directory.GetCurrentDirectory()
@@ -104,12 +105,21 @@ Public Class OutilsTests
         File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & notes & "'" & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         Directory.CreateDirectory(Path.Combine(dossier, "xdg/applications"))
-        File.WriteAllText(Path.Combine(dossier, "xdg/applications/essai.desktop"), "[Desktop Entry]" & vbLf & "Type=Application" & vbLf & "Name=Essai" & vbLf & "Exec=" & script & " %f" & vbLf & "MimeType=text/plain;" & vbLf)
-        File.WriteAllText(Path.Combine(dossier, "xdg/mimeapps.list"), "[Default Applications]" & vbLf & "text/plain=essai.desktop" & vbLf)
+        File.WriteAllText(Path.Combine(dossier, "xdg/applications/essai.desktop"), "[Desktop Entry]" & vbLf & "Type=Application" & vbLf & "Name=Essai" & vbLf & "Exec=" & script & " %f" & vbLf & "MimeType=text/plain;text/html;x-scheme-handler/http;x-scheme-handler/https;" & vbLf)
+        File.WriteAllText(Path.Combine(dossier, "xdg/mimeapps.list"), "[Default Applications]" & vbLf & "text/plain=essai.desktop" & vbLf & "text/html=essai.desktop" & vbLf & "x-scheme-handler/http=essai.desktop" & vbLf & "x-scheme-handler/https=essai.desktop" & vbLf)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(dossier, "xdg"))
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(dossier, "xdg"))
         Environment.SetEnvironmentVariable("BROWSER", script)
         Return notes
+    End Function
+
+    ''' <summary>What the opener was given, once it has written it down (xdg-open runs on its own).</summary>
+    Private Shared Function Ouvert(ByVal notes As String) As String
+        For i As Integer = 1 To 50
+            If File.Exists(notes) AndAlso File.ReadAllText(notes).EndsWith(vbLf) Then Exit For
+            Attendre()
+        Next
+        Return File.ReadAllText(notes).Trim()
     End Function
 
     <Fact>
@@ -130,12 +140,9 @@ Public Class OutilsTests
                                                                             p.Button1.PerformClick()
                                                                         End Sub)
                                        Sur(Of Form_Protocol)(Sub(p) p.BTFermer.PerformClick())
-                                       Console.Error.WriteLine("avant export")
                                        f.Button1.PerformClick()
-                                       Console.Error.WriteLine("apres export")
                                        f.DGMacro(1, 1) = "RVET"
                                        f.BTOK.PerformClick()
-                                       Console.Error.WriteLine("apres OK")
                                    End Sub)
             principale.MenuItem_Marcos.PerformClick()
             Assert.Equal({"RVET|IA", "Vérification", "True"}, lues)
@@ -177,6 +184,8 @@ Public Class OutilsTests
                                                                             End Sub)
                                            f.BTUpdate.PerformClick()
                                            DGProtocole.CurrentRowIndex = 1
+                                           ' The deletion asks for a Yes.
+                                           Reponse = DialogResult.Yes
                                            f.BTDelete.PerformClick()
                                            f.BTFermer.PerformClick()
                                        End Sub)
@@ -194,7 +203,7 @@ Public Class OutilsTests
             vue.ShowDialog()
             Assert.Equal(ligne, vue.frm.ligne)
             Assert.Same(vue, vue.frm.PictureBox1.Parent)
-            Assert.Empty(Messages.Where(Function(m) Not m.Contains("doit être unique")))
+            Assert.Equal({"Voulez-vous vraiment effacer cet enregistrement ?"}, Messages.Where(Function(m) Not m.Contains("doit être unique")))
         Finally
             principale.Dispose()
         End Try
@@ -353,7 +362,7 @@ Public Class OutilsTests
             Principale_Notes(principale)
             Assert.True(File.Exists("C:\DorvaVex\Notes\Note de base.txt"))
             Assert.Contains("C:\DorvaVex\Notes\", File.ReadAllText("C:\DorvaVex\Notes\Note de base.txt"))
-            Assert.EndsWith("Note de base.txt", File.ReadAllText(ouverts).Trim())
+            Assert.Equal(Path.GetFullPath("C:/DorvaVex/Notes/Note de base.txt"), Ouvert(ouverts))
             Assert.Empty(Messages)
         Finally
             principale.Dispose()
@@ -382,19 +391,18 @@ Public Class OutilsTests
             principale.MenuItem20.PerformClick()
             Assert.True(principale.MIDeveloppement.Visible)
 
-            Dim apercu As New Printing.PreviewPrintController
             Dim lignes As New List(Of String)
             Dim pages As Integer
             Sur(Of FormPascal)(Sub(f)
                                    f.ButtonAffiche.PerformClick()
                                    lignes.AddRange(f.tableR.Skip(1).Take(f.MAXLIGNE))
-                                   ' The print dialog's OK prints its document, here to pictures.
+                                   ' The print dialog's OK prints its document; with no printer here Mono refuses
+                                   ' the job, so its page is drawn as a printer would get it.
                                    Dim guetteur As EventHandler = Nothing
                                    guetteur = Sub()
                                                   For Each d As Form In Application.OpenForms
                                                       If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
                                                           RemoveHandler Application.Idle, guetteur
-                                                          lePrintDialog.Document.PrintController = apercu
                                                           d.BeginInvoke(New MethodInvoker(Sub() d.DialogResult = DialogResult.OK))
                                                           Exit For
                                                       End If
@@ -402,7 +410,12 @@ Public Class OutilsTests
                                               End Sub
                                    AddHandler Application.Idle, guetteur
                                    f.BTImprimer.PerformClick()
-                                   pages = apercu.GetPreviewPageInfo().Length
+                                   Assert.Equal("DSALP-Diagramme des périodes de lactation", lePrintDialog.Document.DocumentName)
+                                   Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
+                                       Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings())
+                                       GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lePrintDialog.Document, {e})
+                                       pages = If(e.HasMorePages, 2, 1)
+                                   End Using
                                    Cliquer(f.ListBox1, "OnDoubleClick")
                                    f.Close()
                                End Sub)
@@ -412,7 +425,7 @@ Public Class OutilsTests
             Assert.Contains("_101_@1|/", lignes(0))
             Assert.Equal(1, pages)
             Assert.Contains("101" & vbTab & "TP:", Clipboard.GetText())
-            Assert.Empty(Messages)
+            Assert.Equal({"No printers are installed."}, Messages)
         Finally
             TypeVersion = "Producteur"
             principale.Dispose()
@@ -436,7 +449,7 @@ Public Class OutilsTests
                                 End Sub)
             principale.MenuItem20.PerformClick()
             Assert.Equal({"Info version .dsa : Numéro:9   Date:2007-03-01    Info:Régie" & vbNullChar}, Messages)
-            Assert.Equal(site, File.ReadAllText(ouverts).Trim())
+            Assert.Equal(site, Ouvert(ouverts))
         Finally
             principale.Dispose()
         End Try
@@ -452,11 +465,14 @@ Public Class OutilsTests
         Try
             principale.BTWeb.PerformClick()
             Assert.Equal(TypeEcranActive.Web, EcranActive)
-            Dim trouver As Func(Of String, Control) = Function(nom As String) principale.Controls.Find(nom, True)(0)
-            Dim navigateur As AxSHDocVw.AxWebBrowser = CType(trouver("WebBrowser"), AxSHDocVw.AxWebBrowser)
-            Dim sites As ComboBox = CType(trouver("CB_SiteWeb"), ComboBox)
+            ' The screen is the main window's Form1_Conteneur, whose panel fills Panel6.
+            Dim web As Form1_Conteneur = CType(GetType(Form1).GetField("frm_Internet", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(principale), Form1_Conteneur)
+            Assert.Same(principale.Panel6, web.WebPanel.Parent)
+            Dim navigateur As AxSHDocVw.AxWebBrowser = web.WebBrowser
+            Dim sites As ComboBox = web.CB_SiteWeb
             Dim atq As String = Lire("SELECT ATQ FROM Animal WHERE AnID = " & Form1.vaani).Replace("CANF", "")
-            Assert.Equal("", navigateur.LocationURL)
+            ' The screen opens on the site chosen at start (Réseau laitier canadien) for the current animal.
+            Assert.EndsWith("?breed=HO&country=CAN&sex=F&regnum=" & atq, navigateur.LocationURL)
 
             sites.SelectedItem = "Holstein Canada"
             Dim holstein As String = navigateur.LocationURL
@@ -464,16 +480,17 @@ Public Class OutilsTests
             sites.SelectedItem = "Réseau laitier canadien"
             Dim reseau As String = navigateur.LocationURL
             Assert.EndsWith("?breed=HO&country=CAN&sex=F&regnum=" & atq, reseau)
-            Assert.Equal(reseau, trouver("TB_URL").Text)
-            CType(trouver("Bt_Web_Prev"), Button).PerformClick()
+            ' The address ends with the separator that FetchUneLigne puts after the ATQ, which a text box does not show.
+            Assert.Equal(reseau.TrimEnd(vbNullChar), web.TB_URL.Text)
+            web.Bt_Web_Prev.PerformClick()
             Assert.Equal(holstein, navigateur.LocationURL)
-            CType(trouver("BT_WEB_Next"), Button).PerformClick()
+            web.BT_WEB_Next.PerformClick()
             Assert.Equal(reseau, navigateur.LocationURL)
 
             ' BT_web opens the address in the default browser; here a page of the data folder.
-            trouver("TB_URL").Text = page
-            CType(trouver("BT_web"), Button).PerformClick()
-            Assert.Equal(page, File.ReadAllText(ouverts).Trim())
+            web.TB_URL.Text = page
+            web.BT_web.PerformClick()
+            Assert.Equal(page, Ouvert(ouverts))
             Assert.Empty(Messages)
         Finally
             principale.Dispose()
@@ -501,10 +518,7 @@ Public Class OutilsTests
             Assert.Equal(TypeEcranActive.Inventaire, EcranActive)
             Assert.Same(principale.Panel6, principale.PAInven.Parent)
 
-            principale.Activate()
-            principale.CBLookFor.Focus()
-            Attendre()
-            SendKeys.SendWait("{F9}")
+            Touche(principale.CBLookFor, Keys.F9)
             Attendre()
             Assert.Equal(TypeEcranActive.Recherche, EcranActive)
             Assert.Same(principale.Panel6, principale.PARecher.Parent)
@@ -518,7 +532,7 @@ Public Class OutilsTests
             Assert.Equal(TypeEcranActive.Dossier_Sante, EcranActive)
             Assert.Same(principale.Panel6, principale.PAEntre.Parent)
 
-            SendKeys.SendWait("{F5}")
+            Touche(principale.CBLookFor, Keys.F5)
             Attendre()
             Assert.Equal(TypeEcranActive.Regie_Roulette, EcranActive)
             Assert.Equal("Régie", principale.Label1.Text)
@@ -526,6 +540,16 @@ Public Class OutilsTests
         Finally
             principale.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A key pressed in a control of the main window, as the message loop hands it over before the
+    ''' control sees it (where the menus' shortcut keys act). Mono's SendKeys types only into the
+    ''' window that a window manager names active, and Xvfb has none.
+    ''' </summary>
+    Private Shared Sub Touche(ByVal controle As Control, ByVal touche As Keys)
+        Dim message As Message = Message.Create(controle.Handle, &H100, New IntPtr(touche), IntPtr.Zero)
+        controle.PreProcessMessage(message)
     End Sub
 
     ''' <summary>Opens the notes manager and picks the sample note in its file dialog.</summary>
