@@ -58,6 +58,9 @@ Public Class Form_Taureaux
             DGTaureaux.ChargerLaTable()
 
         End If
+        ' The dialog is disposed once read: under Mono, a message box it showed keeps it as owner,
+        ' and the box's finalizer, run after the dialog's font is freed, ends the program.
+        leForm.Dispose()
 
     End Sub
     Private Sub BTDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTDelete.Click
@@ -124,6 +127,7 @@ Public Class Form_Taureaux
             DGTaureaux.ChargerLaTable()
 
         End If
+        leForm.Dispose()
 
 
     End Sub
