@@ -13,6 +13,7 @@ Public Class OutilsTests
     Private ReadOnly Messages As New List(Of String)
     Private Reponse As DialogResult = DialogResult.OK
     Private ReadOnly repondues As New List(Of Form)
+    Private ReadOnly fenetres As New List(Of Form)
     Private ReadOnly guetteur As EventHandler = AddressOf RepondreAuxMessages
     Private ReadOnly Erreurs As New List(Of Exception)
     Private ReadOnly erreur As Threading.ThreadExceptionEventHandler = AddressOf Fermer
@@ -26,6 +27,10 @@ Public Class OutilsTests
         RemoveHandler Application.Idle, guetteur
         RemoveHandler Application.ThreadException, erreur
         For Each m As String In Messages : Console.Error.WriteLine("MESSAGE: " & m) : Next
+        ' The windows answered here are disposed, message boxes first: under Mono a closed window
+        ' left to the finalizer lays out its owner, whose font may be freed by then, and that ends
+        ' the process in a later test.
+        For Each f As Form In repondues.Concat(Enumerable.Reverse(fenetres)) : f.Dispose() : Next
         Assert.Empty(Erreurs)
     End Sub
 
@@ -53,6 +58,7 @@ Public Class OutilsTests
     ''' <summary>Fenetres.Repondre, with an error in the answer kept and the dialogs closed.</summary>
     Private Sub Sur(Of T As Form)(ByVal action As Action(Of T))
         Repondre(Of T)(Sub(f)
+                           fenetres.Add(f)
                            Try
                                action(f)
                            Catch ex As Exception
