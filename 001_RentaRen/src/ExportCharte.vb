@@ -4,10 +4,10 @@ Imports System.IO
 
 
 ''' <summary>
-''' Exports a rendered chart, either as an enhanced metafile saved to a file or put on the
-''' clipboard, or as XML or CSV text written by the control and data objects. The image paths use
-''' the control's screen device context only to create the metafile. They then redraw the chart into
-''' it through GraphProdCharte.afficher, so the export is a vector copy made apart from the
+''' Exports a rendered chart, either as an image saved to a file or an enhanced metafile put on
+''' the clipboard, or as XML or CSV text written by the control and data objects. The clipboard
+''' path uses the control's screen device context only to create the metafile. Both redraw the
+''' chart through GraphProdCharte.afficher, so the export is a copy made apart from the
 ''' on-screen drawing.
 ''' </summary>
 Public Class ExportCharte
@@ -15,23 +15,11 @@ Public Class ExportCharte
     Public Shared Sub saveAsImage(ByRef controle As DSAGraphProd, ByRef charte As GraphProdCharte, ByVal fileName As String, ByVal format As ImageFormat)
         ' Both objects are required here; the clipboard overload below checks only charte.
         If charte Is Nothing = False And controle Is Nothing = False Then
-            'On obtient un graphique du controle
-            Dim g As Graphics = controle.CreateGraphics
-
-            ' Create the Metafile
-            Dim hdc As IntPtr = g.GetHdc
-            ' The HDC becomes the metafile's reference device, so the metafile takes the screen's
-            ' resolution; it is released before the control's Graphics is disposed.
-            Dim metaFile As Metafile = New Metafile(hdc, EmfType.EmfOnly)
-            g.ReleaseHdc(hdc)
-
-            'on crée un metafile en dessinnant à l'aide du graphique sous-jacent au controle
-            g.Dispose()
-
-            g = Graphics.FromImage(metaFile)
-
-            ' Draw the vector image to the Metafile
+            ' The image is drawn on a bitmap of the chart's size (Mono's GDI+ neither records
+            ' nor encodes a metafile; GIF and JPEG hold a bitmap anyway)
             Dim rect As New Rectangle(New Point(0, 0), controle.getParametres.getTailleRelative)
+            Dim image As New Bitmap(rect.Width + 1, rect.Height + 1)
+            Dim g As Graphics = Graphics.FromImage(image)
 
             ' The white fill starts 15 pixels before the origin and runs 16 past the far edge on
             ' each axis, so the border and anything drawn just outside rect land on white.
@@ -41,11 +29,11 @@ Public Class ExportCharte
             charte.afficher(g, rect)
 
             g.Dispose()
-            ' Save the Metafile to disk
+            ' Save the image to disk
 
-            metaFile.Save(fileName, format)
+            image.Save(fileName, format)
 
-            metaFile.Dispose()
+            image.Dispose()
 
         Else
             Throw New Exception("L'objet charte ou le contrôle sont Nothing")
