@@ -1,0 +1,295 @@
+' The production charts' options panel and toolbar (RentaRen), FormZ's popup chart and the chart
+' on the animal summary, run from the main window on a herd with production tests.
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml
+Imports RentaRen
+
+Public Class GraphiqueTests
+
+    ' Today as the program's day number (days since 31-12-1840).
+    Private Shared ReadOnly Aujourdhui As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "dd-MM-yyyy")))
+
+    Private Shared Sub Executer(ByVal sql As String, ByVal ParamArray valeurs As Object())
+        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
+        cnx.Open()
+        Try
+            Dim cmd As New OleDb.OleDbCommand(sql, cnx)
+            For Each v As Object In valeurs
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            cmd.ExecuteNonQuery()
+        Finally
+            cnx.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A herd of two cows with their production tests: animal, days before today, milk, fat, and
+    ''' days before today of the calving. Cow 101 calved 500 and 100 days ago (lactations 1 and
+    ''' 2), cow 102 150 days ago (lactation 1).
+    ''' </summary>
+    Private Shared Sub TroupeauDeProduction()
+        NouveauTroupeau("809")
+        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
+        Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
+        Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
+        For Each velage As Integer() In New Integer()() {New Integer() {1, 500, 1}, New Integer() {1, 100, 2}, New Integer() {2, 150, 1}}
+            Executer("INSERT INTO Velage (RAnID, DateV, Lact) VALUES (?, ?, ?)", velage(0), Aujourdhui - velage(1), velage(2))
+            Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (?, ?, 'VELA', '')", velage(0), Aujourdhui - velage(1))
+        Next
+        For Each c As Double() In New Double()() {
+                New Double() {1, 480, 30, 4.1, 500}, New Double() {1, 450, 35, 3.9, 500},
+                New Double() {1, 90, 32, 4.2, 100}, New Double() {1, 60, 38, 3.8, 100}, New Double() {1, 30, 36, 3.7, 100},
+                New Double() {2, 140, 25, 4.4, 150}, New Double() {2, 110, 28, 4.0, 150}, New Double() {2, 60, 27, 3.9, 150}}
+            Executer("INSERT INTO Production (RAnID, DateP, Lait, Gras, Proteine, CCS, Uree, DateV) VALUES (?, ?, ?, ?, 3.2, 100, 10, ?)",
+                     CInt(c(0)), Aujourdhui - CInt(c(1)), c(2), c(3), Aujourdhui - CInt(c(4)))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The points of the chart's series as its saved settings (.dsg) hold them: subject,
+    ''' lactation (M for the herd average), days or month, value and number of tests.
+    ''' </summary>
+    Private Shared Function Points(ByVal graphique As DSAGraphProd) As String
+        Dim flux As New MemoryStream
+        Dim ecrivain As New StreamWriter(flux)
+        graphique.sauvegarderXML(ecrivain)
+        ecrivain.Flush()
+        flux.Position = 0
+        Dim doc As New XmlDocument
+        doc.Load(flux)
+        Dim liste As New List(Of String)
+        For Each serie As XmlElement In doc.GetElementsByTagName("Serie")
+            Dim nom As String = CType(serie.GetElementsByTagName("Sujet")(0), XmlElement).GetAttribute("Numero") & "." &
+                If(CBool(serie.GetAttribute("MOYTROUPEAU")), "M", serie.GetAttribute("LACTATION"))
+            For Each p As XmlElement In serie.GetElementsByTagName("POINT")
+                liste.Add(nom & ":" & p.GetAttribute("temps") & "=" & Math.Round(CDbl(p.GetAttribute("valeur")), 2) & "/" & p.GetAttribute("nbObs"))
+            Next
+        Next
+        Return String.Join(" ", liste)
+    End Function
+
+    ' The dialogs that the test answered, disposed when it ends (Mono's finalizer would lay them
+    ' out after their owner's fonts were freed, and end the process).
+    Private ReadOnly dialogues As New List(Of Form)
+
+    ''' <summary>Fenetres.Repondre, keeping the dialog to dispose of when the test ends.</summary>
+    Private Sub Dialogue(Of T As Form)(ByVal action As Action(Of T))
+        Repondre(Of T)(Sub(f)
+                           dialogues.Add(f)
+                           action(f)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Answers Mono's window of the file or print dialog with its OK button, after saisie.</summary>
+    Private Sub RepondreCommun(ByVal dialogue As CommonDialog, ByVal saisie As Action)
+        Dim fenetre As Form = CType(GetType(CommonDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialogue), Form)
+        Dim guetteur As EventHandler = Nothing
+        guetteur = Sub()
+                       If fenetre.Visible Then
+                           RemoveHandler Application.Idle, guetteur
+                           If Not dialogues.Contains(fenetre) Then dialogues.Add(fenetre)
+                           fenetre.BeginInvoke(New MethodInvoker(Sub()
+                                                                     saisie()
+                                                                     CType(fenetre.AcceptButton, Button).PerformClick()
+                                                                 End Sub))
+                       End If
+                   End Sub
+        AddHandler Application.Idle, guetteur
+    End Sub
+
+    ''' <summary>Answers the chart's file dialog with the file chemin.</summary>
+    Private Sub RepondreFichier(ByVal dialogue As FileDialog, ByVal chemin As String)
+        RepondreCommun(dialogue, Sub() CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialogue), ComboBox).Text = chemin)
+    End Sub
+
+    Private Shared Function Ouvrir() As Form1
+        Module1.DGRegie = Nothing
+        Module1.FinDeLoader = False
+        Form1.vaani = Nothing
+        Return OuvrirForm1()
+    End Function
+
+    Private Sub Fermer(ByVal principale As Form1)
+        For Each f As Form In dialogues
+            f.Dispose()
+        Next
+        principale.Dispose()
+        Module1.DGRegie = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub Le_panneau_d_options_change_ce_que_le_graphique_dessine()
+        TroupeauDeProduction()
+        Dim principale As Form1 = Ouvrir()
+        Dim panneau As DSAGraphProdPanel = principale.DsaGraphProdPanel1
+        Dim g As DSAGraphProd = principale.DsaGraphProd1
+        Dim j As Func(Of Integer, Integer) = Function(n) Aujourdhui - n
+        Dim vus As New List(Of String)
+        Try
+            principale.BTGraph.PerformClick()
+            Attendre()
+            ' Two years take in cow 101's first lactation (days 20 and 50 in milk).
+            panneau.ListBoxPeriode.SelectedItem = "2 ans"
+            vus.Add(Points(g))
+            ' One series per lactation.
+            panneau.ListBoxGroupementLactationnel.SelectedIndex = 1
+            vus.Add(Points(g))
+            ' Fat instead of milk.
+            panneau.CheckBoxGRAS.Checked = True
+            panneau.CheckBoxLAIT.Checked = False
+            vus.Add(Points(g))
+            ' By test date instead of days in milk.
+            panneau.RadioButtonMensuel.Checked = True
+            vus.Add(Points(g))
+            ' Cow 102 alone (ChoisirAnimal), her only lactation, by days in milk; then the herd
+            ' average beside it (the other cows' tests).
+            panneau.CheckBoxLAIT.Checked = True
+            panneau.CheckBoxGRAS.Checked = False
+            panneau.RadioButtonLactationnel.Checked = True
+            panneau.RadioButtonIndividuel.Checked = True
+            Dialogue(Of ChoisirAnimal)(Sub(f)
+                                           f.ListBoxAnimaux.SelectedItem = 2
+                                           f.ButtonOK.PerformClick()
+                                       End Sub)
+            panneau.Button1.PerformClick()
+            vus.Add(Points(g))
+            panneau.CheckBoxAfficherMoyenneTroupeau.Checked = True
+            vus.Add(Points(g))
+            Assert.Equal(New String() {
+                "1.0:10=28.5/2 1.0:20=30/1 1.0:40=33/2 1.0:50=35/1 1.0:70=36/1 1.0:90=27/1",
+                "1.1:10=25/1 1.1:20=30/1 1.1:40=28/1 1.1:50=35/1 1.1:90=27/1 1.2:10=32/1 1.2:40=38/1 1.2:70=36/1",
+                "2.1:10=4.4/1 2.1:20=4.1/1 2.1:40=4/1 2.1:50=3.9/1 2.1:90=3.9/1 2.2:10=4.2/1 2.2:40=3.8/1 2.2:70=3.7/1",
+                String.Format("2.1:{0}=4.1/1 2.1:{1}=3.9/1 2.1:{2}=4.4/1 2.1:{3}=4/1 2.1:{4}=3.9/1 2.2:{5}=4.2/1 2.2:{4}=3.8/1 2.2:{6}=3.7/1",
+                              j(480), j(450), j(140), j(110), j(60), j(90), j(30)),
+                "1.1:10=25/1 1.1:40=28/1 1.1:90=27/1",
+                "1.1:10=25/1 1.1:40=28/1 1.1:90=27/1 1.M:10=32/1 1.M:20=30/1 1.M:40=38/1 1.M:50=35/1 1.M:70=36/1"}, vus.ToArray())
+        Finally
+            Fermer(principale)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub La_barre_d_outils_copie_imprime_exporte_et_rouvre_le_graphique()
+        TroupeauDeProduction()
+        Dim principale As Form1 = Ouvrir()
+        Dim boutons As DSAGraphProdButtons = principale.DsaGraphProdButtons1
+        Dim g As DSAGraphProd = principale.DsaGraphProd1
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "graph" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dossier)
+        Try
+            principale.BTGraph.PerformClick()
+            Attendre()
+            Dim avant As String = Points(g)
+            ' The toggles: legend and titles shown at first, grids hidden.
+            For Each b As Button In New Button() {boutons.ButtonAfficherLegende, boutons.ButtonGrilleX, boutons.ButtonGrilleY1, boutons.ButtonGrilleY2, boutons.ButtonAfficherTitre}
+                b.PerformClick()
+            Next
+            Assert.Equal(New Boolean() {False, True, True, True, False}, New Boolean() {g.afficherLegende, g.afficherGrilleX, g.afficherGrilleY1, g.afficherGrilleY2, g.afficherTitres})
+            ' The clipboard (Mono's clipboard gives no image back, but tells that it holds one).
+            Clipboard.Clear()
+            boutons.ButtonClipboard.PerformClick()
+            Assert.True(Clipboard.ContainsImage())
+            Dialogue(Of FormModifierTitres)(Sub(f)
+                                                f.TextBoxTitre.Text = "Lait du troupeau"
+                                                f.ButtonOK.PerformClick()
+                                            End Sub)
+            boutons.ButtonChangeTitres.PerformClick()
+            Dialogue(Of FormModifierAxes)(Sub(f)
+                                              f.TextBoxY1Max.Text = "60"
+                                              f.TextBoxY1Min.Text = "10"
+                                              f.ButtonOK.PerformClick()
+                                          End Sub)
+            boutons.ButtonChangeAxes.PerformClick()
+            Dim axes As New List(Of String)
+            For Each a As AxeY In g.getAxes().Values
+                axes.Add(a.getPositionRelativeCharte & ":" & a.getMinimum & "-" & a.getMaximum)
+            Next
+            Assert.Equal(New Object() {"Lait du troupeau", "1:10-60"}, New Object() {g.getTitre, String.Join(",", axes)})
+            ' The exports, each through the save dialog.
+            For Each ext As String In New String() {"dsg", "gif", "jpg", "csv"}
+                RepondreFichier(g.SaveFileCharte, Path.Combine(dossier, "charte." & ext))
+                boutons.ButtonSaveAs.PerformClick()
+            Next
+            For Each ext As String In New String() {"gif", "jpg"}
+                Using image As New Bitmap(Path.Combine(dossier, "charte." & ext))
+                    Assert.Equal(New Size(801, 601), image.Size)
+                    Assert.True(Encre(image) > 1000)
+                End Using
+            Next
+            Assert.Equal(New String() {"Serie Production de lait", "10;28.5;2", "40;33;2", "70;36;1", "90;27;1"},
+                         File.ReadAllLines(Path.Combine(dossier, "charte.csv")).Where(Function(l) l <> "").ToArray())
+            ' Print: the dialog's OK prints the document, which wants a printer here; its page,
+            ' drawn as a preview would draw it, holds the chart.
+            RepondreCommun(g.PrintCharte, Sub() Return)
+            Assert.Throws(Of Printing.InvalidPrinterException)(Sub() boutons.ButtonImprimer.PerformClick())
+            Dim page As New Bitmap(850, 1100)
+            Using gr As Graphics = Graphics.FromImage(page)
+                gr.Clear(Color.White)
+                GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g.PrintDocumentCharte,
+                    New Object() {New Printing.PrintPageEventArgs(gr, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)})
+            End Using
+            Assert.True(Encre(page) > 1000)
+            ' The saved chart opens again, with its title and legend setting.
+            g.setTitres("Autre", "", "")
+            boutons.ButtonAfficherLegende.PerformClick()
+            RepondreFichier(g.OpenFileCharte, Path.Combine(dossier, "charte.dsg"))
+            boutons.ButtonOpen.PerformClick()
+            Assert.Equal(New Object() {"Lait du troupeau", False, avant}, New Object() {g.getTitre, boutons.afficherLegende, Points(g)})
+        Finally
+            Fermer(principale)
+            Directory.Delete(dossier, True)
+        End Try
+    End Sub
+
+    ''' <summary>How many pixels of the image are not white.</summary>
+    Private Shared Function Encre(ByVal image As Bitmap) As Integer
+        Dim n As Integer = 0
+        For x As Integer = 0 To image.Width - 1 Step 2
+            For y As Integer = 0 To image.Height - 1 Step 2
+                Dim c As Color = image.GetPixel(x, y)
+                If c.R < 200 OrElse c.G < 200 OrElse c.B < 200 Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub La_fenetre_surgissante_et_le_sommaire_dessinent_la_lactation_de_l_animal()
+        TroupeauDeProduction()
+        Dim principale As Form1 = Ouvrir()
+        Dim popup As FormZ.opac = Nothing
+        Try
+            ' FormZ's popup for cow 101's second lactation.
+            popup = New FormZ.opac("1", 2)
+            Attendre()
+            Assert.Equal("1.2:10=32/1 1.2:40=38/1 1.2:70=36/1", Points(popup.GP))
+            ' The summary of cow 101 draws her chart (ModuleInven.GRA) in its box at (85, 140).
+            principale.DGAnimaux.CurrentRowIndex = 0
+            principale.TabControl2.SelectedIndex = 2
+            principale.BTEntre.PerformClick()
+            Attendre()
+            Assert.Same(principale.DsaGraphProd2, ModuleInven.GRA)
+            Assert.Equal("1.2:10=32/1 1.2:40=38/1 1.2:70=36/1", Points(ModuleInven.GRA))
+            Dim page As New Bitmap(ModuleInven.PBDossier.Image)
+            Dim seul As New Bitmap(page.Width, page.Height)
+            Using gr As Graphics = Graphics.FromImage(seul)
+                gr.Clear(Color.White)
+                ModuleInven.GRA.afficher(gr, New Rectangle(85, 140, 541, 200))
+            End Using
+            Dim differents As Integer = 0
+            For x As Integer = 85 To 625
+                For y As Integer = 140 To 339
+                    If page.GetPixel(x, y) <> seul.GetPixel(x, y) Then differents += 1
+                Next
+            Next
+            Assert.Equal(0, differents)
+            Assert.True(Encre(seul) > 1000)
+        Finally
+            If popup IsNot Nothing Then popup.Dispose()
+            Fermer(principale)
+        End Try
+    End Sub
+End Class
