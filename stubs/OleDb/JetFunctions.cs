@@ -144,6 +144,12 @@ namespace System.Data.OleDb
             }
         }
 
+        [SqliteFunction(Name = "JET_CSTR", Arguments = 1, FuncType = FunctionType.Scalar)]
+        sealed class CStr : SqliteFunction
+        {
+            public override object Invoke(object[] args) => Text(args[0]) ?? (object)DBNull.Value;
+        }
+
         [SqliteFunction(Name = "JET_CDBL", Arguments = 1, FuncType = FunctionType.Scalar)]
         sealed class CDbl : SqliteFunction
         {

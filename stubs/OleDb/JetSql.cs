@@ -34,7 +34,7 @@ namespace System.Data.OleDb
 
         /// <summary>Access functions that run as SQLite functions of JetFunctions.cs.</summary>
         static readonly HashSet<string> Functions = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
-        { "Mid", "InStr", "Left", "Right", "Len", "CLng", "CDbl", "CDate", "Format", "Date", "Round", "Chr", "Last" };
+        { "Mid", "InStr", "Left", "Right", "Len", "CLng", "CDbl", "CDate", "Format", "Date", "Round", "Chr", "Last", "CStr" };
 
         /// <summary>Words that end an operand of the & operator (lower precedence or clause words).</summary>
         static readonly HashSet<string> Keywords = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
@@ -328,6 +328,10 @@ namespace System.Data.OleDb
                 }
                 if (iif && args.Count > 2) { c.Add(W("ELSE")); c.Add(Group(args[2])); }
                 c.Add(W("END"));
+                // Jet gives IIf a text type when one of its values is a text literal: IIf(x Is Null, '', x)
+                // is text in every row, not a number in the rows where x is set.
+                if (iif && args.Skip(1).Any(a => a.Count == 1 && a[0].Kind == K.Str))
+                    return Seq(new List<T> { W("JET_CSTR"), Group(c) });
                 return Seq(c);
             }
             if (name.Equals("DLookup", StringComparison.OrdinalIgnoreCase))
