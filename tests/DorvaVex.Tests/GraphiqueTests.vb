@@ -32,6 +32,8 @@ Public Class GraphiqueTests
     ''' </summary>
     Private Shared Sub TroupeauDeProduction()
         NouveauTroupeau("809")
+        ' Mono's file dialogs open on the desktop folder, and warn and wait where there is none.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
