@@ -37,7 +37,6 @@ Public Class AnimalTests
         Next
         Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (3, ?, 'ELIM', 'VABA\')", Jour(Date.Today.AddDays(-10)))
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "AffElim", False)
-        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", "a707.dsa")
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "ECRANOUVERTURE", "ROULETTE")
     End Sub
 
@@ -154,7 +153,6 @@ Public Class AnimalTests
     ''' Module1 reset as the program starts them.
     ''' </summary>
     Private Shared Function Ouvrir() As Form1
-        Module1.DGRegie = Nothing
         Module1.EcranActive = Module1.TypeEcranActive.Regie_Roulette
         Form1.vaani = Nothing
         Return OuvrirForm1()

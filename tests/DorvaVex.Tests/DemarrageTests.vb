@@ -26,13 +26,6 @@ Public Class DemarrageTests
         AddHandler Application.Idle, guetteur
     End Sub
 
-    Private Shared Sub Executer(ByVal sql As String)
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Call New OleDb.OleDbCommand(sql, cnx).ExecuteNonQuery()
-        cnx.Close()
-    End Sub
-
     Private Shared Function Compter(ByVal sql As String) As Integer
         Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
         cnx.Open()

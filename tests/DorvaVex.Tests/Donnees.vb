@@ -29,4 +29,19 @@ Public Module Donnees
         EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
         Return dossier
     End Function
+
+    ''' <summary>Runs sql on the program's herd, its ? marks bound to valeurs in order.</summary>
+    Public Sub Executer(ByVal sql As String, ByVal ParamArray valeurs As Object())
+        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
+        cnx.Open()
+        Try
+            Dim cmd As New OleDb.OleDbCommand(sql, cnx)
+            For Each v As Object In valeurs
+                cmd.Parameters.AddWithValue("?", v)
+            Next
+            cmd.ExecuteNonQuery()
+        Finally
+            cnx.Close()
+        End Try
+    End Sub
 End Module

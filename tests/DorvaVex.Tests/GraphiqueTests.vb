@@ -11,20 +11,6 @@ Public Class GraphiqueTests
     ' Today as the program's day number (days since 31-12-1840).
     Private Shared ReadOnly Aujourdhui As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "dd-MM-yyyy")))
 
-    Private Shared Sub Executer(ByVal sql As String, ByVal ParamArray valeurs As Object())
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Try
-            Dim cmd As New OleDb.OleDbCommand(sql, cnx)
-            For Each v As Object In valeurs
-                cmd.Parameters.AddWithValue("?", v)
-            Next
-            cmd.ExecuteNonQuery()
-        Finally
-            cnx.Close()
-        End Try
-    End Sub
-
     ''' <summary>
     ''' A herd of two cows with their production tests: animal, days before today, milk, fat, and
     ''' days before today of the calving. Cow 101 calved 500 and 100 days ago (lactations 1 and
@@ -34,7 +20,6 @@ Public Class GraphiqueTests
         NouveauTroupeau("809")
         ' Mono's file dialogs open on the desktop folder, and warn and wait where there is none.
         IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
-        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
         For Each velage As Integer() In New Integer()() {New Integer() {1, 500, 1}, New Integer() {1, 100, 2}, New Integer() {2, 150, 1}}
@@ -108,8 +93,6 @@ Public Class GraphiqueTests
     End Sub
 
     Private Shared Function Ouvrir() As Form1
-        Module1.DGRegie = Nothing
-        Module1.FinDeLoader = False
         Form1.vaani = Nothing
         Return OuvrirForm1()
     End Function

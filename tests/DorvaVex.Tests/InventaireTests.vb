@@ -50,10 +50,6 @@ Public Class InventaireTests
             Call New OleDb.OleDbCommand(sql, cnx).ExecuteNonQuery()
         Next
         cnx.Close()
-        ' The herd opened last, which FormOuvrir compares with the one chosen.
-        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", "a909.dsa")
-        ' A new start of the program: no Régie grid of an earlier main window.
-        Module1.DGRegie = Nothing
         Return OuvrirForm1()
     End Function
 

@@ -70,10 +70,6 @@ Public Class OutilsTests
     ''' <summary>A herd with four cows in milk (ATQ numbers, one calving each) and the codes used here.</summary>
     Private Shared Sub Troupeau(ByVal numero As String)
         NouveauTroupeau(numero)
-        ' The herd of the licence (FormOuvrir warns of any other), and no régie grid left from the
-        ' main window of an earlier test.
-        EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", LeTroup)
-        DGRegie = Nothing
         Dim jour As Integer = CInt(ClassDSADate.DateToJulien(Format(Date.Today.AddDays(-100), "dd-MM-yyyy")))
         For i As Integer = 1 To 4
             Executer("INSERT INTO Animal (AnID, Numero, Nom, ATQ, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (" & i & ", '10" & i & "', 'Vache " & i & "', 'CANF1234567" & i & "', " & (jour - 900) & ", 'L', 1, 0, 'F')")
@@ -82,13 +78,6 @@ Public Class OutilsTests
         Executer("INSERT INTO mmcode ([Index], [Desc]) VALUES ('RVET', '2')")
         Executer("INSERT INTO mcode ([Index], [Desc]) VALUES ('RVET', 'Rendez-vous vétérinaire')")
         Executer("INSERT INTO dict ([Index], [Desc], Flag) VALUES ('PENI', 'PEN|PENI', 'x')")
-    End Sub
-
-    Private Shared Sub Executer(ByVal sql As String)
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Call New OleDb.OleDbCommand(sql, cnx).ExecuteNonQuery()
-        cnx.Close()
     End Sub
 
     Private Shared Function Lire(ByVal sql As String) As String

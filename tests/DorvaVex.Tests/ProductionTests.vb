@@ -22,20 +22,6 @@ Public Class ProductionTests
         New Double() {2, 110, 28, 4.0, 3.3, 130, 11, 150},
         New Double() {2, 60, 27, 3.9, 3.2, 200, 10, 150}}
 
-    Private Shared Sub Executer(ByVal sql As String, ByVal ParamArray valeurs As Object())
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Try
-            Dim cmd As New OleDb.OleDbCommand(sql, cnx)
-            For Each v As Object In valeurs
-                cmd.Parameters.AddWithValue("?", v)
-            Next
-            cmd.ExecuteNonQuery()
-        Finally
-            cnx.Close()
-        End Try
-    End Sub
-
     Private Shared Function Lire(ByVal sql As String) As DataTable
         Dim table As New DataTable
         Dim adaptateur As New OleDb.OleDbDataAdapter
@@ -47,8 +33,6 @@ Public Class ProductionTests
     ''' <summary>A new herd with two cows, their calvings (Velage and VELA events) and Controles.</summary>
     Private Shared Sub TroupeauDeProduction()
         NouveauTroupeau("808")
-        ' The herd last opened, as Form1 records it, so that FormOuvrir opens this one without warning.
-        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", Module1.LeTroup)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
         For Each velage As Integer() In New Integer()() {New Integer() {1, 500, 1}, New Integer() {1, 100, 2}, New Integer() {2, 150, 1}}
@@ -111,12 +95,10 @@ Public Class ProductionTests
     End Sub
 
     ''' <summary>
-    ''' The main window as a new program opens it: no Régie grid, animal or finished loading left in
-    ''' Module1 by an earlier window of this process.
+    ''' The main window as a new program opens it: no current animal left in Form1 by an earlier
+    ''' window of this process (OuvrirForm1 drops its Régie grid).
     ''' </summary>
     Private Shared Function Ouvrir() As Form1
-        Module1.DGRegie = Nothing
-        Module1.FinDeLoader = False
         Form1.vaani = Nothing
         Return OuvrirForm1()
     End Function

@@ -61,8 +61,6 @@ Public Class RapportTests
     Private Shared Function OuvrirRapports() As Form1
         ' The registry is shared: the herd last opened is this one, so FormOuvrir warns of nothing.
         EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", "a710.dsa")
-        Module1.DGRegie = Nothing
-        Module1.FinDeLoader = False
         Dim principale As Form1 = OuvrirForm1()
         principale.BTRapp.PerformClick()
         Attendre()

@@ -22,8 +22,6 @@ Public Class RegieTests
         Module1.EcrireRegistre(registre, "ECRANOUVERTURE", ecran)
         Module1.EcrireRegistre(registre, "PointRegie", "CarrePlein")
         Module1.EcrireRegistre(registre, "Skin", "#ffb5d2ea")
-        ' The herd that the program last opened (Form1 records it), so FormOuvrir gives no warning.
-        Module1.EcrireRegistre(registre, "FT", "a606.dsa")
         ' The grid of an earlier main window of this test process.
         Module1.DGRegie = Nothing
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, ?, 'L', 1, 0, 'F')",
