@@ -501,15 +501,9 @@ Partial Public Class Form1
 
             Try
                 Me.Cursor = Cursors.WaitCursor
-                ' Passing a file path to Process.Start opens the file through the shell's
-                ' association; errors such as a missing association are shown in a message box.
-                ' Mono's shell hands a document to no program, so under Mono the note goes to the
-                ' desktop's opener, xdg-open, by its real path.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then
-                    System.Diagnostics.Process.Start("xdg-open", """" & Path.GetFullPath(MaNoteDialog.FileName).Replace("\", "/") & """")
-                Else
-                    System.Diagnostics.Process.Start(MaNoteDialog.FileName)
-                End If
+                ' The note opens in the program of its file type; errors such as a missing
+                ' association are shown in a message box.
+                OuvrirDansSonProgramme(MaNoteDialog.FileName)
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 MessageBox.Show(ex.Message)

@@ -20,19 +20,14 @@ Public Class Form1_Conteneur
     Private forme1 As Form1
 
     ''' <summary>
-    ''' Whatever TB_URL holds is handed to Process.Start, so the system opens it with its default
-    ''' handler (under Mono, whose shell opens nothing, the desktop's opener xdg-open); any
-    ''' exception is shown in a message box.
+    ''' Whatever TB_URL holds is handed to OuvrirDansSonProgramme, so the system opens it with its
+    ''' default handler; any exception is shown in a message box.
     ''' </summary>
     Sub BT_web_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_web.Click
         Try
             Cursor = Cursors.WaitCursor
 
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                Process.Start("xdg-open", """" & Me.TB_URL.Text & """")
-            Else
-                Process.Start(Me.TB_URL.Text)
-            End If
+            OuvrirDansSonProgramme(Me.TB_URL.Text)
 
             Cursor = Cursors.Default
         Catch ex As Exception

@@ -50,13 +50,8 @@ Public Class FormApropos
 		Try
 			Me.Cursor = Cursors.WaitCursor
 			' The label holds the assembly's Product value, which the shell opens with its default
-			' handler, the browser for a web address (under Mono, whose shell opens nothing, through
-			' the desktop's opener xdg-open).
-			If Environment.OSVersion.Platform = PlatformID.Unix Then
-				Process.Start("xdg-open", """" & LaSiteweb.Text & """")
-			Else
-				Process.Start(LaSiteweb.Text)
-			End If
+			' handler, the browser for a web address.
+			OuvrirDansSonProgramme(LaSiteweb.Text)
 		    Me.Cursor = Cursors.Default
 		Catch ex As Exception
 			MessageBox.Show(ex.Message)

@@ -505,14 +505,13 @@ Public Class FormXML
         writer.WriteEndDocument()
         writer.Close()
 
-        ' Process.Start opens the file with whatever program Windows associates with .xml; Mono
-        ' 6.8's shell opens no document, so under Mono the desktop's opener, xdg-open, gets the
-        ' file by its real path. Failures are shown in a message rather than thrown.
+        ' OuvrirDansSonProgramme opens the file with whatever program the system associates with
+        ' .xml. Failures are shown in a message rather than thrown.
         If MsgBox("Le fichier nommé : " & xmlFile & " a été correctement créé." & Chr(13) & _
    "Désirez-vous afficher le contenu de ce fichier ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
                 Me.Cursor = Cursors.WaitCursor
-                If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & IO.Path.GetFullPath(xmlFile).Replace("\", "/") & """") Else Process.Start(xmlFile)
+                OuvrirDansSonProgramme(xmlFile)
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 MessageBox.Show(ex.Message)

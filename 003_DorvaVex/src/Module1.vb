@@ -229,6 +229,20 @@ Module Module1
     End Sub
 
     ''' <summary>
+    ''' Opens a document or a web address in the program the system gives it, as Process.Start does
+    ''' under Windows. Mono 6.8's shell opens no document, so under Mono the desktop's opener,
+    ''' xdg-open, gets it, a file by its real path.
+    ''' </summary>
+    Sub OuvrirDansSonProgramme(ByVal cible As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            If IO.File.Exists(cible) Then cible = IO.Path.GetFullPath(cible).Replace("\", "/")
+            System.Diagnostics.Process.Start("xdg-open", """" & cible & """")
+        Else
+            System.Diagnostics.Process.Start(cible)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Reads a value under HKEY_CURRENT_USER. When the key itself is absent, it creates the key and
     ''' stores DEFAUT there, so the next read finds that value. When the key exists but the value
     ''' does not, GetValue returns DEFAUT without writing it.
