@@ -1,28 +1,7 @@
 ' The animal and its record (issue 7): the main window's jobs on a herd made here, checked
 ' against what they showed or wrote.
-Imports System.Reflection
 
 Public Class AnimalTests
-
-    ''' <summary>The program's day number of a date.</summary>
-    Private Shared Function Jour(ByVal d As Date) As Integer
-        Return CInt(Module1.ClassDSADate.DateToJulien(Format(d, "dd-MM-yyyy")))
-    End Function
-
-    ''' <summary>Runs one statement on the herd, with its values as parameters.</summary>
-    Private Shared Function Sql(ByVal texte As String, ByVal ParamArray valeurs() As Object) As Object
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Try
-            Dim cmd As New OleDb.OleDbCommand(texte, cnx)
-            For Each v As Object In valeurs
-                cmd.Parameters.AddWithValue("?", v)
-            Next
-            Return cmd.ExecuteScalar()
-        Finally
-            cnx.Close()
-        End Try
-    End Function
 
     ''' <summary>
     ''' A herd of three cows born about four years ago: 101 Belle and 102 Douce in the herd, 103
@@ -30,12 +9,12 @@ Public Class AnimalTests
     ''' </summary>
     Private Shared Sub Troupeau()
         NouveauTroupeau("707")
-        Dim nais As Integer = Jour(Date.Today.AddDays(-1500))
+        Dim nais As Integer = Jour(1500)
         For Each a As Object() In New Object() {New Object() {1, "101", "Belle", "L"}, New Object() {2, "102", "Douce", "L"}, New Object() {3, "103", "Vieille", "E"}}
-            Sql("INSERT INTO Animal (AnID, Numero, Nom, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, ?, ?, 0, 0, 'F')", a(0), a(1), a(2), nais, a(3))
-            Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (?, ?, 'NAIS', '')", a(0), nais)
+            Executer("INSERT INTO Animal (AnID, Numero, Nom, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, ?, ?, 0, 0, 'F')", a(0), a(1), a(2), nais, a(3))
+            Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (?, ?, 'NAIS', '')", a(0), nais)
         Next
-        Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (3, ?, 'ELIM', 'VABA\')", Jour(Date.Today.AddDays(-10)))
+        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (3, ?, 'ELIM', 'VABA\')", Jour(10))
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "AffElim", False)
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "ECRANOUVERTURE", "ROULETTE")
     End Sub
@@ -43,26 +22,15 @@ Public Class AnimalTests
     ''' <summary>A key pressed on a control, through the control's own key events.</summary>
     Private Shared Sub Touche(ByVal ctl As Control, ByVal touche As Keys)
         Dim e As New KeyEventArgs(touche)
-        Appeler(ctl, "OnKeyDown", e)
-        If Not e.Handled Then Appeler(ctl, "OnKeyUp", New KeyEventArgs(touche))
+        Declencher(ctl, "OnKeyDown", e)
+        If Not e.Handled Then Declencher(ctl, "OnKeyUp", New KeyEventArgs(touche))
         Attendre(50)
     End Sub
 
     ''' <summary>A character typed on a control.</summary>
     Private Shared Sub Tape(ByVal ctl As Control, ByVal c As Char)
-        Appeler(ctl, "OnKeyPress", New KeyPressEventArgs(c))
+        Declencher(ctl, "OnKeyPress", New KeyPressEventArgs(c))
         Attendre(50)
-    End Sub
-
-    ''' <summary>Raises one of a control's events through its protected On... method.</summary>
-    Private Shared Sub Appeler(ByVal ctl As Object, ByVal methode As String, ByVal e As EventArgs)
-        Dim t As Type = ctl.GetType()
-        Dim m As MethodInfo = Nothing
-        While m Is Nothing AndAlso t IsNot Nothing
-            m = t.GetMethod(methode, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        End While
-        m.Invoke(ctl, New Object() {e})
     End Sub
 
     ''' <summary>
@@ -80,7 +48,7 @@ Public Class AnimalTests
             Guetteur = Sub()
                            For Each f As Form In Application.OpenForms
                                If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso Vues.Add(f) Then
-                                   Textes.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                   Textes.Add(TexteDuMessage(f))
                                    Dim voulu As DialogResult = Reponse
                                    Dim boite As Form = f
                                    f.BeginInvoke(New MethodInvoker(Sub()
@@ -154,7 +122,6 @@ Public Class AnimalTests
     ''' </summary>
     Private Shared Function Ouvrir() As Form1
         Module1.EcranActive = Module1.TypeEcranActive.Regie_Roulette
-        Form1.vaani = Nothing
         Return OuvrirForm1()
     End Function
 
@@ -188,11 +155,11 @@ Public Class AnimalTests
                 Assert.Equal("101", f.CBLookFor.Text)
                 Assert.Equal("1", Form1.vaani)
                 ' Showing the eliminated animals refreshes the list and rebuilds the pick lists.
-                Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (2, ?, 'SAIL', 'IA|123HO4567\')", Jour(Date.Today.AddDays(-5)))
+                Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (2, ?, 'SAIL', 'IA|123HO4567\')", Jour(5))
                 f.CBElimines.Checked = True
                 Attendre()
                 Assert.Contains("103", Liste(f.CBLookFor.Items))
-                Assert.Equal(1L, CLng(Sql("SELECT Count(*) FROM ListeDeChoix WHERE [TYPE] = 'IA' AND info1 = '123HO4567'")))
+                Assert.Equal(1L, CLng(Executer("SELECT Count(*) FROM ListeDeChoix WHERE [TYPE] = 'IA' AND info1 = '123HO4567'")))
                 f.CBLookFor.SelectedItem = "103"
                 Attendre()
                 Assert.Equal("3", Form1.vaani)
@@ -200,7 +167,7 @@ Public Class AnimalTests
                 Assert.Contains("VELA   =   Vêlage", Liste(f.CBDictio.Items))
                 ' Double-click on Label3 gives every column of the animal list the same width.
                 r.Reponse = DialogResult.Yes
-                Appeler(f.Label3, "OnDoubleClick", EventArgs.Empty)
+                Declencher(f.Label3, "OnDoubleClick", EventArgs.Empty)
                 Attendre()
                 Dim largeurs() As String = ModuleSYNCHRO.LireDANSINI("CONFIG", "DGANIMAUX").Split("/"c)
                 Assert.Equal(CInt(largeurs(0)) + 1, largeurs.Length)
@@ -215,9 +182,9 @@ Public Class AnimalTests
     <Fact>
     Public Sub Le_dossier_sante_montre_production_evenements_et_photo()
         Troupeau()
-        Sql("INSERT INTO Production (RAnID, DateP, Lait, Gras) VALUES (1, ?, 31.5, 4.1)", Jour(Date.Today.AddDays(-30)))
-        Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'SAIL', 'IA|TAUREAU\')", Jour(Date.Today.AddDays(-20)))
-        Sql("UPDATE Animal SET Photo = '101.jpg' WHERE AnID = 1")
+        Executer("INSERT INTO Production (RAnID, DateP, Lait, Gras) VALUES (1, ?, 31.5, 4.1)", Jour(30))
+        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'SAIL', 'IA|TAUREAU\')", Jour(20))
+        Executer("UPDATE Animal SET Photo = '101.jpg' WHERE AnID = 1")
         Using b As New Drawing.Bitmap(16, 16)
             b.Save("C:\DorvaVex\Photos\101.jpg", Drawing.Imaging.ImageFormat.Jpeg)
         End Using
@@ -233,7 +200,7 @@ Public Class AnimalTests
                 Assert.NotNull(f.unInfo.Photo.Image)
                 ' The owner-drawn line paints its code.
                 Using image As New Drawing.Bitmap(400, 17), g As Drawing.Graphics = Drawing.Graphics.FromImage(image)
-                    Appeler(f.LBDossier, "OnDrawItem", New DrawItemEventArgs(g, f.LBDossier.Font, New Drawing.Rectangle(0, 0, 400, 17), 1, DrawItemState.None))
+                    Declencher(f.LBDossier, "OnDrawItem", New DrawItemEventArgs(g, f.LBDossier.Font, New Drawing.Rectangle(0, 0, 400, 17), 1, DrawItemState.None))
                     Assert.NotEqual(image.GetPixel(0, 0), image.GetPixel(80, 8))
                 End Using
                 ' The category filter keeps its codes, the code filter its code or detail.
@@ -257,7 +224,7 @@ Public Class AnimalTests
     <Fact>
     Public Sub Entrer_modifier_et_detruire_un_evenement_par_son_code()
         Troupeau()
-        Sql("INSERT INTO Production (RAnID, DateP, Lait) VALUES (1, ?, 30)", Jour(Date.Today.AddDays(-30)))
+        Executer("INSERT INTO Production (RAnID, DateP, Lait) VALUES (1, ?, 30)", Jour(30))
         Dim velage As Date = Date.Today.AddDays(-600)
         Using r As New Repondeur
             Dim f As Form1 = Dossier("101")
@@ -266,22 +233,22 @@ Public Class AnimalTests
                 Choisir(f, " ^")
                 Entrer(f, "VELA", velage)
                 Assert.Empty(r.Textes)
-                Assert.Equal("VELA", Sql("SELECT Eve FROM Evenement WHERE RAnID = 1 AND DateE = ?", Jour(velage)))
-                Assert.Equal(1L, CLng(Sql("SELECT Lact FROM Velage WHERE RAnID = 1 AND DateV = ?", Jour(velage))))
-                Assert.Equal(1L, CLng(Sql("SELECT Lact FROM Animal WHERE AnID = 1")))
-                Assert.Equal(CLng(Jour(velage)), CLng(Sql("SELECT DateV FROM Production WHERE RAnID = 1")))
+                Assert.Equal("VELA", Executer("SELECT Eve FROM Evenement WHERE RAnID = 1 AND DateE = ?", Jour(velage)))
+                Assert.Equal(1L, CLng(Executer("SELECT Lact FROM Velage WHERE RAnID = 1 AND DateV = ?", Jour(velage))))
+                Assert.Equal(1L, CLng(Executer("SELECT Lact FROM Animal WHERE AnID = 1")))
+                Assert.Equal(CLng(Jour(velage)), CLng(Executer("SELECT DateV FROM Production WHERE RAnID = 1")))
                 ' A breeding with its detail, then edited and deleted from its line.
                 Dim saillie As Date = Date.Today.AddDays(-40)
                 Choisir(f, " ^")
                 Entrer(f, "SAIL\IA|TAUREAU1", saillie)
-                Assert.Equal("IA|TAUREAU1\", Sql("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
+                Assert.Equal("IA|TAUREAU1\", Executer("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
                 Choisir(f, " SAIL^")
                 Assert.Equal("SAIL\IA|TAUREAU1\", f.TBEnter.Text)
                 Entrer(f, "SAIL\IA|TAUREAU2", saillie)
-                Assert.Equal("IA|TAUREAU2\", Sql("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
+                Assert.Equal("IA|TAUREAU2\", Executer("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
                 Choisir(f, " SAIL^")
                 Entrer(f, "", saillie)
-                Assert.Null(Sql("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
+                Assert.Null(Executer("SELECT Info FROM Evenement WHERE RAnID = 1 AND Eve = 'SAIL'"))
                 Assert.Empty(r.Textes)
                 ' A wrong code and a wrong date are refused.
                 Choisir(f, " ^")
@@ -290,14 +257,14 @@ Public Class AnimalTests
                 f.TBEnter.Text = "CHAL"
                 Touche(f.TBEnter, Keys.Enter)
                 Assert.Equal(New String() {" Le code 'ZZZZ' n'existe pas.", "Argument incorrect pour l'encodage de date."}, r.Textes.ToArray())
-                Assert.Equal(2L, CLng(Sql("SELECT Count(*) FROM Evenement WHERE RAnID = 1")))
+                Assert.Equal(2L, CLng(Executer("SELECT Count(*) FROM Evenement WHERE RAnID = 1")))
                 ' Ctrl+digit adds that macro; Ctrl+M adds the one chosen in FormMacro.
                 Module1.Macro(3) = "COM|note"
                 f.TBEnter.Text = "CHAL"
                 Touche(f.TBEnter, Keys.Control Or Keys.D3)
                 Assert.Equal("CHAL\COM|note", f.TBEnter.Text)
                 IO.File.WriteAllText("C:\DorvaVex\Macro.txt", "ECMU" & vbTab & "mucus" & vbCrLf)
-                r.Sur(Of FormMacro)(Sub(m) Appeler(m.DGMacro, "OnDoubleClick", EventArgs.Empty))
+                r.Sur(Of FormMacro)(Sub(m) Declencher(m.DGMacro, "OnDoubleClick", EventArgs.Empty))
                 Touche(f.TBEnter, Keys.Control Or Keys.M)
                 Assert.Equal("CHAL\COM|note\ECMU", f.TBEnter.Text)
             Finally
@@ -309,14 +276,14 @@ Public Class AnimalTests
     <Fact>
     Public Sub L_intervalle_entre_deux_evenements()
         Troupeau()
-        Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'CHAL', '')", Jour(Date.Today.AddDays(-30)))
+        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'CHAL', '')", Jour(30))
         Using r As New Repondeur
             Dim f As Form1 = Dossier("101")
             Try
                 Choisir(f, " NAIS^")
-                Appeler(f.LBDossier, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Declencher(f.LBDossier, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 Choisir(f, " CHAL^")
-                Appeler(f.LBDossier, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 25, 0))
+                Declencher(f.LBDossier, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 25, 0))
                 Assert.Equal("L'intervalle entre le code NAIS et CHAL est de 1470 jours.", f.Label27.Text)
             Finally
                 Fermer(f)
@@ -345,14 +312,14 @@ Public Class AnimalTests
 
     ''' <summary>The info of the animal's event of this code on a day, Nothing when there is none.</summary>
     Private Shared Function Info(ByVal anid As Integer, ByVal eve As String, ByVal jourJ As Date) As Object
-        Return Sql("SELECT Info FROM Evenement WHERE RAnID = ? AND Eve = ? AND DateE = ?", anid, eve, Jour(jourJ))
+        Return Executer("SELECT Info FROM Evenement WHERE RAnID = ? AND Eve = ? AND DateE = ?", anid, eve, Jour(jourJ))
     End Function
 
     ''' <summary>Opens an assistant by its menu item or link, fills it in and confirms it.</summary>
     Private Shared Sub Assistant(Of T As Form)(ByVal r As Repondeur, ByVal ouvreur As Object, ByVal remplir As Action(Of T))
         r.Sur(Of T)(remplir)
         If TypeOf ouvreur Is LinkLabel Then
-            Appeler(ouvreur, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(CType(ouvreur, LinkLabel).Links(0)))
+            Declencher(ouvreur, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(CType(ouvreur, LinkLabel).Links(0)))
         Else
             CType(ouvreur, MenuItem).PerformClick()
         End If
@@ -367,10 +334,10 @@ Public Class AnimalTests
             Dim f As Form1 = Dossier("101")
             Try
                 ' Hovering a link previews its assistant.
-                Appeler(f.LinkLabelCutane, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 2, 0))
+                Declencher(f.LinkLabelCutane, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 2, 0))
                 Assert.True(f.ListBox1.Visible)
                 Assert.Equal("---Cutané---", f.ListBox1.Items(1))
-                Appeler(f.LinkLabelCutane, "OnMouseLeave", EventArgs.Empty)
+                Declencher(f.LinkLabelCutane, "OnMouseLeave", EventArgs.Empty)
                 Assert.False(f.ListBox1.Visible)
 
                 ' A calving by difficulty, with its heifer calf created.
@@ -383,7 +350,7 @@ Public Class AnimalTests
                                                        End Sub)
                 Assert.Contains("FE|201 [ATQ=]\", CStr(Info(1, "VELA", j(300))))
                 Assert.Equal("CES\", Info(1, "DYST", j(300)))
-                Dim veau As Object = Sql("SELECT AnID FROM Animal WHERE Numero = '201' AND Nais = ?", Jour(j(300)))
+                Dim veau As Object = Executer("SELECT AnID FROM Animal WHERE Numero = '201' AND Nais = ?", Jour(j(300)))
                 Assert.Contains("MER#|101\", CStr(Info(CInt(veau), "NAIS", j(300))))
 
                 Assistant(Of Form_SAIL)(r, f.LBSaillie, Sub(a)
@@ -400,7 +367,7 @@ Public Class AnimalTests
                                                           a.BT_OK.PerformClick()
                                                       End Sub)
                 Assert.Equal("COM|tarie\", Info(1, "TAR", j(30)))
-                Sql("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'SYNCH', 'Synchronisation', 'RVET|GNRH;0\RVET|PF2A;7\')")
+                Executer("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'SYNCH', 'Synchronisation', 'RVET|GNRH;0\RVET|PF2A;7\')")
                 Dim vu As String = ""
                 Assistant(Of Form_REGIE)(r, f.LinkLabelRegie, Sub(a)
                                                                a.DTDate.Value = j(55)
@@ -489,8 +456,8 @@ Public Class AnimalTests
                                                 End Sub)
                 Assert.Equal("MAMM\", Info(2, "REF", Date.Today))
                 Assert.Equal("VABA\", Info(2, "ELIM", Date.Today))
-                Assert.Equal("102-R" & Format(Date.Today, "yy"), Sql("SELECT Numero FROM Animal WHERE AnID = 2"))
-                Assert.Equal("E", Sql("SELECT Statut FROM Animal WHERE AnID = 2"))
+                Assert.Equal("102-R" & Format(Date.Today, "yy"), Executer("SELECT Numero FROM Animal WHERE AnID = 2"))
+                Assert.Equal("E", Executer("SELECT Statut FROM Animal WHERE AnID = 2"))
                 Assert.Equal("TRUE", Module1.LireRegistre("Software\\WELRIMEX\\DSALP\\", "MODIFnumELIM", ""))
                 Assert.Empty(r.Textes)
             Finally
@@ -505,7 +472,7 @@ Public Class AnimalTests
         Using b As New Drawing.Bitmap(16, 16)
             b.Save("C:\DorvaVex\Photos\102.jpg", Drawing.Imaging.ImageFormat.Jpeg)
         End Using
-        Sql("UPDATE Animal SET Photo = '102.jpg' WHERE AnID = 2")
+        Executer("UPDATE Animal SET Photo = '102.jpg' WHERE AnID = 2")
         Using r As New Repondeur
             Dim f As Form1 = Dossier("102")
             Try
@@ -522,39 +489,24 @@ Public Class AnimalTests
                 f.MenuItemIdentification.PerformClick()
                 Attendre()
                 Assert.True(photo)
-                Assert.Equal("Douce2", Sql("SELECT Nom FROM Animal WHERE AnID = 2"))
-                Assert.Equal("", Sql("SELECT Photo FROM Animal WHERE AnID = 2") & "")
-                Dim nais As String = CStr(Sql("SELECT Info FROM Evenement WHERE RAnID = 2 AND Eve = 'NAIS'"))
+                Assert.Equal("Douce2", Executer("SELECT Nom FROM Animal WHERE AnID = 2"))
+                Assert.Equal("", Executer("SELECT Photo FROM Animal WHERE AnID = 2") & "")
+                Dim nais As String = CStr(Executer("SELECT Info FROM Evenement WHERE RAnID = 2 AND Eve = 'NAIS'"))
                 Assert.Contains("MERN|Rose\", nais)
                 Assert.Contains("TAU#|123HO4567\", nais)
                 Assert.Equal("Douce2", f.DGAnimaux.Item(f.DGAnimaux.CurrentRowIndex, 3))
                 ' A double-click on the photo opens it too, where a photo is picked from the folder.
                 r.Sur(Of FormIdentification)(Sub(i)
-                                                 Dim dialogue As OpenFileDialog = i.OpenFileDialog1
-                                                 Dim guetteur As EventHandler = Nothing
-                                                 guetteur = Sub()
-                                                                For Each d As Form In Application.OpenForms
-                                                                    If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
-                                                                        RemoveHandler Application.Idle, guetteur
-                                                                        d.BeginInvoke(New MethodInvoker(Sub()
-                                                                                                            Dim champ As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-                                                                                                            CType(GetType(FileDialog).GetField("fileNameComboBox", champ).GetValue(dialogue), ComboBox).Text = "102.jpg"
-                                                                                                            CType(GetType(FileDialog).GetField("openSaveButton", champ).GetValue(dialogue), Button).PerformClick()
-                                                                                                        End Sub))
-                                                                        Exit For
-                                                                    End If
-                                                                Next
-                                                            End Sub
-                                                 AddHandler Application.Idle, guetteur
+                                                 RepondreFichier("102.jpg")
                                                  i.BTImage.PerformClick()
                                                  r.Textes.Add("photo " & i.TBPhoto.Text)
                                                  i.BTOK.PerformClick()
                                              End Sub)
-                Appeler(f.unInfo.Photo, "OnDoubleClick", EventArgs.Empty)
+                Declencher(f.unInfo.Photo, "OnDoubleClick", EventArgs.Empty)
                 Attendre()
                 Assert.Equal("photo 102.jpg", r.Textes.Last())
                 r.Textes.Clear()
-                Assert.Equal("102.jpg", Sql("SELECT Photo FROM Animal WHERE AnID = 2"))
+                Assert.Equal("102.jpg", Executer("SELECT Photo FROM Animal WHERE AnID = 2"))
                 Assert.Empty(r.Textes)
             Finally
                 Fermer(f)
@@ -578,7 +530,7 @@ Public Class AnimalTests
                                               End Sub)
                 f.menuCreerUnAnimal.PerformClick()
                 Attendre()
-                Dim anid As Object = Sql("SELECT AnID FROM Animal WHERE Numero = '104' AND Nom = 'Neuve' AND Nais = ? AND Achat = ?", Jour(Date.Today.AddDays(-400)), Jour(Date.Today.AddDays(-5)))
+                Dim anid As Object = Executer("SELECT AnID FROM Animal WHERE Numero = '104' AND Nom = 'Neuve' AND Nais = ? AND Achat = ?", Jour(400), Jour(5))
                 Assert.NotNull(anid)
                 Assert.NotNull(Info(CInt(anid), "NAIS", Date.Today.AddDays(-400)))
                 Assert.NotNull(Info(CInt(anid), "ACH", Date.Today.AddDays(-5)))
@@ -593,7 +545,7 @@ Public Class AnimalTests
                 f.menuCreerUnAnimal.PerformClick()
                 Attendre()
                 Assert.Equal(New String() {"Le numéro de l'animal doit être unique dans la base de donnée."}, r.Textes.ToArray())
-                Assert.Equal(1L, CLng(Sql("SELECT Count(*) FROM Animal WHERE Numero = '101'")))
+                Assert.Equal(1L, CLng(Executer("SELECT Count(*) FROM Animal WHERE Numero = '101'")))
             Finally
                 Fermer(f)
             End Try
@@ -607,7 +559,7 @@ Public Class AnimalTests
         Using r As New Repondeur
             Dim f As Form1 = Dossier("101")
             Try
-                Sql("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'SYNCH', 'Synchronisation', 'RVET|GNRH;0\')")
+                Executer("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'SYNCH', 'Synchronisation', 'RVET|GNRH;0\')")
                 Dim listes, trouve As Integer
                 Dim vu As String = ""
                 r.Sur(Of Form_EntreesMultiple)(Sub(m)
@@ -642,7 +594,7 @@ Public Class AnimalTests
                 Assert.EndsWith(": SYNCH    Description : Synchronisation", vu)
                 Assert.NotNull(Info(1, "ECN", jourJ))
                 Assert.NotNull(Info(2, "ECN", jourJ))
-                Assert.Equal(2L, CLng(Sql("SELECT Count(*) FROM EntreesMultiple WHERE Code = 'ECN' AND DateM = ?", Jour(jourJ))))
+                Assert.Equal(2L, CLng(Executer("SELECT Count(*) FROM EntreesMultiple WHERE Code = 'ECN' AND DateM = ?", Jour(jourJ))))
                 Assert.Equal("Opération terminée sans erreur.", r.Textes.Last())
             Finally
                 Fermer(f)
@@ -653,9 +605,9 @@ Public Class AnimalTests
     <Fact>
     Public Sub Le_dossier_visuel_et_la_vue_de_la_zone()
         Troupeau()
-        Sql("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'CHAL', '')", Jour(Date.Today.AddDays(-30)))
-        Sql("INSERT INTO Production (RAnID, DateP, Lait, DateV) VALUES (1, ?, 30, ?)", Jour(Date.Today.AddDays(-20)), Jour(Date.Today.AddDays(-300)))
-        Sql("INSERT INTO Velage (RAnID, DateV, Lact) VALUES (1, ?, 1)", Jour(Date.Today.AddDays(-300)))
+        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, ?, 'CHAL', '')", Jour(30))
+        Executer("INSERT INTO Production (RAnID, DateP, Lait, DateV) VALUES (1, ?, 30, ?)", Jour(20), Jour(300))
+        Executer("INSERT INTO Velage (RAnID, DateV, Lact) VALUES (1, ?, 1)", Jour(300))
         Using r As New Repondeur
             Dim f As Form1 = Dossier("101")
             Try
@@ -670,7 +622,7 @@ Public Class AnimalTests
                                        anneePassee = ClassVie.AnDepart
                                        z.Close()
                                    End Sub)
-                Appeler(f.Bt_visuel, "OnClick", EventArgs.Empty)
+                Declencher(f.Bt_visuel, "OnClick", EventArgs.Empty)
                 Attendre()
                 Assert.Equal(3, sante)
                 Assert.Equal(2, points)
@@ -687,9 +639,9 @@ Public Class AnimalTests
                                            Next
                                            z.Close()
                                        End Sub)
-                Appeler(f.BT_vueZone, "OnClick", EventArgs.Empty)
+                Declencher(f.BT_vueZone, "OnClick", EventArgs.Empty)
                 Attendre()
-                Dim d As Integer = Jour(Date.Today.AddDays(-30))
+                Dim d As Integer = Jour(30)
                 Assert.Equal(New Integer() {d, d - 365, d, d - 30, d, d - 7, d, d - 1, d}, pas.ToArray())
                 Assert.Empty(r.Textes)
             Finally

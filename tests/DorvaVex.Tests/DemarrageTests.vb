@@ -11,28 +11,8 @@ Public Class DemarrageTests
 
     ''' <summary>Answers the next message box (MsgBox) with reponse and keeps its text.</summary>
     Private Sub RepondreMessage(ByVal reponse As DialogResult)
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                               RemoveHandler Application.Idle, guetteur
-                               messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                               Dim boite As Form = f
-                               boite.BeginInvoke(New MethodInvoker(Sub() boite.DialogResult = reponse))
-                               Exit For
-                           End If
-                       Next
-                   End Sub
-        AddHandler Application.Idle, guetteur
+        Fenetres.RepondreMessage(reponse, AddressOf messages.Add)
     End Sub
-
-    Private Shared Function Compter(ByVal sql As String) As Integer
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Dim n As Integer = CInt(New OleDb.OleDbCommand(sql, cnx).ExecuteScalar())
-        cnx.Close()
-        Return n
-    End Function
 
     Private Shared Sub AjouterAnimal(ByVal id As Integer, ByVal numero As String)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe) VALUES (" & id & ", '" & numero & "', 'Belle', 'A', 1, 0, 'F')")
@@ -207,8 +187,8 @@ Public Class DemarrageTests
         Dim principale As New Form1
         Try
             Assert.Empty(messages)
-            Assert.Equal(1, Compter("SELECT COUNT(*) FROM Animal WHERE Numero = '501'"))
-            Assert.Equal(1, Compter("SELECT COUNT(*) FROM Taureaux WHERE ID = 'HOUSA1'"))
+            Assert.Equal(1, CInt(Executer("SELECT COUNT(*) FROM Animal WHERE Numero = '501'")))
+            Assert.Equal(1, CInt(Executer("SELECT COUNT(*) FROM Taureaux WHERE ID = 'HOUSA1'")))
             Assert.Empty(Directory.GetFiles(cle))
             Assert.Equal("NON", ModuleSYNCHRO.LireDANSINI("Synchro", "BARRE"))
         Finally
@@ -235,9 +215,9 @@ Public Class DemarrageTests
             principale.TBenterDate.Text = Format(Date.Today, "dd-MM-yyyy")
             principale.TBEnter.Text = "INS"
             RepondreMessage(DialogResult.OK)
-            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(principale.TBEnter, New Object() {New KeyEventArgs(Keys.Enter)})
+            Declencher(principale.TBEnter, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.Equal("L'entrée de donnée est présentement barrée.", messages.Single())
-            Assert.Equal(0, Compter("SELECT COUNT(*) FROM Evenement"))
+            Assert.Equal(0, CInt(Executer("SELECT COUNT(*) FROM Evenement")))
         Finally
             principale.Dispose()
         End Try

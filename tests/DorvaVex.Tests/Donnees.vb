@@ -30,8 +30,11 @@ Public Module Donnees
         Return dossier
     End Function
 
-    ''' <summary>Runs sql on the program's herd, its ? marks bound to valeurs in order.</summary>
-    Public Sub Executer(ByVal sql As String, ByVal ParamArray valeurs As Object())
+    ''' <summary>
+    ''' Runs sql on the program's herd, its ? marks bound to valeurs in order, and returns the first
+    ''' value it reads (Nothing when it reads none).
+    ''' </summary>
+    Public Function Executer(ByVal sql As String, ByVal ParamArray valeurs As Object()) As Object
         Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
         cnx.Open()
         Try
@@ -39,9 +42,19 @@ Public Module Donnees
             For Each v As Object In valeurs
                 cmd.Parameters.AddWithValue("?", v)
             Next
-            cmd.ExecuteNonQuery()
+            Return cmd.ExecuteScalar()
         Finally
             cnx.Close()
         End Try
-    End Sub
+    End Function
+
+    ''' <summary>The program's day number of a date (ClasseDSA.DSADate.DateToJulien).</summary>
+    Public Function Jour(ByVal d As Date) As Integer
+        Return CInt(ClassDSADate.DateToJulien(Format(d, "dd-MM-yyyy")))
+    End Function
+
+    ''' <summary>The program's day number of the day n days before today.</summary>
+    Public Function Jour(ByVal n As Integer) As Integer
+        Return Jour(Date.Today.AddDays(-n))
+    End Function
 End Module

@@ -6,19 +6,66 @@ Public Module Fenetres
     ''' being mapped or unmapped, and posts the action to that loop.
     ''' </summary>
     Public Sub Repondre(Of T As Form)(ByVal action As Action(Of T))
+        Guetter(Function(f) TypeOf f Is T, Sub(f) action(DirectCast(f, T)))
+    End Sub
+
+    ''' <summary>
+    ''' Runs action on the first visible form whose type is named nom, as Repondre does for a type:
+    ''' Mono's message box and file or print dialogs are forms of its own non-public types.
+    ''' Returns the watcher, to remove when no such form came.
+    ''' </summary>
+    Public Function RepondreA(ByVal nom As String, ByVal action As Action(Of Form)) As EventHandler
+        Return Guetter(Function(f) f.GetType().Name = nom, action)
+    End Function
+
+    ''' <summary>Answers the next message box with reponse, handing its text to lu when given.</summary>
+    Public Function RepondreMessage(ByVal reponse As DialogResult, Optional ByVal lu As Action(Of String) = Nothing) As EventHandler
+        Return RepondreA("MessageBoxForm", Sub(f)
+                                               If lu IsNot Nothing Then lu(TexteDuMessage(f))
+                                               f.DialogResult = reponse
+                                           End Sub)
+    End Function
+
+    ''' <summary>The text of Mono's message box window.</summary>
+    Public Function TexteDuMessage(ByVal boite As Form) As String
+        Return CStr(boite.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(boite))
+    End Function
+
+    ''' <summary>Presses OK (or Save) in the next print or file dialog.</summary>
+    Public Function RepondreDialogue() As EventHandler
+        Return RepondreA("DialogForm", Sub(f) CType(f.AcceptButton, Button).PerformClick())
+    End Function
+
+    ''' <summary>Answers the next file dialog with the file nom, typed in its name box and confirmed.</summary>
+    Public Function RepondreFichier(ByVal nom As String) As EventHandler
+        Dim champ As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Return RepondreA("DialogForm", Sub(f)
+                                           Dim dialogue As Object = f.GetType().GetField("owner", champ).GetValue(f)
+                                           CType(GetType(FileDialog).GetField("fileNameComboBox", champ).GetValue(dialogue), ComboBox).Text = nom
+                                           CType(GetType(FileDialog).GetField("openSaveButton", champ).GetValue(dialogue), Button).PerformClick()
+                                       End Sub)
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method, as the mouse or keyboard would.</summary>
+    Public Sub Declencher(ByVal ctl As Object, ByVal methode As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Type() {e.GetType()}, Nothing).Invoke(ctl, New Object() {e})
+    End Sub
+
+    Private Function Guetter(ByVal voulue As Func(Of Form, Boolean), ByVal action As Action(Of Form)) As EventHandler
         Dim guetteur As EventHandler = Nothing
         guetteur = Sub()
                        For Each f As Form In Application.OpenForms
-                           If TypeOf f Is T AndAlso f.Visible Then
+                           If voulue(f) AndAlso f.Visible Then
                                RemoveHandler Application.Idle, guetteur
-                               Dim fenetre As T = DirectCast(f, T)
+                               Dim fenetre As Form = f
                                fenetre.BeginInvoke(New MethodInvoker(Sub() action(fenetre)))
                                Exit For
                            End If
                        Next
                    End Sub
         AddHandler Application.Idle, guetteur
-    End Sub
+        Return guetteur
+    End Function
 
     Private guetteurFinaliseurs As EventHandler
 
@@ -51,7 +98,9 @@ Public Module Fenetres
     ''' its OK button, and shows it.
     ''' </summary>
     Public Function OuvrirForm1() As Form1
-        ' One main window per run in the program: the Régie grid of an earlier test's window goes.
+        ' One main window per run in the program: the current animal and the Régie grid of an
+        ' earlier test's window go.
+        Form1.vaani = Nothing
         Module1.DGRegie = Nothing
         Module1.FinDeLoader = False
         Repondre(Of FormOuvrir)(Sub(f) f.Button1.PerformClick())

@@ -4,12 +4,9 @@ Public Class Form1Tests
     <Fact>
     Public Sub La_fenetre_principale_s_ouvre_sur_le_troupeau_choisi()
         NouveauTroupeau("321")
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
         For Each ligne As String In New String() {"1, '101', 'Belle'", "2, '102', 'Douce'"}
-            Call New OleDb.OleDbCommand("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe) VALUES (" & ligne & ", 'A', 1, 0, 'F')", cnx).ExecuteNonQuery()
+            Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe) VALUES (" & ligne & ", 'A', 1, 0, 'F')")
         Next
-        cnx.Close()
 
         Dim principale As Form1 = OuvrirForm1()
         Try

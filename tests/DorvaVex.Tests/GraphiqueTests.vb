@@ -9,7 +9,7 @@ Imports RentaRen
 Public Class GraphiqueTests
 
     ' Today as the program's day number (days since 31-12-1840).
-    Private Shared ReadOnly Aujourdhui As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "dd-MM-yyyy")))
+    Private Shared ReadOnly Aujourdhui As Integer = Jour(0)
 
     ''' <summary>
     ''' A herd of two cows with their production tests: animal, days before today, milk, fat, and
@@ -70,33 +70,6 @@ Public Class GraphiqueTests
                        End Sub)
     End Sub
 
-    ''' <summary>Answers Mono's window of the file or print dialog with its OK button, after saisie.</summary>
-    Private Sub RepondreCommun(ByVal dialogue As CommonDialog, ByVal saisie As Action)
-        Dim fenetre As Form = CType(GetType(CommonDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialogue), Form)
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       If fenetre.Visible Then
-                           RemoveHandler Application.Idle, guetteur
-                           If Not dialogues.Contains(fenetre) Then dialogues.Add(fenetre)
-                           fenetre.BeginInvoke(New MethodInvoker(Sub()
-                                                                     saisie()
-                                                                     CType(fenetre.AcceptButton, Button).PerformClick()
-                                                                 End Sub))
-                       End If
-                   End Sub
-        AddHandler Application.Idle, guetteur
-    End Sub
-
-    ''' <summary>Answers the chart's file dialog with the file chemin.</summary>
-    Private Sub RepondreFichier(ByVal dialogue As FileDialog, ByVal chemin As String)
-        RepondreCommun(dialogue, Sub() CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialogue), ComboBox).Text = chemin)
-    End Sub
-
-    Private Shared Function Ouvrir() As Form1
-        Form1.vaani = Nothing
-        Return OuvrirForm1()
-    End Function
-
     Private Sub Fermer(ByVal principale As Form1)
         For Each f As Form In dialogues
             f.Dispose()
@@ -108,7 +81,7 @@ Public Class GraphiqueTests
     <Fact>
     Public Sub Le_panneau_d_options_change_ce_que_le_graphique_dessine()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Dim panneau As DSAGraphProdPanel = principale.DsaGraphProdPanel1
         Dim g As DSAGraphProd = principale.DsaGraphProd1
         Dim j As Func(Of Integer, Integer) = Function(n) Aujourdhui - n
@@ -159,7 +132,7 @@ Public Class GraphiqueTests
     <Fact>
     Public Sub La_barre_d_outils_copie_imprime_exporte_et_rouvre_le_graphique()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Dim boutons As DSAGraphProdButtons = principale.DsaGraphProdButtons1
         Dim g As DSAGraphProd = principale.DsaGraphProd1
         Dim dossier As String = Path.Combine(Path.GetTempPath(), "graph" & Guid.NewGuid().ToString("N"))
@@ -195,7 +168,7 @@ Public Class GraphiqueTests
             Assert.Equal(New Object() {"Lait du troupeau", "1:10-60"}, New Object() {g.getTitre, String.Join(",", axes)})
             ' The exports, each through the save dialog.
             For Each ext As String In New String() {"dsg", "gif", "jpg", "csv"}
-                RepondreFichier(g.SaveFileCharte, Path.Combine(dossier, "charte." & ext))
+                RepondreFichier(Path.Combine(dossier, "charte." & ext))
                 boutons.ButtonSaveAs.PerformClick()
             Next
             For Each ext As String In New String() {"gif", "jpg"}
@@ -208,7 +181,7 @@ Public Class GraphiqueTests
                          File.ReadAllLines(Path.Combine(dossier, "charte.csv")).Where(Function(l) l <> "").ToArray())
             ' Print: the dialog's OK prints the document, which wants a printer here; its page,
             ' drawn as a preview would draw it, holds the chart.
-            RepondreCommun(g.PrintCharte, Sub() Return)
+            RepondreDialogue()
             Assert.Throws(Of Printing.InvalidPrinterException)(Sub() boutons.ButtonImprimer.PerformClick())
             Dim page As New Bitmap(850, 1100)
             Using gr As Graphics = Graphics.FromImage(page)
@@ -220,7 +193,7 @@ Public Class GraphiqueTests
             ' The saved chart opens again, with its title and legend setting.
             g.setTitres("Autre", "", "")
             boutons.ButtonAfficherLegende.PerformClick()
-            RepondreFichier(g.OpenFileCharte, Path.Combine(dossier, "charte.dsg"))
+            RepondreFichier(Path.Combine(dossier, "charte.dsg"))
             boutons.ButtonOpen.PerformClick()
             Assert.Equal(New Object() {"Lait du troupeau", False, avant}, New Object() {g.getTitre, boutons.afficherLegende, Points(g)})
         Finally
@@ -244,7 +217,7 @@ Public Class GraphiqueTests
     <Fact>
     Public Sub La_fenetre_surgissante_et_le_sommaire_dessinent_la_lactation_de_l_animal()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Dim popup As FormZ.opac = Nothing
         Try
             ' FormZ's popup for cow 101's second lactation.

@@ -5,11 +5,6 @@ Imports System.IO
 
 Public Class InventaireTests
 
-    ''' <summary>The program's day number of the day n days before today.</summary>
-    Private Shared Function Jour(ByVal n As Integer) As Integer
-        Return ClassDSADate.DateToJulien(Format(Date.Today.AddDays(-n), "dd-MM-yyyy"))
-    End Function
-
     ''' <summary>
     ''' Herd 909: 101 Belle (second lactation, bred on day -40, not pregnant on day -30, bred again
     ''' with SAILF on day -20), 102 Douce (first lactation, mastitis of the AG quarter), 103
@@ -17,8 +12,6 @@ Public Class InventaireTests
     ''' </summary>
     Private Shared Function OuvrirTroupeau() As Form1
         NouveauTroupeau("909")
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
         For Each sql As String In New String() {
             "INSERT INTO Animal (AnID, Numero, Nom, Controle, ATQ, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (1, '101', 'Belle', '11', '123451001', " & Jour(1500) & ", 'L', 2, 0, 'F')",
             "INSERT INTO Animal (AnID, Numero, Nom, Controle, ATQ, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (2, '102', 'Douce', '12', '123452002', " & Jour(900) & ", 'L', 1, 0, 'F')",
@@ -47,43 +40,10 @@ Public Class InventaireTests
             "INSERT INTO mcode ([Index], [Desc]) VALUES ('QUART', 'Quartier')",
             "INSERT INTO mmcode ([Index], [Desc]) VALUES ('VELA', '1')",
             "INSERT INTO mmcode ([Index], [Desc]) VALUES ('SAIL', '1')"}
-            Call New OleDb.OleDbCommand(sql, cnx).ExecuteNonQuery()
+            Executer(sql)
         Next
-        cnx.Close()
         Return OuvrirForm1()
     End Function
-
-    ''' <summary>
-    ''' Runs action on the next window of Mono's own classes named nomType (MessageBoxForm for a
-    ''' message box, DialogForm for the print and save dialogs), as Repondre does for the program's.
-    ''' </summary>
-    Private Shared Sub RepondreA(ByVal nomType As String, ByVal action As Action(Of Form))
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = nomType AndAlso f.Visible Then
-                               RemoveHandler Application.Idle, guetteur
-                               Dim fenetre As Form = f
-                               fenetre.BeginInvoke(New MethodInvoker(Sub() action(fenetre)))
-                               Exit For
-                           End If
-                       Next
-                   End Sub
-        AddHandler Application.Idle, guetteur
-    End Sub
-
-    ''' <summary>Answers the next message box with reponse and returns its text through lu.</summary>
-    Private Shared Sub RepondreMessage(ByVal reponse As DialogResult, ByVal lu As Action(Of String))
-        RepondreA("MessageBoxForm", Sub(f)
-                                        lu(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                        f.DialogResult = reponse
-                                    End Sub)
-    End Sub
-
-    ''' <summary>Presses OK (or Save) in the next print or save dialog.</summary>
-    Private Shared Sub RepondreDialogue()
-        RepondreA("DialogForm", Sub(f) CType(f.AcceptButton, Button).PerformClick())
-    End Sub
 
     ''' <summary>Whether anything but white is drawn in the rectangle (x, y, l, h) of the image.</summary>
     Private Shared Function Ecrit(ByVal image As Image, ByVal x As Integer, ByVal y As Integer, ByVal l As Integer, ByVal h As Integer) As Boolean
@@ -157,17 +117,11 @@ Public Class InventaireTests
         controle.Focus()
         Attendre()
         For Each methode As String In {"OnKeyDown", "OnKeyUp"}
-            GetType(Control).GetMethod(methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(controle, {New KeyEventArgs(touche)})
+            Declencher(controle, methode, New KeyEventArgs(touche))
         Next
         Attendre()
     End Sub
 
-    Public Shared Function OuvrirTroupeauPublic() As Form1
-        Return OuvrirTroupeau()
-    End Function
-    Public Shared Sub CreerInventairePublic(p As Form1)
-        CreerInventaire(p, "Essai", "Numero", {"Numero", "Nom"})
-    End Sub
 #Region "Sommaire général"
 
     <Fact>

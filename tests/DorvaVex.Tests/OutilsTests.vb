@@ -47,7 +47,7 @@ Public Class OutilsTests
         For Each f As Form In Application.OpenForms
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso Not repondues.Contains(f) Then
                 repondues.Add(f)
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                Messages.Add(TexteDuMessage(f))
                 Dim boite As Form = f
                 boite.BeginInvoke(New MethodInvoker(Sub() boite.DialogResult = Reponse))
                 Exit For
@@ -70,7 +70,7 @@ Public Class OutilsTests
     ''' <summary>A herd with four cows in milk (ATQ numbers, one calving each) and the codes used here.</summary>
     Private Shared Sub Troupeau(ByVal numero As String)
         NouveauTroupeau(numero)
-        Dim jour As Integer = CInt(ClassDSADate.DateToJulien(Format(Date.Today.AddDays(-100), "dd-MM-yyyy")))
+        Dim jour As Integer = Donnees.Jour(100)
         For i As Integer = 1 To 4
             Executer("INSERT INTO Animal (AnID, Numero, Nom, ATQ, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (" & i & ", '10" & i & "', 'Vache " & i & "', 'CANF1234567" & i & "', " & (jour - 900) & ", 'L', 1, 0, 'F')")
             Executer("INSERT INTO Velage (RAnID, DateV, Lact) VALUES (" & i & ", " & (jour + i) & ", 1)")
@@ -80,12 +80,9 @@ Public Class OutilsTests
         Executer("INSERT INTO dict ([Index], [Desc], Flag) VALUES ('PENI', 'PEN|PENI', 'x')")
     End Sub
 
+    ''' <summary>The first value that sql reads on the herd, as text ("" for none or Null).</summary>
     Private Shared Function Lire(ByVal sql As String) As String
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
-        Dim valeur As Object = New OleDb.OleDbCommand(sql, cnx).ExecuteScalar()
-        cnx.Close()
-        Return If(valeur Is Nothing OrElse IsDBNull(valeur), "", CStr(valeur))
+        Return Executer(sql) & ""
     End Function
 
     ''' <summary>
@@ -291,7 +288,7 @@ Public Class OutilsTests
     <Fact>
     Public Sub Les_options_vont_au_registre_et_la_fenetre_principale_les_applique()
         Troupeau("605")
-        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, " & ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy")) & ", 'RVET', 'COM|Visite\')")
+        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, " & Jour(0) & ", 'RVET', 'COM|Visite\')")
         EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "LOV", "TOUT")
         Dim principale As Form1 = OuvrirForm1()
         Try
@@ -364,11 +361,6 @@ Public Class OutilsTests
         End Try
     End Sub
 
-    ''' <summary>Raises a control's Click (or DoubleClick) as a mouse click on it would.</summary>
-    Private Shared Sub Cliquer(ByVal controle As Control, Optional ByVal evenement As String = "OnClick")
-        GetType(Control).GetMethod(evenement, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub Le_diagramme_des_lactations_se_revele_s_affiche_s_imprime_et_se_copie()
         Troupeau("608")
@@ -379,7 +371,7 @@ Public Class OutilsTests
         Try
             Sur(Of FormApropos)(Sub(f)
                                     For i As Integer = 1 To 4
-                                        Cliquer(f.lblCopyright)
+                                        Declencher(f.lblCopyright, "OnClick", EventArgs.Empty)
                                     Next
                                     f.cmdOK.PerformClick()
                                 End Sub)
@@ -411,7 +403,7 @@ Public Class OutilsTests
                                        GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lePrintDialog.Document, {e})
                                        pages = If(e.HasMorePages, 2, 1)
                                    End Using
-                                   Cliquer(f.ListBox1, "OnDoubleClick")
+                                   Declencher(f.ListBox1, "OnDoubleClick", EventArgs.Empty)
                                    f.Close()
                                End Sub)
             principale.MIDeveloppement.PerformClick()
@@ -437,9 +429,9 @@ Public Class OutilsTests
         Try
             Dim site As String = ""
             Sur(Of FormApropos)(Sub(f)
-                                    Cliquer(f.lblVersion)
+                                    Declencher(f.lblVersion, "OnClick", EventArgs.Empty)
                                     site = f.LaSiteweb.Text
-                                    Cliquer(f.LaSiteweb)
+                                    Declencher(f.LaSiteweb, "OnClick", EventArgs.Empty)
                                     f.cmdOK.PerformClick()
                                 End Sub)
             principale.MenuItem20.PerformClick()
@@ -549,22 +541,7 @@ Public Class OutilsTests
 
     ''' <summary>Opens the notes manager and picks the sample note in its file dialog.</summary>
     Private Shared Sub Principale_Notes(ByVal principale As Form1)
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = "DialogForm" AndAlso f.Visible Then
-                               RemoveHandler Application.Idle, guetteur
-                               Dim dialogue As Object = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                               Dim champ As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                               f.BeginInvoke(New MethodInvoker(Sub()
-                                                                    CType(GetType(FileDialog).GetField("fileNameComboBox", champ).GetValue(dialogue), ComboBox).Text = "Note de base.txt"
-                                                                    CType(GetType(FileDialog).GetField("openSaveButton", champ).GetValue(dialogue), Button).PerformClick()
-                                                                End Sub))
-                               Exit For
-                           End If
-                       Next
-                   End Sub
-        AddHandler Application.Idle, guetteur
+        RepondreFichier("Note de base.txt")
         principale.MenuItem_Notes.PerformClick()
     End Sub
 End Class

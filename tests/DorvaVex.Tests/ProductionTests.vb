@@ -7,7 +7,7 @@ Imports RentaRen
 Public Class ProductionTests
 
     ' Today as the program's day number (days since 31-12-1840).
-    Private Shared ReadOnly Aujourdhui As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "dd-MM-yyyy")))
+    Private Shared ReadOnly Aujourdhui As Integer = Jour(0)
 
     ' The herd's production tests: animal, days before today, milk, fat, protein, CCS, urea, and
     ' days before today of the calving that starts the lactation. Animal 1 (101) calved 500 and
@@ -63,24 +63,6 @@ Public Class ProductionTests
         Return liste
     End Function
 
-    ''' <summary>
-    ''' Answers the next message box (MsgBox) with the button of reponse, as Repondre does for the
-    ''' program's own windows.
-    ''' </summary>
-    Private Shared Sub RepondreMessage(ByVal reponse As DialogResult)
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                               RemoveHandler Application.Idle, guetteur
-                               f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = reponse))
-                               Exit For
-                           End If
-                       Next
-                   End Sub
-        AddHandler Application.Idle, guetteur
-    End Sub
-
     ' The dialogs that the test answered. Mono's ShowDialog makes the active window their owner
     ' without listing them in its OwnedForms; one left to the finalizer lays out its owner there,
     ' whose fonts may already be finalized, and the exception ends the process.
@@ -94,15 +76,6 @@ Public Class ProductionTests
                        End Sub)
     End Sub
 
-    ''' <summary>
-    ''' The main window as a new program opens it: no current animal left in Form1 by an earlier
-    ''' window of this process (OuvrirForm1 drops its Régie grid).
-    ''' </summary>
-    Private Shared Function Ouvrir() As Form1
-        Form1.vaani = Nothing
-        Return OuvrirForm1()
-    End Function
-
     ' Closes the dialogs, then the main window, and leaves no grid of it in Module1.
     Private Sub Fermer(ByVal principale As Form1)
         For Each f As Form In dialogues
@@ -115,7 +88,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Un_controle_s_enregistre_et_s_efface_depuis_la_fenetre_principale()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Try
             ' Entrée > croissance/production: a test of cow 101 today, 100 days after her calving.
             Dialogue(Of FormProduction)(Sub(f)
@@ -155,7 +128,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Une_analyse_du_reservoir_s_enregistre_se_modifie_et_s_efface()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Dim mois As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "01-MM-yyyy")))
         Dim lignes As New List(Of String)
         Dim lireMois As Action = Sub()
@@ -195,7 +168,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Le_graphique_du_troupeau_moyenne_le_lait_par_dizaine_de_jours_en_lait()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Try
             principale.BTGraph.PerformClick()
             Attendre()
@@ -209,7 +182,7 @@ Public Class ProductionTests
     <Fact>
     Public Sub Le_graphique_de_l_animal_montre_sa_derniere_lactation()
         TroupeauDeProduction()
-        Dim principale As Form1 = Ouvrir()
+        Dim principale As Form1 = OuvrirForm1()
         Try
             principale.DGAnimaux.CurrentRowIndex = 0
             principale.TabControl2.SelectedIndex = 1

@@ -5,11 +5,6 @@ Imports System.Drawing
 
 Public Class RapportTests
 
-    ''' <summary>The program's day number of the day n days before today.</summary>
-    Private Shared Function Jour(ByVal n As Integer) As Integer
-        Return ClassDSADate.DateToJulien(Format(Date.Today.AddDays(-n), "dd-MM-yyyy"))
-    End Function
-
     ''' <summary>
     ''' Herd 710: cows 101 Belle (calved 50 days ago of a bull calf 5555, bred by IA 20 days ago)
     ''' and 102 Douce (calved 80 days ago, heat 12 days ago), 103 Rousse eliminated 10 days ago,
@@ -19,8 +14,6 @@ Public Class RapportTests
     ''' </summary>
     Private Shared Function FaireTroupeau() As String
         Dim dossier As String = NouveauTroupeau("710")
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
         Dim lignes As New List(Of String) From {
             "UPDATE InfoTroupeau SET Indicatif='H710', NoControle='7100', NomTroupeau='Troupeau 710'",
             "UPDATE Selecteurs SET ChaleurTaure='400', ChaleurVache='30'",
@@ -47,9 +40,8 @@ Public Class RapportTests
             "INSERT INTO Regie (Ranid, ID, Datee, TypeAction, Lactation, CodeChal, DernSail, CodeRXChal) VALUES (2, '102', " & Jour(12) & ", 'CH', 1, 'C', 0, '')",
             "INSERT INTO Regie (Ranid, ID, Datee, TypeAction, Lactation, CodeChal, DernSail, CodeRXChal) VALUES (1, '101', " & Jour(20) & ", 'CH', 2, 'S', " & Jour(20) & ", '')"}
         For Each sql As String In lignes
-            Call New OleDb.OleDbCommand(sql, cnx).ExecuteNonQuery()
+            Executer(sql)
         Next
-        cnx.Close()
         Return dossier
     End Function
 
@@ -84,35 +76,6 @@ Public Class RapportTests
     ''' <summary>A control of the main window by name (FormRapp's controls are borrowed there).</summary>
     Private Shared Function Controle(Of T As Control)(ByVal principale As Form1, ByVal nom As String) As T
         Return DirectCast(principale.Controls.Find(nom, True)(0), T)
-    End Function
-
-    ''' <summary>
-    ''' Runs action on the first visible form whose type is named nom, as Fenetres.Repondre does
-    ''' for a type: Mono's message box and print dialog are forms of its own non-public types.
-    ''' Returns the watcher, to remove when no such form came.
-    ''' </summary>
-    Private Shared Function RepondreA(ByVal nom As String, ByVal action As Action(Of Form)) As EventHandler
-        Dim guetteur As EventHandler = Nothing
-        guetteur = Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = nom AndAlso f.Visible Then
-                               RemoveHandler Application.Idle, guetteur
-                               Dim fenetre As Form = f
-                               fenetre.BeginInvoke(New MethodInvoker(Sub() action(fenetre)))
-                               Exit For
-                           End If
-                       Next
-                   End Sub
-        AddHandler Application.Idle, guetteur
-        Return guetteur
-    End Function
-
-    ''' <summary>Answers the next message box with reponse, handing its text to lu.</summary>
-    Private Shared Function RepondreMessage(ByVal reponse As DialogResult, ByVal lu As Action(Of String)) As EventHandler
-        Return RepondreA("MessageBoxForm", Sub(f)
-                                               lu(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                               f.DialogResult = reponse
-                                           End Sub)
     End Function
 
     ''' <summary>Chooses report i in LBRapp; the report must be made without an error message.</summary>
@@ -264,12 +227,9 @@ Public Class RapportTests
     <Fact>
     Public Sub Les_pages_d_une_liste_se_choisissent()
         FaireTroupeau()
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
         For n As Integer = 301 To 370
-            Call New OleDb.OleDbCommand("INSERT INTO Animal (AnID, Numero, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (" & n & ", '" & n & "', " & Jour(400) & ", 'L', 0, 0, 'F')", cnx).ExecuteNonQuery()
+            Executer("INSERT INTO Animal (AnID, Numero, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, 'L', 0, 0, 'F')", n, CStr(n), Jour(400))
         Next
-        cnx.Close()
         Dim principale As Form1 = OuvrirRapports()
         Try
             Choisir(principale, 3)

@@ -1,12 +1,11 @@
 ' The Régie screen: the wheel, the task grid, its print preview, the table view and the assistant,
 ' on a herd whose Regie table is filled here as the outside engine would fill it.
 Imports System.Drawing
-Imports System.Reflection
 
 Public Class RegieTests
 
     ''' <summary>Today on the program's day scale (ClasseDSA.DSADate.DateToJulien).</summary>
-    Private Shared ReadOnly Aujourdhui As Integer = CInt(ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy")))
+    Private Shared ReadOnly Aujourdhui As Integer = Jour(0)
 
     ''' <summary>
     ''' A herd of four cows with their Regie rows: one CH row each carrying the wheel's marker
@@ -24,11 +23,11 @@ Public Class RegieTests
         Module1.EcrireRegistre(registre, "Skin", "#ffb5d2ea")
         ' The grid of an earlier main window of this test process.
         Module1.DGRegie = Nothing
-        Executer("INSERT INTO Animal (AnID, Numero, Nom, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, ?, 'L', 1, 0, 'F')",
+        ExecuterLignes("INSERT INTO Animal (AnID, Numero, Nom, Nais, Statut, Lact, VelaDepart, Sexe) VALUES (?, ?, ?, ?, 'L', 1, 0, 'F')",
                  {1, "101", "Belle", Aujourdhui - 1200}, {2, "102", "Douce", Aujourdhui - 1300},
                  {3, "103", "Fleur", Aujourdhui - 1400}, {4, "104", "Rose", Aujourdhui - 900})
-        Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) SELECT AnID, Nais, 'NAIS', '' FROM Animal WHERE AnID > 0", New Object() {})
-        Executer("INSERT INTO Regie (Ind, Ranid, ID, Datee, TypeAction, Detail, Etat, CodeAentrer, Periode, InfoCouleurRoulette, InfoAffiRoulette) VALUES (?, ?, ?, ?, ?, ?, '', ?, ?, ?, ?)",
+        ExecuterLignes("INSERT INTO Evenement (RAnID, DateE, Eve, Info) SELECT AnID, Nais, 'NAIS', '' FROM Animal WHERE AnID > 0", New Object() {})
+        ExecuterLignes("INSERT INTO Regie (Ind, Ranid, ID, Datee, TypeAction, Detail, Etat, CodeAentrer, Periode, InfoCouleurRoulette, InfoAffiRoulette) VALUES (?, ?, ?, ?, ?, ?, '', ?, ?, ?, ?)",
                  {1, 1, "101", Aujourdhui, "CH", "Chaleur prévue", "", "present", "RED", "Vêlée|40|||||R|120|100|RED|"},
                  {2, 2, "102", Aujourdhui + 20, "CH", "Chaleur prévue", "", "future", "VERT", "Saillie|80|20|||||300|120|VERT|"},
                  {3, 3, "103", Aujourdhui + 30, "CH", "Chaleur prévue", "", "future", "BLEU", "Gestante|200|90|||||150|350|BLEU|"},
@@ -48,22 +47,16 @@ Public Class RegieTests
         Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "ECRANOUVERTURE", "ROULETTE")
     End Sub
 
-    Private Shared Sub Executer(ByVal sql As String, ByVal ParamArray lignes As Object()())
-        Dim cnx As OleDb.OleDbConnection = ClassDSAConnextion.ConnectToTroupeau()
-        cnx.Open()
+    ''' <summary>Runs sql on the herd once for each row of values (Nothing as Null).</summary>
+    Private Shared Sub ExecuterLignes(ByVal sql As String, ByVal ParamArray lignes As Object()())
         For Each ligne As Object() In lignes
-            Dim cmd As New OleDb.OleDbCommand(sql, cnx)
-            For Each valeur As Object In ligne
-                cmd.Parameters.AddWithValue("?", If(valeur, DBNull.Value))
-            Next
-            cmd.ExecuteNonQuery()
+            Executer(sql, Array.ConvertAll(ligne, Function(v) If(v, DBNull.Value)))
         Next
-        cnx.Close()
     End Sub
 
     ''' <summary>Raises a control's event as the user's mouse or keyboard would (OnMouseDown...).</summary>
     Private Shared Sub Declencher(ByVal c As Control, ByVal methode As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(methode, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
+        Fenetres.Declencher(c, methode, e)
         Attendre(100)
     End Sub
 
@@ -230,7 +223,7 @@ Public Class RegieTests
             Assert.Equal({"101", "103"}, Identifiants())
 
             ' With the ATQ chosen as identifier (Selecteurs, read by DLookup), its last 4 digits.
-            Executer("UPDATE Selecteurs SET Selection = ?", {"4"})
+            ExecuterLignes("UPDATE Selecteurs SET Selection = ?", {"4"})
             principale.CBpasse.SelectedItem = "3"
             Assert.Equal({"0102", "0103", "101", "103"}, Identifiants())
 
@@ -300,7 +293,7 @@ Public Class RegieTests
         TroupeauRegie("GRILLE")
         ' 30 more animals with a task tomorrow: 33 rows, two pages of 30.
         For ranid As Integer = 11 To 40
-            Executer("INSERT INTO Regie (Ind, Ranid, ID, Datee, TypeAction, Detail, Etat, Periode) VALUES (?, ?, ?, ?, 'RE', 'Parage', '', 'future')",
+            ExecuterLignes("INSERT INTO Regie (Ind, Ranid, ID, Datee, TypeAction, Detail, Etat, Periode) VALUES (?, ?, ?, ?, 'RE', 'Parage', '', 'future')",
                      {100 + ranid, ranid, CStr(ranid), Aujourdhui + 1})
         Next
         Dim principale As Form1 = OuvrirForm1()
@@ -345,7 +338,7 @@ Public Class RegieTests
     <Fact>
     Public Sub L_assistant_inscrit_la_chaleur_et_l_annulation_aux_animaux_coches()
         TroupeauRegie("GRILLE")
-        Executer("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'OvSynch', 'Synchronisation', ?)", {"GNRH\X|7\PF2A\X|2\GNRH\"})
+        ExecuterLignes("INSERT INTO Protocole (Ind, Nom, Description, Protocole) VALUES (1, 'OvSynch', 'Synchronisation', ?)", {"GNRH\X|7\PF2A\X|2\GNRH\"})
         Dim principale As Form1 = OuvrirForm1()
         Try
             ' Today's heat of 101 (third row): heat chosen, insemination tried, protocol viewed.
