@@ -9,6 +9,29 @@ Public Module Fenetres
         Guetter(Function(f) TypeOf f Is T, Sub(f) action(DirectCast(f, T)))
     End Sub
 
+    ' The dialogs that the test answered through Dialogue. Mono's ShowDialog makes the active
+    ' window their owner without listing them in its OwnedForms; one left to the finalizer lays out
+    ' its owner there, whose fonts may already be finalized, and the exception ends the process.
+    Private ReadOnly dialogues As New List(Of Form)
+
+    ''' <summary>Repondre, keeping the dialog to dispose of with the main window (FermerForm1).</summary>
+    Public Sub Dialogue(Of T As Form)(ByVal action As Action(Of T))
+        Repondre(Of T)(Sub(f)
+                           dialogues.Add(f)
+                           action(f)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Closes the dialogs answered through Dialogue, then the main window, and leaves no grid of it in Module1.</summary>
+    Public Sub FermerForm1(ByVal principale As Form1)
+        For Each f As Form In dialogues
+            f.Dispose()
+        Next
+        dialogues.Clear()
+        principale.Dispose()
+        Module1.DGRegie = Nothing
+    End Sub
+
     ''' <summary>
     ''' Runs action on the first visible form whose type is named nom, as Repondre does for a type:
     ''' Mono's message box and file or print dialogs are forms of its own non-public types.

@@ -58,26 +58,6 @@ Public Class GraphiqueTests
         Return String.Join(" ", liste)
     End Function
 
-    ' The dialogs that the test answered, disposed when it ends (Mono's finalizer would lay them
-    ' out after their owner's fonts were freed, and end the process).
-    Private ReadOnly dialogues As New List(Of Form)
-
-    ''' <summary>Fenetres.Repondre, keeping the dialog to dispose of when the test ends.</summary>
-    Private Sub Dialogue(Of T As Form)(ByVal action As Action(Of T))
-        Repondre(Of T)(Sub(f)
-                           dialogues.Add(f)
-                           action(f)
-                       End Sub)
-    End Sub
-
-    Private Sub Fermer(ByVal principale As Form1)
-        For Each f As Form In dialogues
-            f.Dispose()
-        Next
-        principale.Dispose()
-        Module1.DGRegie = Nothing
-    End Sub
-
     <Fact>
     Public Sub Le_panneau_d_options_change_ce_que_le_graphique_dessine()
         TroupeauDeProduction()
@@ -125,7 +105,7 @@ Public Class GraphiqueTests
                 "1.1:10=25/1 1.1:40=28/1 1.1:90=27/1",
                 "1.1:10=25/1 1.1:40=28/1 1.1:90=27/1 1.M:10=32/1 1.M:20=30/1 1.M:40=38/1 1.M:50=35/1 1.M:70=36/1"}, vus.ToArray())
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -197,7 +177,7 @@ Public Class GraphiqueTests
             boutons.ButtonOpen.PerformClick()
             Assert.Equal(New Object() {"Lait du troupeau", False, avant}, New Object() {g.getTitre, boutons.afficherLegende, Points(g)})
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
             Directory.Delete(dossier, True)
         End Try
     End Sub
@@ -247,7 +227,7 @@ Public Class GraphiqueTests
             Assert.True(Encre(seul) > 1000)
         Finally
             If popup IsNot Nothing Then popup.Dispose()
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 End Class

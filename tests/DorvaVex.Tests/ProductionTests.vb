@@ -63,28 +63,6 @@ Public Class ProductionTests
         Return liste
     End Function
 
-    ' The dialogs that the test answered. Mono's ShowDialog makes the active window their owner
-    ' without listing them in its OwnedForms; one left to the finalizer lays out its owner there,
-    ' whose fonts may already be finalized, and the exception ends the process.
-    Private ReadOnly dialogues As New List(Of Form)
-
-    ''' <summary>Fenetres.Repondre, keeping the dialog to dispose of when the test ends.</summary>
-    Private Sub Dialogue(Of T As Form)(ByVal action As Action(Of T))
-        Repondre(Of T)(Sub(f)
-                           dialogues.Add(f)
-                           action(f)
-                       End Sub)
-    End Sub
-
-    ' Closes the dialogs, then the main window, and leaves no grid of it in Module1.
-    Private Sub Fermer(ByVal principale As Form1)
-        For Each f As Form In dialogues
-            f.Dispose()
-        Next
-        principale.Dispose()
-        Module1.DGRegie = Nothing
-    End Sub
-
     <Fact>
     Public Sub Un_controle_s_enregistre_et_s_efface_depuis_la_fenetre_principale()
         TroupeauDeProduction()
@@ -121,7 +99,7 @@ Public Class ProductionTests
             Assert.Equal(0, Lire("SELECT * FROM Production WHERE RAnID = 1 AND DateP = " & Aujourdhui).Rows.Count)
             Assert.Equal(5, CType(principale.DGProduction.DataSource, DataTable).Rows.Count)
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -161,7 +139,7 @@ Public Class ProductionTests
             principale.MenuItem6.PerformClick()
             Assert.Equal(New String() {mois & ":5400/3.9/3.2/210", "|", mois & ":5500/3.9/3.2/210", "|", "|"}, lignes.ToArray())
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -175,7 +153,7 @@ Public Class ProductionTests
             ' Last year's tests (all but the two of 480 and 450 days ago), by JEL in steps of 10.
             Assert.Equal(New String() {"0:10=28.5/2", "0:40=33/2", "0:70=36/1", "0:90=27/1"}, Points(principale.DsaGraphProd1).ToArray())
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -191,7 +169,7 @@ Public Class ProductionTests
             Assert.Equal(1, principale.DsaGraphProd2.NumeroAnimal)
             Assert.Equal(New String() {"2:10=32/1", "2:40=38/1", "2:70=36/1"}, Points(principale.DsaGraphProd2).ToArray())
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 End Class

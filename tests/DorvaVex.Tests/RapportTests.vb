@@ -59,20 +59,6 @@ Public Class RapportTests
         Return principale
     End Function
 
-    ' The dialogs that the test answered. Mono's ShowDialog makes the active window their owner
-    ' without listing them in its OwnedForms; one left to the finalizer lays out its owner there,
-    ' whose fonts may already be finalized, and the exception ends the process.
-    Private ReadOnly dialogues As New List(Of Form)
-
-    ''' <summary>Closes the dialogs, then the main window, and leaves no grid of it in Module1.</summary>
-    Private Sub Fermer(ByVal principale As Form1)
-        For Each f As Form In dialogues
-            f.Dispose()
-        Next
-        principale.Dispose()
-        Module1.DGRegie = Nothing
-    End Sub
-
     ''' <summary>A control of the main window by name (FormRapp's controls are borrowed there).</summary>
     Private Shared Function Controle(Of T As Control)(ByVal principale As Form1, ByVal nom As String) As T
         Return DirectCast(principale.Controls.Find(nom, True)(0), T)
@@ -138,7 +124,7 @@ Public Class RapportTests
             Assert.Equal(New String() {Nothing, "\201\4\" & Jour(5) & "\C\|" & Jour(-4) & "\PF2A"}, ModuleRapport.TableResul)
             Assert.Equal(1, AnimauxDessines(principale))
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -151,7 +137,7 @@ Public Class RapportTests
             Assert.Equal(New String() {Nothing, "\101\1\" & Jour(20) & "\S\" & Format(Date.Today.AddDays(-20), "dd-MM-yyyy"), "\102\2\" & Jour(12) & "\C\"}, ModuleRapport.TableResul)
             Assert.Equal(2, AnimauxDessines(principale))
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -174,7 +160,7 @@ Public Class RapportTests
             Assert.Equal(13, registre.Count)
             Assert.Equal(13, LignesDessinees(principale))
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -200,7 +186,7 @@ Public Class RapportTests
             Next
             Assert.Equal(liste.Count, LignesDessinees(principale))
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -220,7 +206,7 @@ Public Class RapportTests
             Assert.DoesNotContain(registre, Function(l) l.StartsWith("20|"))
             Assert.Equal(2, registre.FindAll(Function(l) l.StartsWith("50|")).Count)
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -241,7 +227,7 @@ Public Class RapportTests
             Attendre()
             Assert.Equal(76 - (pages.Items.Count - 1) * parPage, LignesDessinees(principale))
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -274,7 +260,7 @@ Public Class RapportTests
             Assert.Equal(ModuleRapport.das1.Tables("Tout").Rows.Count, ModuleRapport.IndRowIMP)
             Assert.Equal(2, ModuleRapport.NoDePage)
         Finally
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
@@ -293,10 +279,7 @@ Public Class RapportTests
         Try
             Choisir(principale, 2)
             Dim messages As New List(Of String)
-            Repondre(Of FormXML)(Sub(f)
-                                      dialogues.Add(f)
-                                      f.BtOK.PerformClick()
-                                  End Sub)
+            Dialogue(Of FormXML)(Sub(f) f.BtOK.PerformClick())
             Dim erreur As EventHandler = Nothing
             ' Yes to showing the file; a message after that would be an error.
             Dim question As EventHandler = RepondreMessage(DialogResult.Yes, Sub(t)
@@ -334,7 +317,7 @@ Public Class RapportTests
             Assert.Equal(2, xml.SelectNodes("/Interface/Males").Count)
         Finally
             Environment.SetEnvironmentVariable("PATH", chemin)
-            Fermer(principale)
+            FermerForm1(principale)
         End Try
     End Sub
 
