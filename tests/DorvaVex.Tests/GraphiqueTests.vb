@@ -39,7 +39,7 @@ Public Class GraphiqueTests
     ''' The points of the chart's series as its saved settings (.dsg) hold them: subject,
     ''' lactation (M for the herd average), days or month, value and number of tests.
     ''' </summary>
-    Private Shared Function Points(ByVal graphique As DSAGraphProd) As String
+    Friend Shared Function Points(ByVal graphique As DSAGraphProd) As String
         Dim flux As New MemoryStream
         Dim ecrivain As New StreamWriter(flux)
         graphique.sauvegarderXML(ecrivain)

@@ -273,6 +273,17 @@ Public Class InventaireTests
         End Try
     End Sub
 
+    ''' <summary>The print preview that bouton opens, closed once it has shown.</summary>
+    Private Shared Function OuvrirApercu(ByVal bouton As Button) As FormImpression
+        Dim vu As FormImpression = Nothing
+        Repondre(Of FormImpression)(Sub(f)
+                                        vu = f
+                                        f.Close()
+                                    End Sub)
+        bouton.PerformClick()
+        Return vu
+    End Function
+
     <Fact>
     Public Sub Un_inventaire_s_affiche_en_apercu()
         Dim principale As Form1 = OuvrirTroupeau()
@@ -280,12 +291,7 @@ Public Class InventaireTests
             principale.MenuItemEcranInventaires.PerformClick()
             CreerInventaire(principale, "Essai", "Numero", {"Numero", "Nom"})
             Ouvrir(principale, "Custom_Essai")
-            Dim apercu As FormImpression = Nothing
-            Repondre(Of FormImpression)(Sub(f)
-                                            apercu = f
-                                            f.Close()
-                                        End Sub)
-            principale.Bt_inven_apercu.PerformClick()
+            Dim apercu As FormImpression = OuvrirApercu(principale.Bt_inven_apercu)
             Assert.Equal("Résultats de l'inventaire: Custom_Essai", apercu.Titre_Rapp)
             Assert.Equal("de 1", apercu.Label2.Text)
             Assert.Equal({"Identifiant", "Nom", "Numero"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})
@@ -391,12 +397,7 @@ Public Class InventaireTests
         Try
             principale.MenuItemEcranREcherche.PerformClick()
             Chercher(principale, "VELA")
-            Dim apercu As FormImpression = Nothing
-            Repondre(Of FormImpression)(Sub(f)
-                                            apercu = f
-                                            f.Close()
-                                        End Sub)
-            principale.BTRecher_apercu.PerformClick()
+            Dim apercu As FormImpression = OuvrirApercu(principale.BTRecher_apercu)
             Assert.Equal("Résultats de la recherche conditionelle", apercu.Titre_Rapp)
             Assert.Equal("de 1", apercu.Label2.Text)
             Assert.Equal({"Animal", "Date", "Événement"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})

@@ -1,7 +1,5 @@
 ' Production tests, the bulk tank, and the production charts (RentaRen) drawn from them, run from
 ' the main window on a herd with calvings and production tests.
-Imports System.IO
-Imports System.Xml
 Imports RentaRen
 
 Public Class ProductionTests
@@ -44,24 +42,6 @@ Public Class ProductionTests
                      CInt(c(0)), Aujourdhui - CInt(c(1)), c(2), c(3), c(4), c(5), c(6), Aujourdhui - CInt(c(7)))
         Next
     End Sub
-
-    ''' <summary>The points of the chart's series, as its saved settings (.dsg) hold them.</summary>
-    Private Shared Function Points(ByVal graphique As DSAGraphProd) As List(Of String)
-        Dim flux As New MemoryStream
-        Dim ecrivain As New StreamWriter(flux)
-        graphique.sauvegarderXML(ecrivain)
-        ecrivain.Flush()
-        flux.Position = 0
-        Dim doc As New XmlDocument
-        doc.Load(flux)
-        Dim liste As New List(Of String)
-        For Each serie As XmlElement In doc.GetElementsByTagName("Serie")
-            For Each p As XmlElement In serie.GetElementsByTagName("POINT")
-                liste.Add(serie.GetAttribute("LACTATION") & ":" & p.GetAttribute("temps") & "=" & Math.Round(CDbl(p.GetAttribute("valeur")), 2) & "/" & p.GetAttribute("nbObs"))
-            Next
-        Next
-        Return liste
-    End Function
 
     <Fact>
     Public Sub Un_controle_s_enregistre_et_s_efface_depuis_la_fenetre_principale()
@@ -151,7 +131,7 @@ Public Class ProductionTests
             principale.BTGraph.PerformClick()
             Attendre()
             ' Last year's tests (all but the two of 480 and 450 days ago), by JEL in steps of 10.
-            Assert.Equal(New String() {"0:10=28.5/2", "0:40=33/2", "0:70=36/1", "0:90=27/1"}, Points(principale.DsaGraphProd1).ToArray())
+            Assert.Equal("1.0:10=28.5/2 1.0:40=33/2 1.0:70=36/1 1.0:90=27/1", GraphiqueTests.Points(principale.DsaGraphProd1))
         Finally
             FermerForm1(principale)
         End Try
@@ -167,7 +147,7 @@ Public Class ProductionTests
             principale.BTEntre.PerformClick()
             Attendre()
             Assert.Equal(1, principale.DsaGraphProd2.NumeroAnimal)
-            Assert.Equal(New String() {"2:10=32/1", "2:40=38/1", "2:70=36/1"}, Points(principale.DsaGraphProd2).ToArray())
+            Assert.Equal("1.2:10=32/1 1.2:40=38/1 1.2:70=36/1", GraphiqueTests.Points(principale.DsaGraphProd2))
         Finally
             FermerForm1(principale)
         End Try
