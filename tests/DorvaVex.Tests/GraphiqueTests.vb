@@ -11,28 +11,11 @@ Public Class GraphiqueTests
     ' Today as the program's day number (days since 31-12-1840).
     Private Shared ReadOnly Aujourdhui As Integer = Jour(0)
 
-    ''' <summary>
-    ''' A herd of two cows with their production tests: animal, days before today, milk, fat, and
-    ''' days before today of the calving. Cow 101 calved 500 and 100 days ago (lactations 1 and
-    ''' 2), cow 102 150 days ago (lactation 1).
-    ''' </summary>
+    ''' <summary>The production tests' herd (two cows, their calvings and production tests).</summary>
     Private Shared Sub TroupeauDeProduction()
-        NouveauTroupeau("809")
+        ProductionTests.TroupeauDeProduction()
         ' Mono's file dialogs open on the desktop folder, and warn and wait where there is none.
         IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
-        Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
-        Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
-        For Each velage As Integer() In New Integer()() {New Integer() {1, 500, 1}, New Integer() {1, 100, 2}, New Integer() {2, 150, 1}}
-            Executer("INSERT INTO Velage (RAnID, DateV, Lact) VALUES (?, ?, ?)", velage(0), Aujourdhui - velage(1), velage(2))
-            Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (?, ?, 'VELA', '')", velage(0), Aujourdhui - velage(1))
-        Next
-        For Each c As Double() In New Double()() {
-                New Double() {1, 480, 30, 4.1, 500}, New Double() {1, 450, 35, 3.9, 500},
-                New Double() {1, 90, 32, 4.2, 100}, New Double() {1, 60, 38, 3.8, 100}, New Double() {1, 30, 36, 3.7, 100},
-                New Double() {2, 140, 25, 4.4, 150}, New Double() {2, 110, 28, 4.0, 150}, New Double() {2, 60, 27, 3.9, 150}}
-            Executer("INSERT INTO Production (RAnID, DateP, Lait, Gras, Proteine, CCS, Uree, DateV) VALUES (?, ?, ?, ?, 3.2, 100, 10, ?)",
-                     CInt(c(0)), Aujourdhui - CInt(c(1)), c(2), c(3), Aujourdhui - CInt(c(4)))
-        Next
     End Sub
 
     ''' <summary>

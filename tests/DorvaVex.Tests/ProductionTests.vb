@@ -29,7 +29,7 @@ Public Class ProductionTests
     End Function
 
     ''' <summary>A new herd with two cows, their calvings (Velage and VELA events) and Controles.</summary>
-    Private Shared Sub TroupeauDeProduction()
+    Friend Shared Sub TroupeauDeProduction()
         NouveauTroupeau("808")
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (1, '101', 'Belle', 'L', 2, 0, 'F', ?)", Aujourdhui - 1500)
         Executer("INSERT INTO Animal (AnID, Numero, Nom, Statut, Lact, VelaDepart, Sexe, Nais) VALUES (2, '102', 'Douce', 'L', 1, 0, 'F', ?)", Aujourdhui - 900)
