@@ -86,7 +86,7 @@ Partial Public Class Form1
         End Try
 
         Try
-            ValidPasTaureaux = LireDANSINI("ValidPasTaureaux", "True")
+            ValidPasTaureaux = LireRegistre("Software\\WELRIMEX\\DSALP\\", "ValidPasTaureaux", "True")
             ''Obtenir la valeur du ATQ4
         Catch ex As Exception
             ValidPasTaureaux = "True"

@@ -200,12 +200,12 @@ Public Class Form_CreerAnimal
             End If
         End If
 
-        ' Builds the NAIS event info as key|value pieces joined by a backslash. Comment "calme"
-        ' with long name "BELLE" gives COM|calme\VEN|BELLE, and the long name alone gives
-        ' \VEN|BELLE. This is why the KeyPress filters of both boxes reject | and \.
+        ' Builds the NAIS event info as key|value pieces, each closed by a backslash. Comment
+        ' "calme" with long name "BELLE" gives COM|calme\VEN|BELLE\, and the long name alone gives
+        ' VEN|BELLE\. This is why the KeyPress filters of both boxes reject | and \.
         Dim Vinfo As String
-        If TBCom.Text <> "" Then Vinfo = "COM|" & Me.TBCom.Text
-        If TB_nomcomplet.Text <> "" Then Vinfo = Vinfo & "\VEN|" & Me.TB_nomcomplet.Text
+        If TBCom.Text <> "" Then Vinfo = "COM|" & Me.TBCom.Text & "\"
+        If TB_nomcomplet.Text <> "" Then Vinfo = Vinfo & "VEN|" & Me.TB_nomcomplet.Text & "\"
 
         If Me.TBNum1.Text <> "" Then
             CreerAnimal(Me.TBNum1.Text, Me.TBNom1.Text, Me.TBcontrol.Text, Me.TBATQ1.Text, NaisFinale.ToString(), CStr(jac), Vinfo)

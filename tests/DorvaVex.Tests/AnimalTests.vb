@@ -524,6 +524,8 @@ Public Class AnimalTests
                                                   c.TBDate.Text = Format(Date.Today.AddDays(-400), "dd-MM-yyyy")
                                                   c.TBNum1.Text = "104"
                                                   c.TBNom1.Text = "Neuve"
+                                                  c.TBCom.Text = "calme"
+                                                  c.TB_nomcomplet.Text = "Beauchamp Cannelle"
                                                   c.CBDateAchat.Checked = True
                                                   c.TBdateACH.Text = Format(Date.Today.AddDays(-5), "dd-MM-yyyy")
                                                   c.BT_OK.PerformClick()
@@ -535,6 +537,12 @@ Public Class AnimalTests
                 Assert.NotNull(Info(CInt(anid), "NAIS", Date.Today.AddDays(-400)))
                 Assert.NotNull(Info(CInt(anid), "ACH", Date.Today.AddDays(-5)))
                 Assert.Contains("104", Liste(f.CBLookFor.Items))
+                ' Its identification, confirmed unchanged, keeps the comment and the long name.
+                f.CBLookFor.SelectedItem = "104"
+                r.Sur(Of FormIdentification)(Sub(i) i.BTOK.PerformClick())
+                f.MenuItemIdentification.PerformClick()
+                Attendre()
+                Assert.Equal("COM|calme\VEN|Beauchamp Cannelle\", Info(CInt(anid), "NAIS", Date.Today.AddDays(-400)))
                 Assert.Empty(r.Textes)
                 ' A number already used is refused.
                 r.Sur(Of Form_CreerAnimal)(Sub(c)

@@ -290,10 +290,14 @@ Public Class OutilsTests
         Troupeau("605")
         Executer("INSERT INTO Evenement (RAnID, DateE, Eve, Info) VALUES (1, " & Jour(0) & ", 'RVET', 'COM|Visite\')")
         EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "LOV", "TOUT")
+        ' The bull-number check, turned off by an earlier Options (a checked box stores "False").
+        EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "ValidPasTaureaux", "False")
         Dim principale As Form1 = OuvrirForm1()
         Try
-            Dim couleur As Color
+            Dim couleur As Color, validTaureaux As Boolean
             Sur(Of Form_Options)(Sub(f)
+                                          validTaureaux = f.CBValidTaureaux.Checked
+                                          f.CBValidTaureaux.Checked = False
                                           f.CBListeCodes.Checked = Not principale.CBDictio.Visible
                                           f.CBBarreTitre.Checked = False
                                           f.Button4.PerformClick()
@@ -306,6 +310,8 @@ Public Class OutilsTests
             principale.MenuItem17.PerformClick()
             Assert.Equal("DEUX_ANS", LireRegistre("Software\\WELRIMEX\\DSALP\\", "LOV", ""))
             Assert.Equal("CarreVide", LireRegistre("Software\\WELRIMEX\\DSALP\\", "PointRegie", ""))
+            Assert.True(validTaureaux)
+            Assert.Equal("True", LireRegistre("Software\\WELRIMEX\\DSALP\\", "ValidPasTaureaux", ""))
             Assert.Equal(couleur.ToArgb(), CInt(LireRegistre("Software\\WELRIMEX\\DSALP\\", "Skin", 0)))
             Assert.Equal(couleur, principale.BackColor)
             Assert.Equal(codesVisibles, principale.CBDictio.Visible)
