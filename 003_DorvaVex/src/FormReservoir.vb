@@ -102,9 +102,8 @@ Public Class FormReservoir
 
 
         ' The literal 01 takes the place of the day, so the box always starts on the first of the
-        ' current month. On 17 March 2024 it becomes 01/03/2024, and the slash follows the
-        ' culture's date separator.
-        TBDate.Text = Format(Date.Today, "01/MM/yyyy")
+        ' current month. On 17 March 2024 it becomes 01-03-2024, in the grid's dd-MM-yyyy form.
+        TBDate.Text = Format(Date.Today, "01-MM-yyyy")
         Me.Cursor = Cursors.Default
 
         ' When Barre is set, the form is view-only: both buttons that write to the database are

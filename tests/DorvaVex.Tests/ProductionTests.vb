@@ -88,6 +88,10 @@ Public Class ProductionTests
         TroupeauDeProduction()
         Dim principale As Form1 = OuvrirForm1()
         Dim mois As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(Today, "01-MM-yyyy")))
+        ' Last month's analysis, stored earlier.
+        Dim avant As Date = Today.AddMonths(-1)
+        Dim moisAvant As Integer = CInt(Module1.ClassDSADate.DateToJulien(Format(avant, "01-MM-yyyy")))
+        Executer("INSERT INTO Reservoir (DateR, Lait, Gras, Proteine, CCS) VALUES (?, 5000, 3.8, 3.1, 200)", moisAvant)
         Dim lignes As New List(Of String)
         Dim lireMois As Action = Sub()
                                      For Each r As DataRow In Lire("SELECT * FROM Reservoir").Rows
@@ -96,7 +100,7 @@ Public Class ProductionTests
                                      lignes.Add("|")
                                  End Sub
         Try
-            ' Entrée > réservoir: this month's analysis is added, then changed, then removed.
+            ' Entrée > réservoir: this month's analysis is added, last month's changed, then this month's removed.
             Dialogue(Of FormReservoir)(Sub(f)
                                            f.TBLait.Text = "5400"
                                            f.TBGras.Text = "3.9"
@@ -104,9 +108,9 @@ Public Class ProductionTests
                                            f.TBCCS.Text = "210"
                                            f.BTEnregistrer.PerformClick()
                                            lireMois()
-                                           ' The month typed again in the date box, which loads it on leaving.
+                                           ' Last month typed over the proposed date's digits, which loads it on leaving.
                                            f.TBDate.Focus()
-                                           f.TBDate.Text = Format(Today, "01-MM-yyyy")
+                                           f.TBDate.Text = f.TBDate.Text.Substring(0, 3) & Format(avant, "MM") & f.TBDate.Text.Substring(5, 1) & Format(avant, "yyyy")
                                            f.TBLait.Focus()
                                            f.TBLait.Text = "5500"
                                            f.BTEnregistrer.PerformClick()
@@ -117,7 +121,7 @@ Public Class ProductionTests
                                            f.BTAnnuler.PerformClick()
                                        End Sub)
             principale.MenuItem6.PerformClick()
-            Assert.Equal(New String() {mois & ":5400/3.9/3.2/210", "|", mois & ":5500/3.9/3.2/210", "|", "|"}, lignes.ToArray())
+            Assert.Equal(New String() {moisAvant & ":5000/3.8/3.1/200", mois & ":5400/3.9/3.2/210", "|", moisAvant & ":5500/3.8/3.1/200", mois & ":5400/3.9/3.2/210", "|", moisAvant & ":5500/3.8/3.1/200", "|"}, lignes.ToArray())
         Finally
             FermerForm1(principale)
         End Try
