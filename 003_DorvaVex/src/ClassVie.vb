@@ -73,9 +73,10 @@ Public Class ClassVie
     Public Sub New()
         Width = 800
         Height = 264
-        ' This file becomes the drawing surface. fond and AfficheGraphique call Graphics.FromImage
-        ' on it, so the control cannot draw without it.
-        Image = Image.FromFile("C:\DorvaVex\canvaslong.jpg")
+        ' A 32-bit copy of this file becomes the drawing surface (Mono's double-buffered paint shows
+        ' nothing of a 24-bit JPEG covering the whole control). fond and AfficheGraphique call
+        ' Graphics.FromImage on it, so the control cannot draw without it.
+        Image = New Bitmap(Image.FromFile("C:\DorvaVex\canvaslong.jpg"))
 
         LB_flot.BackColor = Drawing.Color.White
         LB_dateF.BackColor = Drawing.Color.White

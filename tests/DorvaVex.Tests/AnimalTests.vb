@@ -611,11 +611,17 @@ Public Class AnimalTests
         Using r As New Repondeur
             Dim f As Form1 = Dossier("101")
             Try
-                ' FormZ: the health list, the points of the life graph from the year before last, and
-                ' a year back.
-                Dim sante, points, annee, anneePassee As Integer
+                ' FormZ: the health list, the points of the life graph from the year before last, its
+                ' background on the screen as drawn in its picture, and a year back.
+                Dim sante, points, annee, anneePassee, ecran, fond As Integer
                 r.Sur(Of FormZ)(Sub(z)
                                        sante = z.unDS.Items.Count
+                                       Attendre()
+                                       Using b As New Drawing.Bitmap(1, 1), g As Drawing.Graphics = Drawing.Graphics.FromImage(b)
+                                           g.CopyFromScreen(z.uneVie.PointToScreen(New Drawing.Point(2, 100)), Drawing.Point.Empty, b.Size)
+                                           ecran = b.GetPixel(0, 0).ToArgb()
+                                       End Using
+                                       fond = CType(z.uneVie.Image, Drawing.Bitmap).GetPixel(2, 100).ToArgb()
                                        points = z.uneVie.Controls.OfType(Of Button)().Count()
                                        annee = ClassVie.AnDepart
                                        z.BtPasse.PerformClick()
@@ -626,6 +632,7 @@ Public Class AnimalTests
                 Attendre()
                 Assert.Equal(3, sante)
                 Assert.Equal(2, points)
+                Assert.Equal(fond, ecran)
                 Assert.Equal(Year(Date.Today) - 2, annee)
                 Assert.Equal(annee - 1, anneePassee)
                 ' Form_Zone from the chosen line, scrolled by 365, 30, 7 and 1 days.
