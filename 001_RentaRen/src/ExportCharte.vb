@@ -4,11 +4,10 @@ Imports System.IO
 
 
 ''' <summary>
-''' Exports a rendered chart, either as an image saved to a file or an enhanced metafile put on
-''' the clipboard, or as XML or CSV text written by the control and data objects. The clipboard
-''' path uses the control's screen device context only to create the metafile. Both redraw the
-''' chart through GraphProdCharte.afficher, so the export is a copy made apart from the
-''' on-screen drawing.
+''' Exports a rendered chart, either as an image saved to a file or put on the clipboard, or as
+''' XML or CSV text written by the control and data objects. Both image paths redraw the chart
+''' through GraphProdCharte.afficher, so the export is a copy made apart from the on-screen
+''' drawing.
 ''' </summary>
 Public Class ExportCharte
 
@@ -51,28 +50,17 @@ Public Class ExportCharte
     Public Shared Sub sendToClipboard(ByRef controle As DSAGraphProd, ByRef charte As GraphProdCharte, ByVal taille As Size)
         If charte Is Nothing = False Then
 
-            'On obtient un graphique du controle
-            Dim g As Graphics = controle.CreateGraphics
+            ' The chart is drawn on a white bitmap of its size, as for the image exports (Mono's
+            ' GDI+ records nothing in a metafile)
+            Dim image As New Bitmap(taille.Width, taille.Height)
+            Dim g As Graphics = Graphics.FromImage(image)
+            g.Clear(Color.White)
 
-            ' Create the Metafile
-            Dim hdc As IntPtr = g.GetHdc
-            Dim metaFile As Metafile = New Metafile(hdc, EmfType.EmfOnly)
-            g.ReleaseHdc(hdc)
-
-            'on crée un metafile en dessinnant à l'aide du graphique sous-jacent au controle
-            g.Dispose()
-            g = Graphics.FromImage(metaFile)
-
-            'on dessine le metafile à l'aide du graphique qui dessine sur le contrôle
             charte.afficher(g, taille)
-            ' Disposing the Graphics ends the metafile recording, which has to happen before the
-            ' metafile is handed to the clipboard helper.
             g.Dispose()
 
-
-            ' put the Metafile ' we created earlier on the clipboard, copying the 
-            ' bits from the source 'to the handle as a .emf format image
-            ClipboardMetafileHelper.PutEnhMetafileOnClipboard(controle.Handle, metaFile)
+            ' put the image on the clipboard
+            Clipboard.SetImage(image)
 
         Else
             Throw New Exception("L'objet charte est Nothing")

@@ -109,10 +109,14 @@ Public Class GraphiqueTests
                 b.PerformClick()
             Next
             Assert.Equal(New Boolean() {False, True, True, True, False}, New Boolean() {g.afficherLegende, g.afficherGrilleX, g.afficherGrilleY1, g.afficherGrilleY2, g.afficherTitres})
-            ' The clipboard (Mono's clipboard gives no image back, but tells that it holds one).
+            ' The clipboard holds the chart at its size (Mono's clipboard hands no image back, so
+            ' its store is read).
             Clipboard.Clear()
             boutons.ButtonClipboard.PerformClick()
-            Assert.True(Clipboard.ContainsImage())
+            Dim presse As Object = GetType(Clipboard).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Clipboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+            Dim copie As Bitmap = presse.GetType().GetField("image_source", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(presse)
+            Assert.Equal(New Size(800, 600), copie.Size)
+            Assert.True(Encre(copie) > 1000)
             Dialogue(Of FormModifierTitres)(Sub(f)
                                                 f.TextBoxTitre.Text = "Lait du troupeau"
                                                 f.ButtonOK.PerformClick()
