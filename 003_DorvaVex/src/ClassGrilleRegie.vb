@@ -181,8 +181,10 @@ Public Class ClassGrilleRegie
             dap1.SelectCommand.Parameters.AddWithValue("@dateDebut", dateDebut)
             dap1.SelectCommand.Parameters.AddWithValue("@dateFin", dateFin)
             ' Fill adds rows to an existing table, so rows and columns are cleared first;
-            ' otherwise a reload would duplicate rows and keep the old schema.
+            ' otherwise a reload would duplicate rows and keep the old schema. The grid lets go of
+            ' the table meanwhile, so that it never keeps the rows of the emptied table.
             If Not das1.Tables(NomDelaTable) Is Nothing Then
+                Me.DataSource = Nothing
                 das1.Tables(NomDelaTable).Clear()
                 das1.Tables(NomDelaTable).Columns.Clear()
             End If

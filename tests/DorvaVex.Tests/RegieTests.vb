@@ -226,6 +226,12 @@ Public Class RegieTests
             ExecuterLignes("UPDATE Selecteurs SET Selection = ?", {"4"})
             principale.CBpasse.SelectedItem = "3"
             Assert.Equal({"0102", "0103", "101", "103"}, Identifiants())
+            ' A click on the reloaded grid's last row makes it current, and its cow the current animal.
+            Dim cellule As Rectangle = Module1.DGRegie.GetCellBounds(3, 1)
+            Declencher(Module1.DGRegie, "OnMouseDown", Souris(MouseButtons.Left, cellule.X + 2, cellule.Y + 2))
+            Declencher(Module1.DGRegie, "OnMouseUp", Souris(MouseButtons.Left, cellule.X + 2, cellule.Y + 2))
+            Assert.Equal(3, Module1.DGRegie.CurrentRowIndex)
+            Assert.Equal("3", Form1.vaani)
 
             ' Ctrl+F2 shows the wheel and Ctrl+F3 the grid again.
             Assert.Equal(Shortcut.CtrlF2, principale.MenuItem_Roulette.Shortcut)
