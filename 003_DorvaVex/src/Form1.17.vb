@@ -201,7 +201,9 @@ Partial Public Class Form1
 		lecommandBuilder1 = New OleDb.OleDbCommandBuilder(dap1)
 		Try
 			' Old rows are cleared so that Fill replaces the earlier results instead of adding to
-			' them.
+			' them. The grid lets go of the table meanwhile, so that it never keeps the rows of the
+			' emptied table.
+			DGRecherche.DataSource = Nothing
 			If Not das1.Tables("Recherche") Is Nothing Then das1.Tables("Recherche").Clear()
 			dap1.Fill(das1, "Recherche")
 

@@ -334,7 +334,7 @@ Partial Public Class Form1
         '
         'DGRecherche
         '
-        Me.DGRecherche.AlternatingBackColor = System.Drawing.SystemColors.WindowText
+        Me.DGRecherche.AlternatingBackColor = System.Drawing.SystemColors.Window
         Me.DGRecherche.CaptionBackColor = System.Drawing.SystemColors.Control
         Me.DGRecherche.CaptionForeColor = System.Drawing.SystemColors.InfoText
         Me.DGRecherche.CaptionText = "Résultat"

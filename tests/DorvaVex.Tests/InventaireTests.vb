@@ -396,6 +396,8 @@ Public Class InventaireTests
         Dim principale As Form1 = OuvrirTroupeau()
         Try
             principale.MenuItemEcranREcherche.PerformClick()
+            ' The second search of two in a row.
+            Chercher(principale, "SAIL")
             Chercher(principale, "VELA")
             Dim apercu As FormImpression = OuvrirApercu(principale.BTRecher_apercu)
             Assert.Equal("Résultats de la recherche conditionelle", apercu.Titre_Rapp)
