@@ -48,6 +48,9 @@ Public Class ClassGrilleMEDIC
 
 			dap1.SelectCommand = New OleDb.OleDbCommand("SELECT ind,Index,Desc,Flag , (select iif( mcode.desc is null ,'', mcode.desc)  from mcode   where  mcode.index=mid(medic.desc,1,instr(medic.desc,'|')-1)  ) as categorie  FROM medic ORDER BY Index   ", connexion)
 			If das1.Tables(NomDelaTable) IsNot Nothing Then
+				' The grid lets go of the table while it is emptied and filled again, so that it
+				' never keeps the rows of the emptied table.
+				Me.DataSource = Nothing
 				das1.Tables(NomDelaTable).Clear()
 				das1.Tables(NomDelaTable).Columns.Clear()
 

@@ -59,6 +59,9 @@ Public Class ClassGrilleTaureaux
 
 
             If das1.Tables(NomDelaTable) IsNot Nothing Then
+                ' The grid lets go of the table while it is emptied and filled again, so that it
+                ' never keeps the rows of the emptied table.
+                MyBase.DataSource = Nothing
                 das1.Tables(NomDelaTable).Clear()
                 das1.Tables(NomDelaTable).Rows.Clear()
                 das1.Tables(NomDelaTable).Columns.Clear()

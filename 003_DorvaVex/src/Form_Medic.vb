@@ -42,6 +42,9 @@ Public Class Form_Medic
             DGMedic.ajouterUnEnregistrement(n, m)
             DGMedic.ChargerLaTable()
         End If
+        ' The dialog is disposed once read: under Mono, a message box it showed keeps it as owner,
+        ' and the box's finalizer, run after the dialog's font is freed, ends the program.
+        f.Dispose()
     End Sub
 
     Private Sub BTDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTDelete.Click
@@ -86,6 +89,7 @@ Public Class Form_Medic
             DGMedic.modifierUnEnregistrement(m2, m1)
             DGMedic.ChargerLaTable()
         End If
+        fm.Dispose()
     End Sub
 
     Private Sub BTFermer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTFermer.Click

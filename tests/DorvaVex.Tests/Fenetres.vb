@@ -74,6 +74,15 @@ Public Module Fenetres
         ctl.GetType().GetMethod(methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Type() {e.GetType()}, Nothing).Invoke(ctl, New Object() {e})
     End Sub
 
+    ''' <summary>Clicks row ligne of a grid, in its second column, as the mouse would (button down, then up).</summary>
+    Public Sub Cliquer(ByVal grille As DataGrid, ByVal ligne As Integer)
+        Dim cellule As Drawing.Rectangle = grille.GetCellBounds(ligne, 1)
+        For Each methode As String In {"OnMouseDown", "OnMouseUp"}
+            Declencher(grille, methode, New MouseEventArgs(MouseButtons.Left, 1, cellule.X + 2, cellule.Y + 2, 0))
+        Next
+        Attendre(100)
+    End Sub
+
     Private Function Guetter(ByVal voulue As Func(Of Form, Boolean), ByVal action As Action(Of Form)) As EventHandler
         Dim guetteur As EventHandler = Nothing
         guetteur = Sub()

@@ -215,28 +215,36 @@ Public Class OutilsTests
                                                                              m.BT_OK.PerformClick()
                                                                          End Sub)
                                         f.BTInsert.PerformClick()
-                                        DGMedic.CurrentRowIndex = 0
                                         Sur(Of Form_Medic_Edition)(Sub(m)
-                                                                             m.TB_medicament.Text = "AMOXY"
+                                                                             m.TB_medicament.Text = "METACAM"
+                                                                             m.CB_Desc.SelectedIndex = 4
+                                                                             m.BT_OK.PerformClick()
+                                                                         End Sub)
+                                        f.BTInsert.PerformClick()
+                                        ' The second row, clicked, is modified.
+                                        Cliquer(DGMedic, 1)
+                                        Sur(Of Form_Medic_Edition)(Sub(m)
+                                                                             m.TB_medicament.Text = "TYLAN"
                                                                              m.BT_OK.PerformClick()
                                                                          End Sub)
                                         f.BTUpdate.PerformClick()
                                         f.BTFermer.PerformClick()
                                     End Sub)
             principale.MenuItemRegistreMedic.PerformClick()
-            Assert.Equal("AMOXY", Lire("SELECT [Index] FROM Medic"))
-            Assert.Equal("PEN|AMOXY", Lire("SELECT [Desc] FROM Medic"))
+            Assert.Equal("PEN|TYLAN", Lire("SELECT [Desc] FROM Medic WHERE [Index] = 'TYLAN'"))
+            Assert.Equal("2", Lire("SELECT COUNT(*) FROM Medic WHERE [Index] IN ('AMOXI', 'TYLAN')"))
             Assert.Equal(1, Messages.Count)
             Assert.Contains("même nom", Messages(0))
 
+            ' The first row, clicked after the modification, is deleted.
             Reponse = DialogResult.Yes
             Sur(Of Form_Medic)(Sub(f)
-                                        DGMedic.CurrentRowIndex = 0
+                                        Cliquer(DGMedic, 0)
                                         f.BTDelete.PerformClick()
                                         f.BTFermer.PerformClick()
                                     End Sub)
             principale.MenuItemRegistreMedic.PerformClick()
-            Assert.Equal("0", Lire("SELECT COUNT(*) FROM Medic"))
+            Assert.Equal("TYLAN", Lire("SELECT [Index] FROM Medic"))
         Finally
             principale.Dispose()
         End Try
@@ -257,7 +265,13 @@ Public Class OutilsTests
                                                                                    t.BT_OK.PerformClick()
                                                                                End Sub)
                                            f.BTInsert.PerformClick()
-                                           DGTaureaux.CurrentRowIndex = 0
+                                           Sur(Of Form_Taureaux_Edition)(Sub(t)
+                                                                                   t.TB_IDTaureau.Text = "11JE5678"
+                                                                                   t.BT_OK.PerformClick()
+                                                                               End Sub)
+                                           f.BTInsert.PerformClick()
+                                           ' The second row (by number), clicked, is modified.
+                                           Cliquer(DGTaureaux, 1)
                                            Sur(Of Form_Taureaux_Edition)(Sub(t)
                                                                                    lus.Add(t.TB_IDTaureau.Text)
                                                                                    lus.Add(t.CBFlag.Checked.ToString())
@@ -271,15 +285,16 @@ Public Class OutilsTests
             principale.MenuItemRegistreTaureaux.PerformClick()
             Assert.Equal({"HOCANM12345678", "True"}, lus)
             Assert.Equal("Taureau B", Lire("SELECT [Desc] FROM Taureaux WHERE ID = 'HOCANM12345678'"))
-            Assert.Equal("", Lire("SELECT Flag FROM Taureaux"))
+            Assert.Equal("", Lire("SELECT Flag FROM Taureaux WHERE ID = 'HOCANM12345678'"))
 
+            ' The first row, clicked after the modification, is deleted.
             Sur(Of Form_Taureaux)(Sub(f)
-                                           DGTaureaux.CurrentRowIndex = 0
+                                           Cliquer(DGTaureaux, 0)
                                            f.BTDelete.PerformClick()
                                            f.BTFermer.PerformClick()
                                        End Sub)
             principale.MenuItemRegistreTaureaux.PerformClick()
-            Assert.Equal("0", Lire("SELECT COUNT(*) FROM Taureaux"))
+            Assert.Equal("HOCANM12345678", Lire("SELECT ID FROM Taureaux"))
         Finally
             principale.Dispose()
         End Try

@@ -227,9 +227,7 @@ Public Class RegieTests
             principale.CBpasse.SelectedItem = "3"
             Assert.Equal({"0102", "0103", "101", "103"}, Identifiants())
             ' A click on the reloaded grid's last row makes it current, and its cow the current animal.
-            Dim cellule As Rectangle = Module1.DGRegie.GetCellBounds(3, 1)
-            Declencher(Module1.DGRegie, "OnMouseDown", Souris(MouseButtons.Left, cellule.X + 2, cellule.Y + 2))
-            Declencher(Module1.DGRegie, "OnMouseUp", Souris(MouseButtons.Left, cellule.X + 2, cellule.Y + 2))
+            Cliquer(Module1.DGRegie, 3)
             Assert.Equal(3, Module1.DGRegie.CurrentRowIndex)
             Assert.Equal("3", Form1.vaani)
 
