@@ -258,6 +258,13 @@ Partial Public Class Form1
         ' lists are rebuilt from the refreshed data.
         BT_ActualierGrilRegie_Click(sender, e)
         Load_listeAnimaux()
+        ' The reloaded list is put back on the animal chosen (on its first row when that animal left
+        ' it), and the views follow that row: rebound, Mono's grid stands on row 0 without raising
+        ' CurrentCellChanged.
+        For ligne As Integer = 0 To das1.Tables("animal").Rows.Count - 1
+            If DGAnimaux.Item(ligne, 0) = vaani Then DGAnimaux.CurrentRowIndex = ligne : Exit For
+        Next
+        If DGAnimaux.CurrentRowIndex = 0 Then DGAnimaux_CurrentCellChanged(DGAnimaux, Nothing)
         LOV.CreerTable_ListeDeChoix()
         Me.Cursor = Cursors.Default
     End Sub

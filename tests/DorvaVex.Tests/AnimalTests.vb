@@ -173,6 +173,15 @@ Public Class AnimalTests
                 Assert.Equal(CInt(largeurs(0)) + 1, largeurs.Length)
                 Assert.All(largeurs.Skip(1).Take(largeurs.Length - 2), Sub(l) Assert.Equal("30", l))
                 Assert.Single(r.Textes)
+                ' "Actualiser" keeps the animal chosen: the record shown and an entry typed there are 102's.
+                f.CBLookFor.SelectedItem = "102"
+                f.BTActualiserRoulette.PerformClick()
+                f.MenuItemEcranEntree.PerformClick()
+                Attendre()
+                Choisir(f, " ^")
+                Entrer(f, "CHAL", Date.Today)
+                Assert.NotNull(Info(2, "CHAL", Date.Today))
+                Choisir(f, " CHAL^")
             Finally
                 Fermer(f)
             End Try
