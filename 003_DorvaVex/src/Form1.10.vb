@@ -178,12 +178,15 @@ Partial Public Class Form1
 
         CBNotes.SelectedIndex = 0
         ' Row 0 is selected with the grid briefly disabled, and then the change handler is called
-        ' directly so that the views which depend on the current animal reflect that row.
-        DGAnimaux.CurrentRowIndex = 0
-        DGAnimaux.Enabled = False
-        DGAnimaux.Select(DGAnimaux.CurrentRowIndex)
-        DGAnimaux.Enabled = True
-        Call DGAnimaux_CurrentCellChanged(sender, e)
+        ' directly so that the views which depend on the current animal reflect that row. A new
+        ' herd has no animal in the list, and no row to select (Mono's grid refuses row 0 there).
+        If das1.Tables("animal").Rows.Count > 0 Then
+            DGAnimaux.CurrentRowIndex = 0
+            DGAnimaux.Enabled = False
+            DGAnimaux.Select(DGAnimaux.CurrentRowIndex)
+            DGAnimaux.Enabled = True
+            Call DGAnimaux_CurrentCellChanged(sender, e)
+        End If
 
         'Schedule the rapport date
 

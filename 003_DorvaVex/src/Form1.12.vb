@@ -221,7 +221,12 @@ Partial Public Class Form1
             BT_vueZone.Left = Bt_visuel.Left + BT_vueZone.Width + 10
             BT_vueZone.Top = 2
             'afficher sante
-            Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
+            If das1.Tables("animal").Rows.Count > 0 Then
+                Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
+            Else
+                ' A new herd has no animal in the list, and so no record to show.
+                LabelAucunAnimalSelectionne.Visible = True : PAEntre.Visible = False
+            End If
             'end afficher sante
             Select Case EcranActive
                 Case TypeEcranActive.Dossier_General
@@ -252,8 +257,9 @@ Partial Public Class Form1
             Label1.Text = "Accès aux ressources Internet" '14 02 04
 
             ' The address comes from the ATQ of the animal whose anid equals vaani.
-            ' DGAnimaux_CurrentCellChanged stores vaani from column 0 of the selected row.
-            frm_Internet.webNavigate(Module1.FetchUneLigne("Select ATQ From animal Where anid = " & vaani & " "), "navigation")
+            ' DGAnimaux_CurrentCellChanged stores vaani from column 0 of the selected row; a new
+            ' herd has no animal yet, and the page opened at start stays.
+            If vaani <> "" Then frm_Internet.webNavigate(Module1.FetchUneLigne("Select ATQ From animal Where anid = " & vaani & " "), "navigation")
 
         End If
         'fin de gestion du web navigate

@@ -115,9 +115,9 @@ Public Class Form1_Conteneur
 
     Sub CB_SiteWeb_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_SiteWeb.SelectedIndexChanged
         Dim vaATQ As String
-        ' Reads the ATQ of the animal whose anid is Form1.vaani; "BD_SiteWEB" is not "navigation",
-        ' so the journal branch can run.
-        vaATQ = FetchUneLigne("Select ATQ From animal Where anid = " & Form1.vaani & " ")
+        ' Reads the ATQ of the animal whose anid is Form1.vaani (none in a new herd, which has no
+        ' animal yet); "BD_SiteWEB" is not "navigation", so the journal branch can run.
+        If Form1.vaani <> "" Then vaATQ = FetchUneLigne("Select ATQ From animal Where anid = " & Form1.vaani & " ")
         webNavigate(vaATQ, "BD_SiteWEB")
     End Sub
 

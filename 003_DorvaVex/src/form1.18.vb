@@ -245,9 +245,11 @@ Partial Public Class Form1
                 IDIndex = 5
         End Select
         ' The current animal is captured and the cell-change handler is run by hand, with Nothing
-        ' as its arguments, before the list is reloaded.
-        vaani = DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0)
-        DGAnimaux_CurrentCellChanged(DGAnimaux, Nothing)
+        ' as its arguments, before the list is reloaded; a new herd's list has no animal yet.
+        If das1.Tables("animal").Rows.Count > 0 Then
+            vaani = DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0)
+            DGAnimaux_CurrentCellChanged(DGAnimaux, Nothing)
+        End If
         RefaireCalculRAPP = True
         ' On the health, production and general screens, the entry panel is hidden and the "no
         ' animal selected" label is shown, because after the refresh no record is loaded.

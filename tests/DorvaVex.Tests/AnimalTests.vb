@@ -570,6 +570,42 @@ Public Class AnimalTests
     End Sub
 
     <Fact>
+    Public Sub Un_nouveau_troupeau_s_ouvre_et_recoit_son_premier_animal()
+        NouveauDossier()
+        Using r As New Repondeur
+            r.Sur(Of Form_InstalFichier)(Sub(i)
+                                             i.TBIndicatif.Text = "12345" : i.TBNomTroupeau.Text = "Les Saules" : i.TBNomProducteur.Text = "Ferme Roy"
+                                             i.BTCreer.PerformClick()
+                                         End Sub)
+            Using installation As New Form_InstalFichier
+                installation.ShowDialog()
+            End Using
+            Dim f As Form1 = Ouvrir()
+            Try
+                ' The herd holds only its reserved animal, eliminated: the list is empty.
+                Assert.Equal("DSA-Laitier producteur / Les Saules  [Ferme Roy]", f.Text)
+                Assert.Equal(0, f.das1.Tables("animal").Rows.Count)
+                For Each ecran As MenuItem In {f.MenuItemEcranRegie, f.MenuItemEcranEntree, f.MenuItemEcranGraph, f.MenuItemEcranInventaires, f.MenuItemEcranREcherche, f.MenuItemEcranRapp, f.MenuItemInternet}
+                    ecran.PerformClick()
+                    Attendre()
+                Next
+                r.Sur(Of Form_CreerAnimal)(Sub(c)
+                                                  c.TBNum1.Text = "1"
+                                                  c.TBNom1.Text = "Première"
+                                                  c.BT_OK.PerformClick()
+                                              End Sub)
+                f.menuCreerUnAnimal.PerformClick()
+                Attendre()
+                Assert.Equal(1, f.das1.Tables("animal").Rows.Count)
+                Assert.Equal(CStr(Executer("SELECT AnID FROM Animal WHERE Numero = '1'")), Form1.vaani)
+                Assert.Empty(r.Textes)
+            Finally
+                Fermer(f)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub L_entree_multiple_inscrit_le_code_pour_chaque_animal()
         Troupeau()
         Dim jourJ As Date = Date.Today.AddDays(-3)
