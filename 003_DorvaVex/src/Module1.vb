@@ -224,6 +224,9 @@ Module Module1
         If nbFichier = 0 Then
             Dim FrmInsFich As New Form_InstalFichier
             FrmInsFich.ShowDialog()
+            ' Disposed once closed: under Mono, a message box it showed keeps it as owner, and its
+            ' finalizer, run after the fonts are freed, ends the program.
+            FrmInsFich.Dispose()
         End If
         System.Windows.Forms.Application.Run(New Form1)
     End Sub
