@@ -165,6 +165,7 @@ Module Module1
             LaCle.ShowDialog()
             If LaCle.LaCleESTOK = False Then
                 EcrireRegistre("Software\\WELRIMEX\\MILEVEX\\", "OnOff", "Off")
+                LaCle.Dispose()
                 End
             End If
         End If
@@ -176,6 +177,7 @@ Module Module1
                     LaCle.ShowDialog()
                     If LaCle.LaCleESTOK = False Then
                         EcrireRegistre("Software\\WELRIMEX\\MILEVEX\\", "OnOff", "Off")
+                        LaCle.Dispose()
                         End
                     End If
                 Else
@@ -194,10 +196,13 @@ Module Module1
                 LaCle.ShowDialog()
                 If LaCle.LaCleESTOK = False Then
                     EcrireRegistre("Software\\WELRIMEX\\MILEVEX\\", "OnOff", "Off")
+                    LaCle.Dispose()
                     End
                 End If
             End If
         End If
+        ' Disposed, as before each End: left to Mono's finalizer, its refusal message crashed the end.
+        LaCle.Dispose()
 
         Try
             ' A missing argument throws IndexOutOfRange, which is swallowed, leaving LeTroup
