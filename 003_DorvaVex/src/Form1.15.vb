@@ -149,6 +149,8 @@ Partial Public Class Form1
         Dim frmProduction As New FormProduction
         frmProduction.animalActu = ""
         frmProduction.ShowDialog()
+        ' Disposed here: left to Mono's finalizer, it or a check message it owned crashed the program's end.
+        frmProduction.Dispose()
         Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
     End Sub
 
@@ -175,6 +177,7 @@ Partial Public Class Form1
         frmProduction.TBCCS.Text = DGProduction.Item(DGProduction.CurrentRowIndex, 6)
         frmProduction.TBUree.Text = DGProduction.Item(DGProduction.CurrentRowIndex, 7)
         frmProduction.ShowDialog()
+        frmProduction.Dispose()
         Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
         Me.Cursor = Cursors.Default
 
@@ -183,6 +186,7 @@ Partial Public Class Form1
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         Dim frmReservoir As New FormReservoir
         frmReservoir.ShowDialog()
+        frmReservoir.Dispose()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

@@ -173,6 +173,8 @@ Partial Public Class Form1
                 Next
                 ' ShowDialog is modal, so this handler returns only after the print form closes.
                 bt.ShowDialog()
+                ' Disposed here: left to Mono's finalizer, it laid out its owner with fonts already freed.
+                bt.Dispose()
 
             End If
         End If
@@ -238,6 +240,7 @@ Partial Public Class Form1
 
                 Next
                 bt.ShowDialog()
+                bt.Dispose()
 
             End If
         End If

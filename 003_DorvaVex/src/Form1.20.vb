@@ -244,6 +244,8 @@ Partial Public Class Form1
             Next
 
         End If
+        ' Disposed here: left to Mono's finalizer, it or a message it owned crashed the program's end.
+        FormInven.Dispose()
     End Sub
 
     ''' <summary>

@@ -287,12 +287,19 @@ Public Class DemarrageTests
             Assert.Equal("BackUP_81", archive(0).Name)
             Assert.True(archive(0).IsCrypted)
         End Using
+
+        ' As the program runs, after a dialog's check message, quitting ends the process cleanly (a
+        ' dialog left to Mono's finalizer crashed it at the end, one run in two).
+        For essai As Integer = 1 To 3
+            Assert.Equal(0, DansUnProcessus("quitter"))
+        Next
     End Sub
 End Class
 
 ''' <summary>
-''' The jobs that end the program with End, each run by DemarrageTests in a process of its own: the
-''' exit code is 0 when the job ended the program, 1 when it came back.
+''' The jobs that end the program, with End or by closing the main window, each run by
+''' DemarrageTests in a process of its own: the exit code is 0 when the job ended the program, 1
+''' when it came back.
 ''' </summary>
 Public Module Enfant
     Public Function Main(ByVal args() As String) As Integer
@@ -302,6 +309,18 @@ Public Module Enfant
                 Call New FormOuvrir().ShowDialog()
             Case "changer"
                 OuvrirForm1().MI_selectionnerTroupeau.PerformClick()
+            Case "quitter"
+                ' Fichier > Quitter after a check message of the bulk tank form.
+                Dim principale As Form1 = OuvrirForm1()
+                Repondre(Of FormReservoir)(Sub(f)
+                                               f.TBLait.Text = "0"
+                                               RepondreMessage(DialogResult.OK)
+                                               f.BTEnregistrer.PerformClick()
+                                               f.BTAnnuler.PerformClick()
+                                           End Sub)
+                principale.MenuItem6.PerformClick()
+                principale.MenuItem3.PerformClick()
+                If principale.IsDisposed Then Return 0
         End Select
         Return 1
     End Function

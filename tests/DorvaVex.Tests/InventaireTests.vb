@@ -273,11 +273,14 @@ Public Class InventaireTests
         End Try
     End Sub
 
+    ' The page the last preview drew: the program disposes the preview, and its canvas, once closed.
+    Private Shared page As Image
+
     ''' <summary>The print preview that bouton opens, closed once it has shown.</summary>
     Private Shared Function OuvrirApercu(ByVal bouton As Button) As FormImpression
         Dim vu As FormImpression = Nothing
         Repondre(Of FormImpression)(Sub(f)
-                                        vu = f
+                                        vu = f : page = f.Canvas.Image
                                         f.Close()
                                     End Sub)
         bouton.PerformClick()
@@ -296,7 +299,7 @@ Public Class InventaireTests
             Assert.Equal("de 1", apercu.Label2.Text)
             Assert.Equal({"Identifiant", "Nom", "Numero"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})
             ' The first row, Belle, is drawn on the preview's canvas at y = 50.
-            Assert.True(Ecrit(apercu.Canvas.Image, 55, 52, 300, 10))
+            Assert.True(Ecrit(page, 55, 52, 300, 10))
         Finally
             principale.Dispose()
         End Try
@@ -401,8 +404,8 @@ Public Class InventaireTests
             Assert.Equal("Résultats de la recherche conditionelle", apercu.Titre_Rapp)
             Assert.Equal("de 1", apercu.Label2.Text)
             Assert.Equal({"Animal", "Date", "Événement"}, {apercu.Param_Rapp(1, 1), apercu.Param_Rapp(2, 1), apercu.Param_Rapp(3, 1)})
-            Assert.True(Ecrit(apercu.Canvas.Image, 55, 52, 300, 10))
-            Assert.False(Ecrit(apercu.Canvas.Image, 55, 82, 300, 10))
+            Assert.True(Ecrit(page, 55, 52, 300, 10))
+            Assert.False(Ecrit(page, 55, 82, 300, 10))
         Finally
             principale.Dispose()
         End Try
