@@ -34,8 +34,9 @@ Partial Public Class Form1
 
         numero = DGAnimaux(DGAnimaux.CurrentRowIndex, 0)
         ligne = Sender.CurrentRowIndex
-        ' -1 means the grid has no current row, so there is nothing to compare against.
-        If ligne = -1 Then Exit Sub
+        ' -1 means the grid has no current row, so there is nothing to compare against (an empty
+        ' grid, such as a new herd's Régie grid, answers row 0 under Mono).
+        If ligne = -1 Or Sender.BindingContext(Sender.DataSource, Sender.DataMember).Count = 0 Then Exit Sub
 
         If numero <> "" Then
             Dim i As Integer

@@ -571,7 +571,9 @@ Public Class AnimalTests
 
     <Fact>
     Public Sub Un_nouveau_troupeau_s_ouvre_et_recoit_son_premier_animal()
+        ' A new installation: no herd file, no last herd recorded.
         NouveauDossier()
+        Module1.EcrireRegistre("Software\\WELRIMEX\\DSALP\\", "FT", "")
         Using r As New Repondeur
             r.Sur(Of Form_InstalFichier)(Sub(i)
                                              i.TBIndicatif.Text = "12345" : i.TBNomTroupeau.Text = "Les Saules" : i.TBNomProducteur.Text = "Ferme Roy"
@@ -589,6 +591,9 @@ Public Class AnimalTests
                     ecran.PerformClick()
                     Attendre()
                 Next
+                ' The first animal is created from the Régie grid, empty in a new herd.
+                f.MenuItemEcranRegie.PerformClick()
+                f.MenuItem_grille.PerformClick()
                 r.Sur(Of Form_CreerAnimal)(Sub(c)
                                                   c.TBNum1.Text = "1"
                                                   c.TBNom1.Text = "Première"
