@@ -36,7 +36,7 @@ Partial Public Class Form1
         ligne = Sender.CurrentRowIndex
         ' -1 means the grid has no current row, so there is nothing to compare against (an empty
         ' grid, such as a new herd's Régie grid, answers row 0 under Mono).
-        If ligne = -1 Or Sender.BindingContext(Sender.DataSource, Sender.DataMember).Count = 0 Then Exit Sub
+        If ligne = -1 OrElse Sender.BindingContext(Sender.DataSource, Sender.DataMember).Count = 0 Then Exit Sub
 
         If numero <> "" Then
             Dim i As Integer

@@ -252,7 +252,8 @@ Partial Public Class Form1
         End If
         RefaireCalculRAPP = True
         ' On the health, production and general screens, the entry panel is hidden and the "no
-        ' animal selected" label is shown, because after the refresh no record is loaded.
+        ' animal selected" label is shown while the list is refreshed; the record of the animal
+        ' that the list is put back on below shows them again.
         If EcranActive = TypeEcranActive.Dossier_Sante Or EcranActive = TypeEcranActive.Dossier_Production Or EcranActive = TypeEcranActive.Dossier_General Then
             LabelAucunAnimalSelectionne.Visible = True : PAEntre.Visible = False : CBLookFor.Text = ""
         End If
@@ -266,7 +267,7 @@ Partial Public Class Form1
         For ligne As Integer = 0 To das1.Tables("animal").Rows.Count - 1
             If DGAnimaux.Item(ligne, 0) = vaani Then DGAnimaux.CurrentRowIndex = ligne : Exit For
         Next
-        If DGAnimaux.CurrentRowIndex = 0 Then DGAnimaux_CurrentCellChanged(DGAnimaux, Nothing)
+        If DGAnimaux.CurrentRowIndex = 0 AndAlso das1.Tables("animal").Rows.Count > 0 Then DGAnimaux_CurrentCellChanged(DGAnimaux, Nothing)
         LOV.CreerTable_ListeDeChoix()
         Me.Cursor = Cursors.Default
     End Sub
