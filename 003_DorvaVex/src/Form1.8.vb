@@ -706,7 +706,7 @@ Partial Public Class Form1
         Me.DGAnimaux.Name = "DGAnimaux"
         Me.DGAnimaux.ReadOnly = True
         Me.DGAnimaux.RowHeadersVisible = False
-        Me.DGAnimaux.SelectionBackColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.DGAnimaux.SelectionBackColor = System.Drawing.SystemColors.ActiveCaption
         Me.HelpProvider1.SetShowHelp(Me.DGAnimaux, True)
         Me.DGAnimaux.Size = New System.Drawing.Size(150, 415)
         Me.DGAnimaux.TabIndex = 6

@@ -239,7 +239,7 @@ Partial Class FormReservoir
         Me.DGReservoir.Name = "DGReservoir"
         Me.DGReservoir.ReadOnly = True
         Me.DGReservoir.RowHeadersVisible = False
-        Me.DGReservoir.SelectionBackColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.DGReservoir.SelectionBackColor = System.Drawing.SystemColors.ActiveCaption
         Me.DGReservoir.Size = New System.Drawing.Size(616, 419)
         Me.DGReservoir.TabIndex = 11
         '

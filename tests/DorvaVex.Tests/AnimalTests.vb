@@ -147,6 +147,8 @@ Public Class AnimalTests
                 f.CBLookFor.SelectedItem = "102"
                 Attendre()
                 Assert.Equal("2", Form1.vaani)
+                ' Its row in the list is drawn readable.
+                Assert.True(Lisible(f.DGAnimaux, f.DGAnimaux.CurrentRowIndex, 2))
                 ' Typing on the grid sends the typing to the empty look-up box, whose type-ahead
                 ' completes the number.
                 Tape(f.DGAnimaux, "1"c)

@@ -83,6 +83,20 @@ Public Module Fenetres
         Attendre(100)
     End Sub
 
+    ''' <summary>Whether a grid's cell, as the screen shows it, holds more than one colour: its text drawn on its background.</summary>
+    Public Function Lisible(ByVal grille As DataGrid, ByVal ligne As Integer, ByVal colonne As Integer) As Boolean
+        Dim cellule As Drawing.Rectangle = grille.GetCellBounds(ligne, colonne)
+        cellule.Inflate(-2, -2)
+        Using image As Drawing.Bitmap = RegieTests.Ecran(grille)
+            For x As Integer = cellule.Left To cellule.Right
+                For y As Integer = cellule.Top To cellule.Bottom
+                    If image.GetPixel(x, y) <> image.GetPixel(cellule.Left, cellule.Top) Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
     Private Function Guetter(ByVal voulue As Func(Of Form, Boolean), ByVal action As Action(Of Form)) As EventHandler
         Dim guetteur As EventHandler = Nothing
         guetteur = Sub()

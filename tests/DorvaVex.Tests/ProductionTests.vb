@@ -99,15 +99,19 @@ Public Class ProductionTests
                                      Next
                                      lignes.Add("|")
                                  End Sub
+        Dim lisibles As New List(Of Boolean)
         Try
             ' Entrée > réservoir: this month's analysis is added, last month's changed, then this month's removed.
             Dialogue(Of FormReservoir)(Sub(f)
+                                           ' The month selected at opening, then the month just saved, are drawn readable.
+                                           lisibles.Add(Lisible(f.DGReservoir, f.DGReservoir.CurrentRowIndex, 1))
                                            f.TBLait.Text = "5400"
                                            f.TBGras.Text = "3.9"
                                            f.TBProteine.Text = "3.2"
                                            f.TBCCS.Text = "210"
                                            f.BTEnregistrer.PerformClick()
                                            lireMois()
+                                           lisibles.Add(Lisible(f.DGReservoir, f.DGReservoir.CurrentRowIndex, 1))
                                            ' Last month typed over the proposed date's digits, which loads it on leaving.
                                            f.TBDate.Focus()
                                            f.TBDate.Text = f.TBDate.Text.Substring(0, 3) & Format(avant, "MM") & f.TBDate.Text.Substring(5, 1) & Format(avant, "yyyy")
@@ -122,6 +126,7 @@ Public Class ProductionTests
                                        End Sub)
             principale.MenuItem6.PerformClick()
             Assert.Equal(New String() {moisAvant & ":5000/3.8/3.1/200", mois & ":5400/3.9/3.2/210", "|", moisAvant & ":5500/3.8/3.1/200", mois & ":5400/3.9/3.2/210", "|", moisAvant & ":5500/3.8/3.1/200", "|"}, lignes.ToArray())
+            Assert.Equal(New Boolean() {True, True}, lisibles.ToArray())
         Finally
             FermerForm1(principale)
         End Try

@@ -68,7 +68,7 @@ Public Class RegieTests
     ''' What the screen shows of a control, its window brought to the screen's corner first: each new
     ''' window of the test process opens further down and right, partly off the screen.
     ''' </summary>
-    Private Shared Function Ecran(ByVal c As Control) As Bitmap
+    Friend Shared Function Ecran(ByVal c As Control) As Bitmap
         c.FindForm().Location = Point.Empty
         Attendre(200)
         Dim image As New Bitmap(c.Width, c.Height)
