@@ -88,9 +88,10 @@ Public Module Fenetres
         Dim cellule As Drawing.Rectangle = grille.GetCellBounds(ligne, colonne)
         cellule.Inflate(-2, -2)
         Using image As Drawing.Bitmap = RegieTests.Ecran(grille)
+            Dim fond As Drawing.Color = image.GetPixel(cellule.Left, cellule.Top)
             For x As Integer = cellule.Left To cellule.Right
                 For y As Integer = cellule.Top To cellule.Bottom
-                    If image.GetPixel(x, y) <> image.GetPixel(cellule.Left, cellule.Top) Then Return True
+                    If image.GetPixel(x, y) <> fond Then Return True
                 Next
             Next
         End Using
