@@ -158,6 +158,7 @@ Public Class AxeTemporel
                 'Dessin du trait 
                 charte.DrawLine(System.Drawing.Pens.Black, pointTick1, pointTick2)
             End If
+            lPen.Dispose()
         Next
     End Sub
 
@@ -245,6 +246,7 @@ Public Class AxeTemporel
             ' AddMonths takes an Integer, so the Single pasSecondaire is converted implicitly and
             ' a fractional step is rounded.
             dateCouranteCache = getDateCache(dateCourante)
+            lPen.Dispose()
             i = i + 1
         Loop While dateCouranteCache > Me.min
     End Sub
