@@ -578,6 +578,8 @@ Public Class DSAGraphProd
         debut = New PointF(milieu.X - (affichageGraphiques.MeasureString(erreurValidation, tailleSous)).Width / 2, _
                                             milieu.Y)
         affichageGraphiques.DrawString(erreurValidation, tailleSous, Brushes.Black, debut)
+        tailleTitre.Dispose()
+        tailleSous.Dispose()
     End Sub
     Private Sub resizeMessageErreur(ByVal sender As Object, ByVal pe As System.EventArgs)
         Dim affichageErreur As System.Windows.Forms.PictureBox = CType(sender, System.Windows.Forms.PictureBox)
@@ -749,7 +751,7 @@ Public Class DSAGraphProd
         End If
 
         ' Erreur selon s'il y a trop de sujets ou s'il n'y a aucun sujets
-        If verifier = False Then
+        If verifier = False Or sujetTropDeSujets Is Nothing Then
             If Not sujetTropDeSujets Is Nothing Then
                 ' -1 is also the code afficherMessageErreur would set, so genererCharte
                 ' displays this message through its normal path.
@@ -825,7 +827,11 @@ Public Class DSAGraphProd
             Dim xdocument As New System.Xml.XmlDocument
             ' With no resolver, loading fetches no external resource named in the file.
             xdocument.XmlResolver = Nothing
-            xdocument.Load(sr)
+            Try
+                xdocument.Load(sr)
+            Finally
+                sr.Close()
+            End Try
 
             ' Trouver les paramètres et reconstruire l'objet paramètres
             Dim paramXML As System.Xml.XmlNodeList = xdocument.DocumentElement.GetElementsByTagName("Parametres")
