@@ -119,7 +119,14 @@ Public Class FormModifierAxes
         If texte <> "" Then
             Try
                 Dim valeur As Double = Val(texte)
-                If Trim(Str(Math.Round(valeur, 4))) <> Trim(texte) Then
+                Dim reconstruit As String = Trim(Str(Math.Round(valeur, 4)))
+                Dim avecZero As String = reconstruit
+                If reconstruit.StartsWith(".") Then
+                    avecZero = "0" & reconstruit
+                ElseIf reconstruit.StartsWith("-.") Then
+                    avecZero = "-0" & Mid(reconstruit, 2)
+                End If
+                If reconstruit <> Trim(texte) And avecZero <> Trim(texte) Then
                     b = False
                 ElseIf seulementPositif And valeur < 0 Then
                     b = False
@@ -273,10 +280,10 @@ Public Class FormModifierAxes
             Dim CouleurFenetreFonce As System.Drawing.Color
             SkinType = LireRegistre("Software\\WELRIMEX\\MILEVEX\\", "Skin", "")
             ' Any exception in this block, such as one from an empty or unparsable registry
-            ' string, is swallowed and leaves BackColor unchanged.
+            ' string, is swallowed; BackColor changes only once the skin colour has been read.
             CouleurFenetre = ColorTranslator.FromHtml(SkinType)
-            CouleurFenetreFonce = ColorTranslator.FromHtml(CDbl(SkinType) + 25)
             BackColor = CouleurFenetre
+            CouleurFenetreFonce = ColorTranslator.FromHtml(CDbl(SkinType) + 25)
         Catch
         End Try
     End Sub
