@@ -70,10 +70,9 @@ Partial Public Class FormModifierTitres
         Try
             strCouleur = CStr(LireRegistre("Software\\WELRIMEX\\MILEVEX\\", "Skin", ""))
             couleurFond = ColorTranslator.FromHtml(strCouleur)
+            Me.BackColor = couleurFond
 
             couleurTitre = ColorTranslator.FromHtml(CDbl(strCouleur) + 25)
-
-            Me.BackColor = couleurFond
 
         Catch
 
