@@ -594,11 +594,12 @@ Public Class GraphProdCharte
     End Function
 
     ''' <summary>
-    ''' Uses the generator from the last paint, so the chart must have been painted since it was
-    ''' last invalidated.
+    ''' Uses the generator from the last paint; returns Nothing until the chart is painted again
+    ''' after it was invalidated.
     ''' </summary>
     Public Function getPopup(ByRef point As Point) As String
         Dim msg As String
+        If Me.generateurPopup Is Nothing Then Return Nothing
         msg = Me.generateurPopup.genererPopup(New Point(point.X, point.Y))
         getPopup = msg
         Return msg
