@@ -118,7 +118,7 @@ Public Class GraphProdLegende
 
         For Each serie In donnees.getSerieDonnees
             Dim simu As Single = demiCarreLargeurEnPixels
-            Dim textForText As SizeF = charte.MeasureString(serie.getSujet.getNom, fontLegende)
+            Dim textForText As SizeF = charte.MeasureString(getEtiquetteCouleur(serie), fontLegende)
             demiCarreLargeurEnPixels = simu + (textForText.Width + 35)
 
         Next
