@@ -148,8 +148,8 @@ Public Class DSAGraphProdButtons
                 Dim frmModifierTitres As New FormModifierTitres(charte.getTitre, charte.getSousTitre, charte.getNomProducteur)
                 If frmModifierTitres.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     charte.setTitres(frmModifierTitres.getTitre, frmModifierTitres.getSousTitre, frmModifierTitres.getNomProducteur)
-                    frmModifierTitres.Dispose()
                 End If
+                frmModifierTitres.Dispose()
             End If
         End If
     End Sub
