@@ -140,51 +140,49 @@ Public Class ClassInfoCodes
                 ' with field 1, the Blue set inside the next If overrides the Black.
                 TreeViewInfo.Nodes.Item(x).ForeColor = Color.Blue
                 If x = 0 Then TreeViewInfo.Nodes.Item(x).ForeColor = Color.Black
-                ' Each child colour is set by fixed position, so it lands on the intended field
-                ' only when every earlier child was added, e.g. with field 1 present the detail
-                ' child is Nodes(1) while Nodes(0) is field 1.
+                ' Each child's colour is set on the child just added.
                 If lcode <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(lcode)
                     TreeViewInfo.Nodes.Item(x).ForeColor = Color.Blue
                 End If
                 If detail <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(detail)
-                    TreeViewInfo.Nodes.Item(x).Nodes(0).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 If zvelage <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage)
-                    TreeViewInfo.Nodes.Item(x).Nodes(1).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 If fluob <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(fluob)
-                    TreeViewInfo.Nodes.Item(x).Nodes(2).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 ' Children for fields 5 to 12 follow the same chain as their reads above, so they
                 ' always appear as an unbroken run.
                 If BDat <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(BDat)
-                    TreeViewInfo.Nodes.Item(x).Nodes(3).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                     If batate_fin <> "" Then
                         TreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin)
-                        TreeViewInfo.Nodes.Item(x).Nodes(4).ForeColor = Color.Green
+                        TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                         If Bheure_debu <> "" Then
                             TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu)
-                            TreeViewInfo.Nodes.Item(x).Nodes(5).ForeColor = Color.Green
+                            TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                             If Bheure_fin <> "" Then
                                 TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin)
-                                TreeViewInfo.Nodes.Item(x).Nodes(6).ForeColor = Color.Green
+                                TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                 If GA <> "" Then
                                     TreeViewInfo.Nodes.Item(x).Nodes.Add(GA)
-                                    TreeViewInfo.Nodes.Item(x).Nodes(7).ForeColor = Color.Green
+                                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                     If represent <> "" Then
                                         TreeViewInfo.Nodes.Item(x).Nodes.Add(represent)
-                                        TreeViewInfo.Nodes.Item(x).Nodes(8).ForeColor = Color.Green
+                                        TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                         If internet <> "" Then
                                             TreeViewInfo.Nodes.Item(x).Nodes.Add(internet)
-                                            TreeViewInfo.Nodes.Item(x).Nodes(9).ForeColor = Color.Green
+                                            TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                             If lblo <> "" Then
                                                 TreeViewInfo.Nodes.Item(x).Nodes.Add(lblo)
-                                                TreeViewInfo.Nodes.Item(x).Nodes(10).ForeColor = Color.Green
+                                                TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                             End If
                                         End If
                                     End If
@@ -260,44 +258,43 @@ Public Class ClassInfoCodes
                 End If
                 If detail <> "" Then
                     LTreeViewInfo.Nodes.Item(x).Nodes.Add(detail)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(0).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 If zvelage <> "" Then
                     LTreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(1).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 If fluob <> "" Then
                     LTreeViewInfo.Nodes.Item(x).Nodes.Add(fluob)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(2).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                 End If
                 If BDat <> "" Then
                     LTreeViewInfo.Nodes.Item(x).Nodes.Add(BDat)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(3).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                     If batate_fin <> "" Then
                         LTreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin)
-                        LTreeViewInfo.Nodes.Item(x).Nodes(4).ForeColor = Color.Green
+                        LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                         If Bheure_debu <> "" Then
                             LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu)
-                            LTreeViewInfo.Nodes.Item(x).Nodes(5).ForeColor = Color.Green
+                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                             If Bheure_fin <> "" Then
                                 LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin)
-                                LTreeViewInfo.Nodes.Item(x).Nodes(6).ForeColor = Color.Green
+                                LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                 If GA <> "" Then
                                     LTreeViewInfo.Nodes.Item(x).Nodes.Add(GA)
-                                    LTreeViewInfo.Nodes.Item(x).Nodes(7).ForeColor = Color.Green
+                                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                     If represent <> "" Then
                                         LTreeViewInfo.Nodes.Item(x).Nodes.Add(represent)
-                                        LTreeViewInfo.Nodes.Item(x).Nodes(8).ForeColor = Color.Green
+                                        LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                         If internet <> "" Then
                                             LTreeViewInfo.Nodes.Item(x).Nodes.Add(internet)
-                                            LTreeViewInfo.Nodes.Item(x).Nodes(9).ForeColor = Color.Green
+                                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                         End If
                                         ' Unlike the shared version, field 12 is added whenever it
-                                        ' is non-empty, even when field 11 was empty, and its
-                                        ' colour is still set on Nodes(10).
+                                        ' is non-empty, even when field 11 was empty.
                                         If lblo <> "" Then
                                             LTreeViewInfo.Nodes.Item(x).Nodes.Add(lblo)
-                                            LTreeViewInfo.Nodes.Item(x).Nodes(10).ForeColor = Color.Green
+                                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
                                         End If
                                     End If
                                 End If
@@ -402,6 +399,7 @@ Public Class ClassInfoCode
     Public Sub Interne_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
         LBInfo.DrawMode = DrawMode.OwnerDrawVariable
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         Dim fond, fondSelection As Brush
         Dim fonte As Font = e.Font
         Dim mot, codeP, detail As String
@@ -457,18 +455,24 @@ Public Class ClassInfoCode
                 fond = Brushes.Cyan
         End Select
 
-        e.Graphics.DrawString(mot, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), fond, _
-            New RectangleF(e.Bounds.X + 1, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using fonteMot As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(mot, fonteMot, fond, _
+                New RectangleF(e.Bounds.X + 1, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
 
         ' The middle column is always navy and the detail column always white, whatever the event
         ' type.
         fond = Brushes.Navy
-        e.Graphics.DrawString(codeP, New Font("Microsoft Sans Serif", 8, FontStyle.Regular), fond, _
-            New RectangleF(e.Bounds.X + 50, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using fonteCode As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+            e.Graphics.DrawString(codeP, fonteCode, fond, _
+                New RectangleF(e.Bounds.X + 50, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
 
         fond = Brushes.White
-        e.Graphics.DrawString(detail, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), fond, _
-            New RectangleF(e.Bounds.X + 193, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using fonteDetail As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(detail, fonteDetail, fond, _
+                New RectangleF(e.Bounds.X + 193, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
 
         ' Drawn last so the focus rectangle sits over the text of the focused row.
         e.DrawFocusRectangle()
