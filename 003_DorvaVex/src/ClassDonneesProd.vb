@@ -120,6 +120,8 @@ Public Class ClassDonneesProd
         Catch ex As Exception
             MsgBox(ex.Message + Chr(13) + ex.Source + " error dans la procedure dossier()", MsgBoxStyle.Critical)
             ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Error dans la procedure dossier()")
+        Finally
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
 
     End Sub
@@ -148,6 +150,7 @@ Public Class ClassDonneesProd
         ' Everything after "^", capped at 300 characters.
         SAvant = Mid(CType(Me.Items(e.Index), String), finx + 1, 300)
         Dim Pourissime As Brush = Brushes.Black
+        Dim brushLact As Brush = Nothing
         Dim PourLesAutre As Brush
 
 
@@ -182,7 +185,8 @@ Public Class ClassDonneesProd
         ' black.
         Select Case Lactation
             Case "1"
-                Pourissime = New SolidBrush(cool)
+                brushLact = New SolidBrush(cool)
+                Pourissime = brushLact
             Case "2"
                 Pourissime = Brushes.LightPink
             Case "3"
@@ -261,6 +265,9 @@ Public Class ClassDonneesProd
 
 
         e.DrawFocusRectangle()
+        If brushLact IsNot Nothing Then brushLact.Dispose()
+        CType(fontt, Font).Dispose()
+        CType(fontn, Font).Dispose()
 
 
     End Sub
