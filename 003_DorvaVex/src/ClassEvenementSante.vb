@@ -46,6 +46,7 @@ Public Class ClassEvenementSante
     ''' cleared, stays disabled and the error is shown and logged.
     ''' </summary>
     Public Sub Faire_Dossier(ByVal vaani As String, ByVal Type As TYPE_DOSSIER)
+        Dim Conn As OleDbConnection = Nothing
         Try
             Enabled = False
             Dim str As String
@@ -97,7 +98,6 @@ Public Class ClassEvenementSante
             ElseIf Type = TYPE_DOSSIER.DONNEES_PRODUCTION Then
 
             End If
-            Dim Conn As OleDbConnection
             Dim myDS As DataSet
             Dim CmdDSA As OleDbCommand
             Dim odcommand As OleDbCommandBuilder
@@ -140,6 +140,8 @@ Public Class ClassEvenementSante
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & ex.Source & " error dans la procedure dossier()", MsgBoxStyle.Critical)
             Outils.ErrorLOG(ex.Message & ex.Source & " Error dans la procedure dossier()")
+        Finally
+            If Conn IsNot Nothing Then Conn.Close()
         End Try
 
     End Sub
@@ -265,6 +267,7 @@ Public Class ClassEvenementSante
     Public Sub Interne_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
         DrawMode = DrawMode.OwnerDrawFixed
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         Dim DateString As String
         Dim ColDate As String
         Dim LigneAdate As String
