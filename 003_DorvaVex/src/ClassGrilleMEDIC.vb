@@ -179,9 +179,12 @@ Public Class ClassGrilleMEDIC
 		Dim ProchainIndex As Long = 0
 
 		cn.Open()
-		LacBDE = New OleDb.OleDbCommand("SELECT  iif((Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", cn)
-		ProchainIndex = CInt(LacBDE.ExecuteScalar())
-		cn.Close()
+		Try
+			LacBDE = New OleDb.OleDbCommand("SELECT  iif((Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", cn)
+			ProchainIndex = CInt(LacBDE.ExecuteScalar())
+		Finally
+			cn.Close()
+		End Try
 		Return ProchainIndex
 
 	End Function
@@ -190,9 +193,12 @@ Public Class ClassGrilleMEDIC
 		Dim LacBDE As OleDb.OleDbCommand
 		Dim cn As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 		cn.Open()
-		LacBDE = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cn)
-		LacBDE.ExecuteNonQuery()
-		cn.Close()
+		Try
+			LacBDE = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cn)
+			LacBDE.ExecuteNonQuery()
+		Finally
+			cn.Close()
+		End Try
 
 	End Sub
 	Sub ajouterUnEnregistrement(ByVal ValIndex As String, ByVal ValDesc As String)
@@ -206,12 +212,14 @@ Public Class ClassGrilleMEDIC
 		SQL = "INSERT INTO " & NomDelaTable & "  ( [Ind],[Index], [Desc], Flag ) "
 
 
-		SQL = SQL & "Values (""" & IndexProchain & """," & ValIndex & "," & ValDesc & ",'x')"
+		SQL = SQL & "Values (""" & IndexProchain & """,?,?,'x')"
 		safetynet = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
 		safetynet.Open()
 		LacBDE = New OleDb.OleDbCommand(SQL, safetynet)
 		LacBDE.CommandText = SQL
+		LacBDE.Parameters.AddWithValue("@Index", ValIndex)
+		LacBDE.Parameters.AddWithValue("@Desc", ValDesc)
 		'Éxécuter l'Insert SQL
 		Try
 			LacBDE.ExecuteNonQuery()
@@ -232,7 +240,7 @@ Public Class ClassGrilleMEDIC
 		Dim LacBDE As OleDb.OleDbCommand
 		Dim SQL As String = ""
 		SQL = "UPDATE " & NomDelaTable & " "
-		SQL = SQL & "Set [Index]=" & ValIndex & " , [Desc]=" & ValDesc & "  "
+		SQL = SQL & "Set [Index]=? , [Desc]=?  "
 		SQL = SQL & "Where Ind=" & cleActuel & ""
 
 		safetynet = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
@@ -241,6 +249,8 @@ Public Class ClassGrilleMEDIC
 		safetynet.Open()
 		LacBDE = New OleDb.OleDbCommand(SQL, safetynet)
 		LacBDE.CommandText = SQL
+		LacBDE.Parameters.AddWithValue("@Index", ValIndex)
+		LacBDE.Parameters.AddWithValue("@Desc", ValDesc)
 		'Éxécuter l'Update SQL
 		Try
 			LacBDE.ExecuteNonQuery()

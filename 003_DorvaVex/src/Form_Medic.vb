@@ -31,14 +31,12 @@ Public Class Form_Medic
         Dim m As String
         f.ShowDialog()
         ' The category value is cut from the chosen combo text using the "[" and "]" delimiters,
-        ' joined to the name with "|", and quoted like the name.
+        ' joined to the name with "|".
         If f.signal = "OK" Then
             m = Extraire(f.CB_Desc.Text, "[", 2)
             m = Extraire(m, "]", 1) & "|" & f.TB_medicament.Text
-            m = "'" + m + "'"
             Dim n As String
             n = f.TB_medicament.Text
-            n = "'" + n + "'"
             DGMedic.ajouterUnEnregistrement(n, m)
             DGMedic.ChargerLaTable()
         End If
@@ -83,9 +81,7 @@ Public Class Form_Medic
             Dim m1, m2 As String
             m1 = Extraire(fm.CB_Desc.Text, "[", 2)
             m1 = Extraire(m1, "]", 1) & "|" & fm.TB_medicament.Text
-            m1 = "'" + m1 + "'"
             m2 = fm.TB_medicament.Text
-            m2 = "'" + m2 + "'"
             DGMedic.modifierUnEnregistrement(m2, m1)
             DGMedic.ChargerLaTable()
         End If
