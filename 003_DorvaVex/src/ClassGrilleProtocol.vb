@@ -186,7 +186,7 @@ Public Class ClassGrilleProtocol
         If Me.ListManager IsNot Nothing AndAlso Me.ListManager.Position <> -1 Then
             cleActuel = Me.Item(CurrentRowIndex, 0)
             NomProtocoleActuel = Me.Item(CurrentRowIndex, 1)
-            descriptionActuel = Me.Item(CurrentRowIndex, 2)
+            descriptionActuel = Convert.ToString(Me.Item(CurrentRowIndex, 2))
             ProtocoleActuel = Me.Item(CurrentRowIndex, 3)
             If Me.Item(CurrentRowIndex, 4) = "Oui" Then
                 flagActuel = True
@@ -202,10 +202,13 @@ Public Class ClassGrilleProtocol
         Dim tgtCmd As OleDbCommand
         Dim DernierID As Long = 0
         tgtCo.Open()
-        tgtCmd = New OleDbCommand( _
-            "SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", tgtCo)
-        DernierID = CInt(tgtCmd.ExecuteScalar)
-        tgtCo.Close()
+        Try
+            tgtCmd = New OleDbCommand( _
+                "SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", tgtCo)
+            DernierID = CInt(tgtCmd.ExecuteScalar)
+        Finally
+            tgtCo.Close()
+        End Try
         Return DernierID
     End Function
 
