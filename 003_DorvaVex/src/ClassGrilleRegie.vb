@@ -336,10 +336,13 @@ Public Class ClassGrilleRegie
     ''' </summary>
     Public Sub EffacerTousLesEnregistrements()
         Dim leConnect As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
-        leConnect.Open()
-        Dim commande2Sup As New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", leConnect)
-        commande2Sup.ExecuteNonQuery()
-        leConnect.Close()
+        Try
+            leConnect.Open()
+            Dim commande2Sup As New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", leConnect)
+            commande2Sup.ExecuteNonQuery()
+        Finally
+            leConnect.Close()
+        End Try
     End Sub
 
     ''' <summary>
