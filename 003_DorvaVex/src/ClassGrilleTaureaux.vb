@@ -178,7 +178,7 @@ Public Class ClassGrilleTaureaux
         If MyBase.CurrentRowIndex <> -1 Then
             cleActuel = CStr(MyBase.Item(MyBase.CurrentRowIndex, 0))
             IDTaureauActuel = CStr(MyBase.Item(MyBase.CurrentRowIndex, 1))
-            descriptionActuel = CStr(MyBase.Item(MyBase.CurrentRowIndex, 2))
+            descriptionActuel = Convert.ToString(MyBase.Item(MyBase.CurrentRowIndex, 2))
 
             If MyBase.Item(MyBase.CurrentRowIndex, 3) = "Oui" Then
                 flagActuel = True
@@ -200,11 +200,14 @@ Public Class ClassGrilleTaureaux
 
         index = 0
         CN.Open()
+        Try
 
-        CMD0 = New OleDb.OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", CN)
-        index = CInt(CMD0.ExecuteScalar())
+            CMD0 = New OleDb.OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", CN)
+            index = CInt(CMD0.ExecuteScalar())
 
-        CN.Close()
+        Finally
+            CN.Close()
+        End Try
 
         Return index
 
@@ -217,10 +220,13 @@ Public Class ClassGrilleTaureaux
 
         CN = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
         CN.Open()
-        Dim CMD1 As OleDbCommand
-        CMD1 = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", CN)
-        CMD1.ExecuteNonQuery()
-        CN.Close()
+        Try
+            Dim CMD1 As OleDbCommand
+            CMD1 = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", CN)
+            CMD1.ExecuteNonQuery()
+        Finally
+            CN.Close()
+        End Try
     End Sub
 
     Sub ajouterUnEnregistrement(ByVal ValIndex As String, ByVal ValDesc As String, ByVal ValFlag As String)
