@@ -330,7 +330,7 @@ Public Class ClassInfoAnimal
         anid = vaani
         Dim ConnexionPlanning As OleDb.OleDbConnection
         Dim Commande As OleDb.OleDbCommand
-        Dim Requete2 As OleDb.OleDbDataReader
+        Dim Requete2 As OleDb.OleDbDataReader = Nothing
         Dim CetAge As String
         Dim RequeteExecutee As String = "SELECT animal.numero, animal.NOM "
         ' Keeps the last ATQ4 characters of ATQ: if ATQ4 were 4 and ATQ had 10 characters, MID
@@ -362,6 +362,7 @@ Public Class ClassInfoAnimal
         ' The connection opened here is closed only after the reader loop finishes.
         ConnexionPlanning = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
         ConnexionPlanning.Open()
+        Try
         Commande = New OleDb.OleDbCommand(RequeteExecutee, ConnexionPlanning)
         ' OleDb binds '?' by position, so these four identical values cover, in order, the JEL,
         ' JDS and VP subqueries and the outer WHERE; adding or removing a placeholder means
@@ -398,12 +399,15 @@ Public Class ClassInfoAnimal
             LB_Sail.Text = NombreSail(vaani)
             LB_Statut.Text = Requete2(9) & " "
         End While
-        Requete2.Close()
-        ConnexionPlanning.Close()
+        Finally
+            If Requete2 IsNot Nothing Then Requete2.Close()
+            ConnexionPlanning.Close()
+        End Try
         Requete2 = Nothing
         Commande = Nothing
         ' Cleared first so the previous animal's image does not remain when the new one has no
         ' photo name or no matching file.
+        If Photo.Image IsNot Nothing Then Photo.Image.Dispose()
         Photo.Image = Nothing
         If CetAge <> " " Then
             ' Image.FromFile keeps the file open while the image is in use.
