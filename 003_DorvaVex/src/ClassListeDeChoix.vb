@@ -86,6 +86,7 @@ Public Class ClassListeDeChoix
         ' A fresh connection is opened for this one query and closed after the loop.
         cn = ClassDSAConnextion.ConnectToTroupeau
         cn.Open()
+        Try
         cmd = New Data.OleDb.OleDbCommand(sql, cn)
         reader = cmd.ExecuteReader
         While reader.Read
@@ -100,7 +101,9 @@ Public Class ClassListeDeChoix
         End While
         ' The reader is closed before the connection it runs on.
         reader.Close()
+        Finally
         cn.Close()
+        End Try
         reader = Nothing
         cmd = Nothing
     End Sub
@@ -119,6 +122,7 @@ Public Class ClassListeDeChoix
         ' after Chr(1).
         cn = ClassDSAConnextion.ConnectToTroupeau
         cn.Open()
+        Try
         cmd = New Data.OleDb.OleDbCommand(sql, cn)
         reader = cmd.ExecuteReader
 
@@ -131,7 +135,9 @@ Public Class ClassListeDeChoix
             Combobox.Items.Add((Replace(reader.Item(0) & "", "_", " ") + "                                                                                                                                                  " & Chr(1)) + reader.Item(1) + "")
         End While
         reader.Close()
+        Finally
         cn.Close()
+        End Try
         reader = Nothing
         cmd = Nothing
     End Sub
@@ -690,6 +696,7 @@ Public Class ClassListeDeChoix
         ' texts.
         cn1 = ClassDSAConnextion.ConnectToTroupeau
         cn1.Open()
+        Try
         cmd1 = New Data.OleDb.OleDbCommand(sql, cn1)
         reader1 = cmd1.ExecuteReader
         Combobox.Items.Clear()
@@ -700,7 +707,9 @@ Public Class ClassListeDeChoix
             Combobox.Items.Add(reader1.Item(0) & "")
         End While
         reader1.Close()
+        Finally
         cn1.Close()
+        End Try
         reader1 = Nothing
         cmd1 = Nothing
     End Sub
