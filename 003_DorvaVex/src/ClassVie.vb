@@ -25,8 +25,8 @@ Public Class ClassVie
     Event PlacerDansDossierProd(ByVal sender As Object)
     Event PlacerDansDossierSante(ByVal sender As Object)   ' (envoi bidon )
     ''' <summary>
-    ''' Chooses which measure the Prod bars show. Its name followed by "(" is also what
-    ''' Point_MouseHover looks for in the tag.
+    ''' Chooses which measure the Prod bars show. Point_MouseHover reads the matching field of
+    ''' the tag for it.
     ''' </summary>
     Enum DONNEE_PROD
         LAIT = 0
@@ -118,6 +118,8 @@ Public Class ClassVie
         DessinerG.DrawRectangle(New Pen(Color.Black), R)
         Dim LBG As New System.Drawing.Drawing2D.LinearGradientBrush(R, cool, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
         DessinerG.FillRectangle(LBG, R)
+        LBG.Dispose()
+        DessinerG.Dispose()
 
     End Sub
     Public Property LaLigne() As String
@@ -324,11 +326,11 @@ Public Class ClassVie
 
             End Select
             ' An empty valeur keeps the plain small point on the Prod lane. Otherwise the
-            ' Lactation(...) field is expected to hold a number for CInt.
+            ' Lactation(...) field is read with Val, so an empty one gives 0.
             If valeur <> "" Then
                 ' Lactation 1 keeps the colour passed in, 2 to 10 get fixed light colours, and any
                 ' other number leaves couleurAGere at its default Color value.
-                Select Case CInt(la)
+                Select Case CInt(Val(la))
                     Case 1 : couleurAGere = coul
                     Case 2 : couleurAGere = Color.LightPink
                     Case 3 : couleurAGere = Color.LightSkyBlue
@@ -383,11 +385,12 @@ Public Class ClassVie
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Me.Cursor = Cursors.WaitCursor
             Dim FZ As New Form_Zone
-            FZ.Opacity = 92
+            FZ.Opacity = 0.92
             FZ.vaani = Ranid
             FZ.ligne = Extraire(LigneVie, "@@", 3) & "\" & Extraire(LigneVie, "@@", 4)
             FZ.TextBox2.Text = Extraire(LigneVie, "@@", 2)
             FZ.ShowDialog(Me)
+            FZ.Dispose()
             Me.Cursor = Cursors.Default
 
         End If
@@ -435,7 +438,13 @@ Public Class ClassVie
         Dim Evaleu As String
         If Lactation <> "" Then
             Lactation = "   Lactation : " & Lactation
-            Evaleu = Extraire(Extraire(sender.tag, TypeDonnProd.ToString & "(", 2), ")", 1)
+            Select Case TypeDonnProd
+                Case DONNEE_PROD.LAIT : Evaleu = Extraire(Extraire(sender.tag, "Lait(", 2), ")", 1)
+                Case DONNEE_PROD.GRAS : Evaleu = Extraire(Extraire(sender.tag, "Gras(", 2), ")", 1)
+                Case DONNEE_PROD.CCS : Evaleu = Extraire(Extraire(sender.tag, "CCS(", 2), ")", 1)
+                Case DONNEE_PROD.PROTEINE : Evaleu = Extraire(Extraire(sender.tag, "Prot(", 2), ")", 1)
+                Case DONNEE_PROD.UREE : Evaleu = Extraire(Extraire(sender.tag, "Uree(", 2), ")", 1)
+            End Select
             LB_flotProd.Text = Replace(sender.TAG, " ", "")
             LB_flotProd.Text = "    " & TypeDonnProd.ToString & " : " & Evaleu & "   " & Lactation
             LB_dateFProd.Text = "    " & Extraire(sender.TAG, "@@", 2)
@@ -778,6 +787,9 @@ Public Class ClassVie
 
         ' Drawing on Image does not repaint the control, so Refresh makes the new picture appear.
         Me.Refresh()
+        LeCrayon.Dispose() : LeCrayon2.Dispose() : LeCrayon3.Dispose() : LePton.Dispose() : LePton2.Dispose()
+        f1.Dispose() : f2.Dispose() : f3.Dispose() : f4.Dispose() : fontsaaann.Dispose() : f.Dispose()
+        DessinerG.Dispose()
 
     End Sub
 
@@ -796,10 +808,12 @@ Public Class ClassVie
     ''' </summary>
     Private Sub EffacePoints()
         Dim i As Integer, ctrl
+        Dim lesCtrls(Me.Controls.Count - 1) As Windows.Forms.Control
+        Me.Controls.CopyTo(lesCtrls, 0)
         i = 0
         Me.Controls.Clear()
 
-        For Each ctrl In Me.Controls()
+        For Each ctrl In lesCtrls
             If TypeOf (ctrl) Is Windows.Forms.Button Then
                 i = i + 1
                 ctrl.dispose()
