@@ -472,8 +472,8 @@ Public Class ClassVieRegie
     ''' <summary>
     ''' A right-click opens FormZ modally for the point's Ranid. A left double-click finds the grid
     ''' row whose column 0 equals the point's Ind, selects it and runs Assistant. It then marks
-    ''' Liste entries and redraws. Any exception in that path is swallowed, and the cursor is reset
-    ''' afterwards.
+    ''' Liste entries and redraws. Any exception in that path is shown in a message box, and the
+    ''' cursor is reset afterwards.
     ''' </summary>
     Public Sub DC(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
@@ -528,7 +528,7 @@ Public Class ClassVieRegie
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End If
@@ -904,10 +904,22 @@ Public Class ClassVieRegie
                 surface.DrawString(LeID, fontr, New SolidBrush(couleur), 1, CInt(EcartBas + CInt(NumRL) * 15), New StringFormat)
 
                 surface.DrawLine(New Pen(couleur), 1, EcartBas + CInt(NumRL + 1) * 15 + 0, longueurLigne, EcartBas + CInt(NumRL + 1) * 15 + 0)
+                fontr.Dispose()
 
             End If
 passer:
         Next
+        LaLigne.Dispose()
+        Bpen.Dispose()
+        BBpen.Dispose()
+        Quadrillepen.Dispose()
+        trou.Dispose()
+        Font2.Dispose()
+        Font3.Dispose()
+        Font4.Dispose()
+        Font5.Dispose()
+        Font6.Dispose()
+        surface.Dispose()
         ' Refresh makes the changes painted into the background image appear.
         Me.Refresh()
     End Sub
@@ -930,6 +942,9 @@ passer:
     ''' </summary>
     Private Sub EffacePoints()
 
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            If TypeOf Me.Controls(i) Is Button Then Me.Controls(i).Dispose()
+        Next
         Me.Controls.Clear()
 
     End Sub
