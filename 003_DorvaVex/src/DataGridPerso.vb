@@ -44,8 +44,8 @@ Public Class DataGridTextBoxColumnInherit
     ''' </summary>
     Protected Overrides Sub Edit(ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal bounds As System.Drawing.Rectangle, ByVal [readOnly] As Boolean, ByVal instantText As String, ByVal cellIsVisible As Boolean)
 
-        ' Unselects only when the stored index lies from 0 to the list count inclusive.
-        If (SelectedRow > -1 And SelectedRow < source.List.Count + 1) Then
+        ' Unselects only when the stored index lies from 0 to the list count exclusive.
+        If (SelectedRow > -1 And SelectedRow < source.List.Count) Then
             Me.DataGridTableStyle.DataGrid.UnSelect(SelectedRow)
 
         End If
@@ -92,12 +92,12 @@ Public Class DataGridTextBoxColumnInherit
         Set(ByVal Value As String)
             ' The first assignment tries to create the column. Later assignments only change
             ' the existing column's expression.
+            If Not expressionColumn Is Nothing AndAlso expressionColumn.Expression.Equals(Value) Then Return
             If expressionColumn Is Nothing Then
                 AddExpressionColumn(Value)
             Else
                 expressionColumn.Expression = Value
             End If
-            If Not expressionColumn Is Nothing AndAlso expressionColumn.Expression.Equals(Value) Then Return
             Invalidate()
         End Set
     End Property
@@ -197,7 +197,7 @@ Namespace DataGridBrowser
             ' Errors are swallowed, for example when the column is not yet attached to a table
             ' style or grid. In that case the click does nothing.
             Try
-                If (SelectedRow > -1 And SelectedRow < source.List.Count + 1) Then
+                If (SelectedRow > -1 And SelectedRow < source.List.Count) Then
                     Me.DataGridTableStyle.DataGrid.UnSelect(SelectedRow)
 
                 End If
