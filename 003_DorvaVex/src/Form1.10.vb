@@ -351,8 +351,7 @@ Partial Public Class Form1
         For m As Integer = 0 To AllPossibleAction.ItemsCount - 1
             If FormAssistant.CLB_Combine.CheckedItems.Contains(AllPossibleAction.Item(m)) = False Then
                 If Extraire(AllPossibleAction.Item(m), ",", 2) = qui Then
-                    FormAssistant.CLB_Combine.Items.Add(AllPossibleAction.Item(m), CheckState.Checked)
-                    Choisie = m
+                    Choisie = FormAssistant.CLB_Combine.Items.Add(AllPossibleAction.Item(m), CheckState.Checked)
                 Else
                     FormAssistant.CLB_Combine.Items.Add(AllPossibleAction.Item(m), CheckState.Unchecked)
                 End If
@@ -370,6 +369,7 @@ Partial Public Class Form1
         ' The dialog returns "date,code" strings, and each one adjusts the grid. The grid is
         ' hidden while this happens and shown again afterwards.
         ResultatAct = CType(FormAssistant.GetListePourAjustementDeLaGrille, TStringList)
+        FormAssistant.Dispose()
         DGRegie.Visible = False
         Dim DateEC, ceCode As String
         Cursor = Cursors.WaitCursor
@@ -446,6 +446,8 @@ Partial Public Class Form1
 
         Catch
             MsgBox("L'aperçu ne peut pas être affichée", MsgBoxStyle.Exclamation)
+        Finally
+            If FormAperFacile IsNot Nothing Then FormAperFacile.Dispose()
         End Try
 
     End Sub
