@@ -183,7 +183,7 @@ Partial Public Class Form1
                     BTRegieAssistant.Top = 2
 
                     Bt_tableauRegie.Parent = Panel1
-                    Bt_tableauRegie.Left = BTRegieAssistant.Left + Bt_tableauRegie.Width + 10
+                    Bt_tableauRegie.Left = BTRegieAssistant.Left + BTRegieAssistant.Width + 10
                     Bt_tableauRegie.Top = 2
 
                     Placer_Dans_Grille_Droite(DGRegie)
@@ -215,10 +215,10 @@ Partial Public Class Form1
             BTIden.Left = Button4.Left + Button4.Width + 10
             BTIden.Top = 2
             Bt_visuel.Parent = Panel1
-            Bt_visuel.Left = BTIden.Left + Bt_visuel.Width + 10
+            Bt_visuel.Left = BTIden.Left + BTIden.Width + 10
             Bt_visuel.Top = 2
             BT_vueZone.Parent = Panel1
-            BT_vueZone.Left = Bt_visuel.Left + BT_vueZone.Width + 10
+            BT_vueZone.Left = Bt_visuel.Left + Bt_visuel.Width + 10
             BT_vueZone.Top = 2
             'afficher sante
             If das1.Tables("animal").Rows.Count > 0 Then
@@ -248,10 +248,10 @@ Partial Public Class Form1
             frm_Internet.BT_web.Left = Button4.Left + Button4.Width + 10
             frm_Internet.BT_web.Top = 2
             frm_Internet.Bt_Web_Prev.Parent = Panel1
-            frm_Internet.Bt_Web_Prev.Left = frm_Internet.BT_web.Left + frm_Internet.Bt_Web_Prev.Width + 10
+            frm_Internet.Bt_Web_Prev.Left = frm_Internet.BT_web.Left + frm_Internet.BT_web.Width + 10
             frm_Internet.Bt_Web_Prev.Top = 2
             frm_Internet.BT_WEB_Next.Parent = Panel1
-            frm_Internet.BT_WEB_Next.Left = frm_Internet.Bt_Web_Prev.Left + frm_Internet.BT_WEB_Next.Width + 10
+            frm_Internet.BT_WEB_Next.Left = frm_Internet.Bt_Web_Prev.Left + frm_Internet.Bt_Web_Prev.Width + 10
             frm_Internet.BT_WEB_Next.Top = 2
             BTWeb.Image = frm_Internet.IL_boutonsMenu.Images(13) 'bleue web
             Label1.Text = "Accès aux ressources Internet" '14 02 04
