@@ -369,6 +369,8 @@ Partial Public Class Form1
             LBDossier.Enabled = True
             Cursor = Cursors.Default
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            cnn1.Close()
             MsgBox(ex.Message + Chr(13) + ex.Source + " error dans la procedure dossier()", 16)
             ClasseDSA.Outils.ErrorLOG(ex.Message + ex.Source + " Error dans la procedure dossier()")
         End Try
@@ -391,55 +393,71 @@ Partial Public Class Form1
         ' create the page's window apart from TCRegie's, where it stays. Its first paint draws it.
         If Not TCRegie.IsHandleCreated Then Exit Sub
         Dim G As Graphics = System.Drawing.Graphics.FromHwnd(TPRoulette.Handle)
+        Dim police10 As New Font("Arial", 10, FontStyle.Bold)
+        Dim police8 As New Font("Arial", 8, FontStyle.Bold)
+        Dim sf As New Drawing.StringFormat
+        Dim brosseCool As New Drawing.SolidBrush(cool)
+        Dim brosseGrisFonce As New SolidBrush(Drawing.Color.DarkGray)
+        Dim brosseBlanche As New SolidBrush(Drawing.Color.White)
+        Dim brosseGrisClair As New SolidBrush(Drawing.Color.LightGray)
+        Dim crayonArdoise1 As New Pen(Drawing.Color.LightSlateGray, 1)
+        Dim crayonArdoise8 As New Pen(Drawing.Color.LightSlateGray, 8)
+        Dim crayonNeige As New Pen(Drawing.Color.Snow, 4)
+        Dim crayonFumee As New Pen(Drawing.Color.WhiteSmoke, 2)
         ' Index 0 is empty and the months repeat from 13 to 24, so Month + 11 stays in range: in
         ' November (11) the labels take indexes 11 to 22, Nov through Oct.
         Dim calendarTexts() As String = New String() {"", "Jan", "Fev", "Mar", "Avr", "Mai", "Jun", "Jul", "Aoû", "Sep", "Oct", "Nov", "Dec", "Jan", "Fev", "Mar", "Avr", "Mai", "Jun", "Jul", "Aoû", "Sep", "Oct", "Nov", "Dec"}
-        G.FillRectangle(New Drawing.SolidBrush(cool), New Rectangle(0, 0, TPRoulette.Width, TPRoulette.Height))
+        G.FillRectangle(brosseCool, New Rectangle(0, 0, TPRoulette.Width, TPRoulette.Height))
         Dim gRectangle1 As Rectangle = New Rectangle(15, 15, 460, 460)
         gRectangle1 = New Rectangle(19, 11, 452, 459)
-        G.FillEllipse(New SolidBrush(Drawing.Color.DarkGray), gRectangle1)
+        G.FillEllipse(brosseGrisFonce, gRectangle1)
         ' A negative sweep of -360 draws the full circle counter-clockwise from the top (-90
         ' degrees).
-        G.DrawPie(New Pen(Drawing.Color.LightSlateGray, 1), gRectangle1, -90, -360)
+        G.DrawPie(crayonArdoise1, gRectangle1, -90, -360)
         gRectangle1 = New Rectangle(15, 15, 450, 450)
-        G.DrawPie(New Pen(Drawing.Color.LightSlateGray, 8), gRectangle1, -90, -360)
-        G.DrawPie(New Pen(Drawing.Color.Snow, 4), gRectangle1, -90, -360)
+        G.DrawPie(crayonArdoise8, gRectangle1, -90, -360)
+        G.DrawPie(crayonNeige, gRectangle1, -90, -360)
 
-        G.DrawPie(New Pen(Drawing.Color.WhiteSmoke, 2), New Rectangle(13, 14, 452, 450), -90, -360)
-        G.FillPie(New SolidBrush(Drawing.Color.White), New Rectangle(16, 16, 448, 449), -90, -360)
+        G.DrawPie(crayonFumee, New Rectangle(13, 14, 452, 450), -90, -360)
+        G.FillPie(brosseBlanche, New Rectangle(16, 16, 448, 449), -90, -360)
         ' Grey sectors of 20 degrees each; the white pie offset to (-5, 150) is painted over part
         ' of the first one.
-        G.FillPie(New SolidBrush(Drawing.Color.LightGray), New Rectangle(15, 15, 450, 450), -430, -20)
-        G.FillPie(New SolidBrush(Drawing.Color.White), New Rectangle(-5, 150, 450, 450), -430, -20)
-        G.FillPie(New SolidBrush(Drawing.Color.LightGray), New Rectangle(15, 15, 450, 450), -170, -20)
-        G.FillPie(New SolidBrush(Drawing.Color.LightGray), New Rectangle(15, 15, 450, 450), -210, -20)
+        G.FillPie(brosseGrisClair, New Rectangle(15, 15, 450, 450), -430, -20)
+        G.FillPie(brosseBlanche, New Rectangle(-5, 150, 450, 450), -430, -20)
+        G.FillPie(brosseGrisClair, New Rectangle(15, 15, 450, 450), -170, -20)
+        G.FillPie(brosseGrisClair, New Rectangle(15, 15, 450, 450), -210, -20)
 
 
         ' The current month sits at the top of the wheel, unrotated.
-        G.DrawString(calendarTexts(System.DateTime.Now.Month), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 230, -3, New Drawing.StringFormat)
+        G.DrawString(calendarTexts(System.DateTime.Now.Month), police10, Drawing.Brushes.Black, 230, -3, sf)
         ' Each label rotates the transform, draws at coordinates given in the rotated space, then
         ' rotates by the complement (30 + 330 = 360), returning to the original orientation before
         ' the next label.
-        G.RotateTransform(30) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 1), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 332, -157, New Drawing.StringFormat) : G.RotateTransform(330)
-        G.RotateTransform(58) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 2), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 322, -322, New Drawing.StringFormat) : G.RotateTransform(302)
-        G.RotateTransform(90) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 3), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 225, -486, New Drawing.StringFormat) : G.RotateTransform(270)
-        G.RotateTransform(300) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 4), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, -105, 560, New Drawing.StringFormat) : G.RotateTransform(60)
-        G.RotateTransform(325) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 5), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 35, 565, New Drawing.StringFormat) : G.RotateTransform(35)
+        G.RotateTransform(30) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 1), police10, Drawing.Brushes.Black, 332, -157, sf) : G.RotateTransform(330)
+        G.RotateTransform(58) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 2), police10, Drawing.Brushes.Black, 322, -322, sf) : G.RotateTransform(302)
+        G.RotateTransform(90) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 3), police10, Drawing.Brushes.Black, 225, -486, sf) : G.RotateTransform(270)
+        G.RotateTransform(300) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 4), police10, Drawing.Brushes.Black, -105, 560, sf) : G.RotateTransform(60)
+        G.RotateTransform(325) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 5), police10, Drawing.Brushes.Black, 35, 565, sf) : G.RotateTransform(35)
         ' Here the pair spans two statements: rotate 30 after this label, 330 after the next one.
-        G.DrawString(calendarTexts(System.DateTime.Now.Month + 6), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 230, 465, New Drawing.StringFormat) : G.RotateTransform(30)
-        G.DrawString(calendarTexts(System.DateTime.Now.Month + 7), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 315, 316, New Drawing.StringFormat) : G.RotateTransform(330)
-        G.RotateTransform(58) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 8), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 320, 150, New Drawing.StringFormat) : G.RotateTransform(302)
-        G.RotateTransform(270) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 9), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, -255, -2, New Drawing.StringFormat) : G.RotateTransform(90)
-        G.RotateTransform(300) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 10), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, -100, 85, New Drawing.StringFormat) : G.RotateTransform(60)
-        G.RotateTransform(330) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 11), New Font("Arial", 10, FontStyle.Bold), Drawing.Brushes.Black, 62, 85, New Drawing.StringFormat) : G.RotateTransform(30)
-        G.RotateTransform(320) : G.DrawString("Ds. Gestations", New Font("Arial", 8, FontStyle.Bold), Drawing.Brushes.White, -150, 330, New Drawing.StringFormat) : G.RotateTransform(40)
+        G.DrawString(calendarTexts(System.DateTime.Now.Month + 6), police10, Drawing.Brushes.Black, 230, 465, sf) : G.RotateTransform(30)
+        G.DrawString(calendarTexts(System.DateTime.Now.Month + 7), police10, Drawing.Brushes.Black, 315, 316, sf) : G.RotateTransform(330)
+        G.RotateTransform(58) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 8), police10, Drawing.Brushes.Black, 320, 150, sf) : G.RotateTransform(302)
+        G.RotateTransform(270) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 9), police10, Drawing.Brushes.Black, -255, -2, sf) : G.RotateTransform(90)
+        G.RotateTransform(300) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 10), police10, Drawing.Brushes.Black, -100, 85, sf) : G.RotateTransform(60)
+        G.RotateTransform(330) : G.DrawString(calendarTexts(System.DateTime.Now.Month + 11), police10, Drawing.Brushes.Black, 62, 85, sf) : G.RotateTransform(30)
+        G.RotateTransform(320) : G.DrawString("Ds. Gestations", police8, Drawing.Brushes.White, -150, 330, sf) : G.RotateTransform(40)
         ' Rotations 278 and 82 after the next statement again add up to 360, so the transform ends
         ' where it started.
-        G.DrawString("Saillies", New Font("Arial", 8, FontStyle.Bold), Drawing.Brushes.White, 65, 235, New Drawing.StringFormat) : G.RotateTransform(278)
-        G.DrawString("Préparation", New Font("Arial", 8, FontStyle.Bold), Drawing.Brushes.White, -80, 266, New Drawing.StringFormat) : _
-         G.DrawString(" au vêlage", New Font("Arial", 8, FontStyle.Bold), Drawing.Brushes.White, -80, 275, New Drawing.StringFormat) : G.RotateTransform(82)
+        G.DrawString("Saillies", police8, Drawing.Brushes.White, 65, 235, sf) : G.RotateTransform(278)
+        G.DrawString("Préparation", police8, Drawing.Brushes.White, -80, 266, sf) : _
+         G.DrawString(" au vêlage", police8, Drawing.Brushes.White, -80, 275, sf) : G.RotateTransform(82)
         ' Called last, after the background is complete.
         Dessin()
+        police10.Dispose() : police8.Dispose() : sf.Dispose()
+        brosseCool.Dispose() : brosseGrisFonce.Dispose() : brosseBlanche.Dispose() : brosseGrisClair.Dispose()
+        crayonArdoise1.Dispose() : crayonArdoise8.Dispose() : crayonNeige.Dispose() : crayonFumee.Dispose()
+        brosse1.Dispose()
+        G.Dispose()
     End Sub
 
 End Class
