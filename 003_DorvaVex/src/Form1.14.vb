@@ -268,6 +268,8 @@ Partial Public Class Form1
         Dim MonRectangle(0) As RectangleF
         MonRectangle(0) = New RectangleF(DZx, DZy, Math.Abs(FZx - DZx), Math.Abs(FZy - DZy))
         Gr.DrawRectangles(New Pen(Color.Red, 1), MonRectangle)
+        P.Dispose() : Fonte.Dispose() : LEFont.Dispose() : LefontDossier.Dispose() : LEFontListe.Dispose()
+        Gr.Dispose()
     End Sub
 #End Region
 
@@ -384,9 +386,9 @@ Partial Public Class Form1
         Me.CBLookFor.Items.Clear()
         ' The list always starts with an empty entry. Empty keys read from the reader are skipped.
         Me.CBLookFor.Items.Add("")
+        Dim monreader As OleDbDataReader = Nothing
         Try
             cmd = New OleDbCommand(strFrom, cnn1)
-            Dim monreader As OleDbDataReader
             monreader = cmd.ExecuteReader()
             Do While monreader.Read()
                 ' Appending "" turns a DBNull value into an empty string before the comparison.
@@ -399,10 +401,13 @@ Partial Public Class Form1
             cnn1.Close()
             monreader = Nothing
             cmd = Nothing
-        Catch
-            ' On failure the SQL text is logged instead of the exception message.
-            ErrorLOG(strFrom)
+        Catch ex As Exception
+            ' On failure the SQL text is logged with the exception message.
+            ErrorLOG(strFrom & " " & ex.Message)
             Me.Cursor = Cursors.Default
+        Finally
+            If monreader IsNot Nothing AndAlso Not monreader.IsClosed Then monreader.Close()
+            If cnn1.State <> ConnectionState.Closed Then cnn1.Close()
         End Try
         Dessine_Roulette_Fond()
         Me.Cursor = Cursors.Default
