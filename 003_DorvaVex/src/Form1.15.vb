@@ -75,7 +75,9 @@ Partial Public Class Form1
             End Select
         End If
 
-        e.Graphics.DrawString(LigStr, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), StriColor, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using policeGras As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(LigStr, policeGras, StriColor, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
         StriColor = Brushes.Black
 
         ' A "\" is appended so the last segment of the record also ends with a separator and is
@@ -250,8 +252,12 @@ Partial Public Class Form1
 
         Dim G As Graphics = Graphics.FromHwnd(PanelrouletteVue.Handle)
 
-        G.FillRectangle(New SolidBrush(cool), New Rectangle(0, 0, PanelrouletteVue.Width, PanelrouletteVue.Height))
-        G.FillEllipse(New SolidBrush(Color.Silver), New Rectangle(15, 30, 450, 60))
+        Using fondBrush As New SolidBrush(cool)
+            G.FillRectangle(fondBrush, New Rectangle(0, 0, PanelrouletteVue.Width, PanelrouletteVue.Height))
+        End Using
+        Using ellipseBrush As New SolidBrush(Color.Silver)
+            G.FillEllipse(ellipseBrush, New Rectangle(15, 30, 450, 60))
+        End Using
         G.DrawEllipse(LigPl2, New Rectangle(15, 30, 450, 60))
         G.DrawEllipse(LigPl2, New Rectangle(15, 30, 450, 60))
 
@@ -314,21 +320,32 @@ Partial Public Class Form1
                 End Select
 
                 'GRAPHICS
-                G.FillRectangle(New SolidBrush(strColor), New Rectangle(ZE_x, positionY - 1 - ((i + 1) * 10), Gpoint, 8))
+                Using pointBrush As New SolidBrush(strColor)
+                    G.FillRectangle(pointBrush, New Rectangle(ZE_x, positionY - 1 - ((i + 1) * 10), Gpoint, 8))
+                End Using
 
                 Dim Symbole As String = ""
                 ' Animals whose flag part equals "R" get a "Ref: " prefix and a yellow line across
                 ' their bar.
                 If Extraire(tagId, "|", 7) = "R" Then
                     Symbole = "Ref: "
-                    G.DrawLine(New Pen(Color.Yellow, 1), ZE_x, positionY - ((i + 1) * 8), ZE_x + Gpoint, positionY - ((i + 1) * 10) + 1)
+                    Using refPen As New Pen(Color.Yellow, 1)
+                        G.DrawLine(refPen, ZE_x, positionY - ((i + 1) * 10), ZE_x + Gpoint, positionY - ((i + 1) * 10) + 1)
+                    End Using
                 End If
 
                 ' The label text comes from the grid column chosen by indexIDRoulette.
-                G.DrawString(Symbole & "" & DGAnimaux.Item(intIndex, indexIDRoulette) & "  ", strLabelStyle, Brushes.Black, ZE_x + Gpoint, positionY - 4 - ((i + 1) * 10), New StringFormat())
+                Using labelFormat As New StringFormat()
+                    G.DrawString(Symbole & "" & DGAnimaux.Item(intIndex, indexIDRoulette) & "  ", strLabelStyle, Brushes.Black, ZE_x + Gpoint, positionY - 4 - ((i + 1) * 10), labelFormat)
+                End Using
 
             End If
         Next
+
+        strLabelStyle.Dispose()
+        LigPl.Dispose()
+        LigPl2.Dispose()
+        G.Dispose()
 
     End Sub
 
@@ -360,12 +377,16 @@ Partial Public Class Form1
                 Dim valueA As Integer = FZy
                 FZy = DDzy
                 DZy = valueA
+            Else
+                DZy = DDzy
             End If
 
             If DDZx > FZx Then
                 Dim valueA As Integer = FZx
                 FZx = DDZx
                 DZx = valueA
+            Else
+                DZx = DDZx
             End If
         End If
 
@@ -401,6 +422,8 @@ Partial Public Class Form1
                 Dim valueA As Integer = FZy
                 FZy = DDzy
                 DZy = valueA
+            Else
+                DZy = DDzy
             End If
 
 
@@ -408,6 +431,8 @@ Partial Public Class Form1
                 Dim valueA As Integer = FZx
                 FZx = DDZx
                 DZx = valueA
+            Else
+                DZx = DDZx
             End If
 
             AffZoneRoulette(DZx, DZy, FZx, FZy)
