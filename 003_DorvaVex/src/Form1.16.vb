@@ -57,6 +57,7 @@ Partial Public Class Form1
             e.Graphics.FillRectangle(Brushes.White, New RectangleF(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.X + 10, e.Bounds.Height - 3))
             e.Graphics.DrawString("E", leFont, Brushes.Black, New RectangleF(e.Bounds.X + 5, e.Bounds.Y, e.Bounds.X + 10, e.Bounds.Height))
             e.Graphics.DrawString("" + "" + Extraire(lreturn, "  ", 1) + "", e.Font, couleur, New RectangleF(e.Bounds.X + 20, e.Bounds.Y, e.Bounds.Width - 25, e.Bounds.Height))
+            leFont.Dispose()
             Exit Sub
         End If
         ' "CarreVide" and "RondVide" first paint a black shape one pixel larger, so the coloured
@@ -73,7 +74,7 @@ Partial Public Class Form1
             If PointRegie = "RondVide" Then
                 ' A start angle of -90 with a sweep of -360 paints a full circle beginning at the
                 ' top.
-                e.Graphics.FillPie(New SolidBrush(Color.Black), New Rectangle(e.Bounds.X + 4, e.Bounds.Y + 1, e.Bounds.X + 12, e.Bounds.Height), -90, -360)
+                e.Graphics.FillPie(Brushes.Black, New Rectangle(e.Bounds.X + 4, e.Bounds.Y + 1, e.Bounds.X + 12, e.Bounds.Height), -90, -360)
             End If
             e.Graphics.FillPie(couleur, New Rectangle(e.Bounds.X + 5, e.Bounds.Y + 2, e.Bounds.X + 10, e.Bounds.Height - 3), -90, -360)
         End If
@@ -89,6 +90,7 @@ Partial Public Class Form1
             couleur = Brushes.Black
         End If
         e.Graphics.DrawString(Extraire(lreturn, "  ", 1), e.Font, couleur, New RectangleF(e.Bounds.X + 20, e.Bounds.Y, e.Bounds.Width - 25, e.Bounds.Height))
+        leFont.Dispose()
     End Sub
 
     ''' <summary>
