@@ -318,7 +318,7 @@ Partial Public Class Form1
 
 		' The two note headers carry the CBNotes and CBnotes2 text, so pasted data shows which
 		' codes were pulled out.
-		lechaine.Append("Numéro" & vbTab & "DateEVE" & vbTab & "Évenement" & vbTab & "Détail" & vbTab & "Note1 (" & CBNotes.Text & ")" & vbTab & "Note2 (" & CBnotes2.Text & ")" & vbTab & "Jul_date")
+		lechaine.Append("Numéro" & vbTab & "DateEVE" & vbTab & "Évenement" & vbTab & "Détail" & vbTab & "Note1 (" & CBNotes.Text & ")" & vbTab & "Note2 (" & CBnotes2.Text & ")" & vbTab & "S" & vbTab & "L" & vbTab & "Tri")
 		lechaine.Append(Chr(13) & Chr(10))
 
 		For i = 0 To (DGRecherche.DataSource.rows.count - 1)
