@@ -586,7 +586,7 @@ Partial Public Class Form1
         End Try
         ' The health file is rebuilt for the animal in column 0 of DGAnimaux's current row whether
         ' or not the dialog failed.
-        Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
+        If das1.Tables("animal").Rows.Count > 0 Then Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
     End Sub
 
 #End Region
