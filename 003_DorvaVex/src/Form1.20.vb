@@ -508,6 +508,7 @@ Partial Public Class Form1
                 OuvrirDansSonProgramme(MaNoteDialog.FileName)
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 MessageBox.Show(ex.Message)
             End Try
         End If
