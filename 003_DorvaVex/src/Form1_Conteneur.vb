@@ -31,6 +31,7 @@ Public Class Form1_Conteneur
 
             Cursor = Cursors.Default
         Catch ex As Exception
+            Cursor = Cursors.Default
             MessageBox.Show(ex.Message)
         End Try
     End Sub
