@@ -80,16 +80,22 @@ Public Class FormAssistant
 
             ' Each entry sits 8 pixels above the one before: a value of 200 gives baseline 545, so
             ' item 2 is drawn at y 545 - 24 = 521, 4 pixels tall.
-            g.FillRectangle(New SolidBrush(MacouleurA), New Rectangle(CInt(Extraire(MonItemLBRegie, "|", 8)), lin - (i + 1) * 8, Gpoint, 4))
+            Using MaBrosse As New SolidBrush(MacouleurA)
+                g.FillRectangle(MaBrosse, New Rectangle(CInt(Extraire(MonItemLBRegie, "|", 8)), lin - (i + 1) * 8, Gpoint, 4))
+            End Using
             Ephone = ""
             ' Reference entries get a label prefix and a 1-pixel line along the top of the bar.
             If Extraire(MonItemLBRegie, "|", 7) = "R" Then
                 Ephone = "Ref: "
-                g.DrawLine(New Pen(Color.Black, 1), CInt(Extraire(MonItemLBRegie, "|", 8)), lin - (i + 1) * 8, CInt(Extraire(MonItemLBRegie, "|", 8)) + Gpoint, lin - (i + 1) * 8 + 1)
+                g.DrawLine(Pens.Black, CInt(Extraire(MonItemLBRegie, "|", 8)), lin - (i + 1) * 8, CInt(Extraire(MonItemLBRegie, "|", 8)) + Gpoint, lin - (i + 1) * 8 + 1)
             End If
             ' The label starts where the bar ends and sits 4 pixels higher than the bar.
             g.DrawString(CStr(Ephone & Extraire(MonItemLBRegie, "  ", 1)), CType(MaFont, Font), Brushes.Black, CInt(Extraire(MonItemLBRegie, "|", 8)) + Gpoint, lin - 4 - (i + 1) * 8, New StringFormat())
         Next
+        CType(MaFont, Font).Dispose()
+        Mypen.Dispose()
+        mypen1.Dispose()
+        g.Dispose()
     End Sub
     Private Sub FormAssistant_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         LeDessin(sender)
