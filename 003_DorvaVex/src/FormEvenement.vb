@@ -314,7 +314,6 @@ Public Class FormEvenement
 
     End Sub
     Private Sub MyGril_KeyPres(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        MsgBox(e.KeyChar)
         Dim Virgule As Char = ","c
         If Asc(e.KeyChar) = 8 Then Exit Sub
         Select Case e.KeyChar
@@ -490,7 +489,7 @@ Public Class FormEvenement
             CodeSS = Extraire(ligne, "\", 3)
             CodeSS = Extraire(CodeSS, "|", 1)
 
-            If SecondCode = "" Then Exit Sub ' on verifi que cest un code correct
+            If SecondCode = "" Then Cursor = Cursors.Default : Exit Sub ' on verifi que cest un code correct
 
             ' ********si pas de code secondaire :   *****************
             If CodeS = "" Then
@@ -506,13 +505,13 @@ Public Class FormEvenement
                     End If
                 End If
                 If mmc = "1" Then
-                    If SecondCode = Lecodep Then Exit Sub
+                    If SecondCode = Lecodep Then Cursor = Cursors.Default : Exit Sub
 
                     TBCodeP.Text = SecondCode
                     TBDetail.ReadOnly = True
                 End If
                 If Extraire(mmc, "\", 1) = "2" Then
-                    If SecondCode = Lecodep Then Exit Sub
+                    If SecondCode = Lecodep Then Cursor = Cursors.Default : Exit Sub
                     TBCodeP.Text = SecondCode
                     If InStr(mmc, Lecodep) > 0 And Not Lecodep = "" Then
                         TBCodeP.Text = Lecodep
