@@ -145,9 +145,12 @@ Public Class FormIdentification
         If Monfichier <> " " Then
             If IO.File.Exists("C:\DorvaVex\Photos" & "\" & Monfichier) Then
                 ' Image.FromFile keeps the file open until the Image is disposed.
+                Dim AncienneImage As System.Drawing.Image = Me.PictureBox2.Image
                 Me.PictureBox2.Image = System.Drawing.Image.FromFile("C:\DorvaVex\Photos" & "\" & Monfichier)
+                If AncienneImage IsNot Nothing Then AncienneImage.Dispose()
             End If
         Else
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             Me.PictureBox2.Image = Nothing
         End If
         Me.PictureBox2.Visible = True
@@ -542,6 +545,7 @@ Public Class FormIdentification
     Private Sub BTEffacer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTEffacer.Click
         ' Clearing the bound box means an empty Photo value is saved on OK.
         Me.TBPhoto.Text = ""
+        If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
         Me.PictureBox2.Image = Nothing
     End Sub
 
