@@ -256,7 +256,7 @@ Partial Public Class FormImpression
             iChars = iChars + 1
 
         Loop
-        If Not Txt Is Nothing Then
+        If Not Txt Is Nothing AndAlso IndRowIMP < DataTableIMPORT.Rows.Count Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
@@ -359,6 +359,7 @@ Partial Public Class FormImpression
             Next
             iChars += 1
         Loop
+        g.Dispose()
         Me.Cursor = Cursors.Default
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
