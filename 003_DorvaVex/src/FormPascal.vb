@@ -43,7 +43,7 @@ Public Class FormPascal
     Public flagTableMontee As Boolean = False
     ''' <summary>
     ''' Highest tableR index that paging, drawing and printing treat as a row; Monter_Table sets it
-    ''' to the array's upper bound minus 2.
+    ''' to the array's upper bound minus 1.
     ''' </summary>
     Public MAXLIGNE As Integer = 0
     ''' <summary>
@@ -279,12 +279,15 @@ Public Class FormPascal
                 Tdenais = das1.Tables.Item("LesVelages").Rows(indd)("DNAIS").ToString() + "DNAIS" + das1.Tables.Item("LesVelages").Rows(indd)("fdnais").ToString() + "DNAIS"
                 noit = NoAnim1
             Next indd
-            ' The debug list gets the same rows, 1 to upper bound − 2, that the pages will show.
+            ' The last cow's string gets its header here, as no later ranid closes it.
+            If j > 0 Then tableR(j) = "ANID(" + noit + ") DNAIS" + Tdenais + Terndreprt + "_" + IntervPotential.ToString() + "_" + tableR(j)
+            If tableR Is Nothing Then ReDim tableR(0)
+            ' The debug list gets rows 1 to upper bound − 2.
             For indd = 1 To (tableR.GetUpperBound(0) - 2)
                 ListBox1.Items.Add(tableR(indd) + " ")
             Next indd
-            ' Example: with 62 animals j ends at 62, so MAXLIGNE is 60.
-            MAXLIGNE = tableR.GetUpperBound(0) - 2
+            ' Example: with 62 animals j ends at 62, so MAXLIGNE is 61.
+            MAXLIGNE = tableR.GetUpperBound(0) - 1
             ' Example: MAXLIGNE 60 gives 60 / 25 = 2.4, which truncates to 2, and adding one gives
             ' 3 pages.
             categ = CDec(MAXLIGNE / LigneParPage)
@@ -353,10 +356,13 @@ Public Class FormPascal
         g.FillRectangle(System.Drawing.Brushes.White, New Rectangle(0, 0, Canvas.Image.Width, Canvas.Image.Height))
         ' The first call builds tableR; later calls return at once.
         Monter_Table()
+        ' The page track bar is kept on the page being shown.
+        TrackBar3.Maximum = MAXPAGE
+        TrackBar3.Value = CInt(CBPages.Text)
         ' The band is painted before the rows so that their lines, text and bars are drawn over it
         ' and stay visible.
         If Y > 0 And MemPage = TrackBar3.Value Then
-            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGreen), New RectangleF(8, Y + 1, 729, 34))
+            g.FillRectangle(System.Drawing.Brushes.LightGreen, New RectangleF(8, Y + 1, 729, 34))
         End If
         Label2.Text = "de " + MAXPAGE.ToString()
         ' The page track bar follows the number of pages from Monter_Table.
@@ -516,7 +522,7 @@ Public Class FormPascal
             chp1 = 0
             g.DrawLine(Peny, DebA + 3, DebutCadre, DebA + 738, DebutCadre)
             If extraire(extraire(tableR(li), "ANID(", 2), ")", 1) = IDDebut Then
-                g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGreen), New RectangleF(8, DebutCadre + 1, 729, 35))
+                g.FillRectangle(System.Drawing.Brushes.LightGreen, New RectangleF(8, DebutCadre + 1, 729, 35))
                 g.DrawString(extraire(tableR(li), "_", 3), font11, System.Drawing.Brushes.Red, DebA + 10, DebutCadre, New System.Drawing.StringFormat)
             Else
                 g.DrawString(extraire(tableR(li), "_", 3), font11, System.Drawing.Brushes.Black, DebA + 10, DebutCadre, New System.Drawing.StringFormat)
@@ -571,19 +577,19 @@ Public Class FormPascal
                 ' The planned drying-off day is converted to an x position with the same formula
                 ' as debut, so the marker lines up with the bars.
                 If pas <> "" Then
-                    M1 = pas
+                    M1 = extraire(tableR(li), "TP:", 2)
                     nbjrs = M1 - memfecart
                     pas = DebA + Math.Round(nbjrs * arg1)
                 End If
                 If noanim <> "" Then
-                    M1 = noanim
+                    M1 = extraire(tableR(li), "DNAIS", 2)
                     nbjrs = M1 - memfecart
                     noanim = DebA + Math.Round(nbjrs * arg1)
                 End If
                 ' A bar that ends on or before the left edge is not drawn at all, but the markers
                 ' below are still drawn.
                 If chp2 > memfecart Then
-                    g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(debut, DebutCadre, full, 13))
+                    g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(debut, DebutCadre, full, 13))
                     Lactation = extraire(extraire(tableR(li), "@", fvc), "|", 1)
                     ' The date labels need room: they are drawn when the bar starts inside the
                     ' window or is wider than 130 px. Only the first five characters of the date
@@ -597,19 +603,19 @@ Public Class FormPascal
                             ' For a lactation still running, these 13 one-pixel strips, 1 to 7 to
                             ' 1 px wide, draw an arrowhead at the bar's right end (FinCadre + 30)
                             ' instead of an end date.
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 0, 1, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 1, 2, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 2, 3, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 3, 4, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 4, 5, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 5, 6, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 6, 7, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 7, 6, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 8, 5, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 9, 4, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 10, 3, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 11, 2, 1))
-                            g.FillRectangle(New SolidBrush(System.Drawing.Color.LightGray), New Rectangle(FinCadre + 30, DebutCadre + 12, 1, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 0, 1, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 1, 2, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 2, 3, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 3, 4, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 4, 5, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 5, 6, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 6, 7, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 7, 6, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 8, 5, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 9, 4, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 10, 3, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 11, 2, 1))
+                            g.FillRectangle(System.Drawing.Brushes.LightGray, New Rectangle(FinCadre + 30, DebutCadre + 12, 1, 1))
                         Else
                             If NumArb = "???" Then
                                 g.DrawString("???", font16, System.Drawing.Brushes.Red, FinCadre + 10, DebutCadre - 12, New System.Drawing.StringFormat)
@@ -639,12 +645,12 @@ Public Class FormPascal
                     If pas <> "" Then
                         g.DrawString("tp", font8, System.Drawing.Brushes.Blue, CDbl(pas) - 12, DebutCadre - 13, New System.Drawing.StringFormat)
                         g.DrawString(Terndreprt, font8, System.Drawing.Brushes.Blue, CSng(pas), DebutCadre - 12, New System.Drawing.StringFormat)
-                        g.FillRectangle(New SolidBrush(System.Drawing.Color.Blue), New Rectangle(CInt(pas), DebutCadre - 8, 1, 24))
+                        g.FillRectangle(System.Drawing.Brushes.Blue, New Rectangle(CInt(pas), DebutCadre - 8, 1, 24))
                     End If
                     If noanim <> "" Then
                         g.DrawString("Naissance", font8, System.Drawing.Brushes.Black, CDbl(noanim) - 55, DebutCadre + 2, New System.Drawing.StringFormat)
                         g.DrawString(fdnais, font8, System.Drawing.Brushes.Black, CDbl(noanim) + 5, DebutCadre + 2, New System.Drawing.StringFormat)
-                        g.FillRectangle(New SolidBrush(System.Drawing.Color.Black), New Rectangle(CInt(noanim), DebutCadre - 8, 2, 24))
+                        g.FillRectangle(System.Drawing.Brushes.Black, New Rectangle(CInt(noanim), DebutCadre - 8, 2, 24))
                     End If
                 End If
             Next fvc
@@ -654,6 +660,16 @@ Public Class FormPascal
         ' Closes the last row and draws the bottom of the frame at y = 995.
         g.DrawLine(Peny, DebA + 3, DebutCadre, DebA + 738, DebutCadre)
         g.DrawLine(Peny, DebA + 3, 995, DebA + 738, 995)
+        g.Dispose()
+        Peny.Dispose()
+        Peng.Dispose()
+        pensang.Dispose()
+        pencoul.Dispose()
+        CType(font11, Font).Dispose()
+        CType(font10, Font).Dispose()
+        CType(font8, Font).Dispose()
+        CType(font16, Font).Dispose()
+        fontcb.Dispose()
     End Sub
 
     ''' <summary>
@@ -999,9 +1015,9 @@ Public Class FormPascal
         Next
         chp1 = 0
         chps = 3
-        ' How many rows go on a page still comes from the page picked in CBPages, but the rows
-        ' themselves come from IndPrint. From page 1 this prints rows 1–25, then 26–50, and so on.
-        dd = (CInt(CBPages.Text) - 1) * LigneParPage
+        ' Each printed page takes LigneParPage rows, starting after IndPrint. From page 1 this
+        ' prints rows 1–25, then 26–50, and so on.
+        dd = IndPrint
         F = dd + (LigneParPage - 1)
         If F >= MAXLIGNE Then F = MAXLIGNE
         ligne = dd
@@ -1050,12 +1066,12 @@ Public Class FormPascal
                     FinCadre = 750 + DebA
                 End If
                 If pas <> "" Then
-                    M1 = pas
+                    M1 = extraire(tableR(li), "TP:", 2)
                     nbjrs = M1 - memfecart
                     pas = DebA + Math.Round(nbjrs * arg1)
                 End If
                 If noanim <> "" Then
-                    M1 = noanim
+                    M1 = extraire(tableR(li), "DNAIS", 2)
                     nbjrs = M1 - memfecart
                     noanim = DebA + Math.Round(nbjrs * arg1)
                 End If
@@ -1121,7 +1137,7 @@ Public Class FormPascal
         g.DrawLine(Peny, DebA + 3, DebutCadre, DebA + 738, DebutCadre)
         g.DrawLine(Peny, DebA + 3, 995, DebA + 738, 995)
         ' Another page is asked for while rows remain; the next call starts at IndPrint + 1.
-        If IndPrint < MAXLIGNE Then
+        If IndPrint <= MAXLIGNE Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False

@@ -403,7 +403,7 @@ Public Class OutilsTests
             Dim pages As Integer
             Sur(Of FormPascal)(Sub(f)
                                    f.ButtonAffiche.PerformClick()
-                                   lignes.AddRange(f.tableR.Skip(1).Take(f.MAXLIGNE))
+                                   lignes.AddRange(f.tableR.Skip(1).Take(f.MAXLIGNE + 1))
                                    ' The print dialog's OK prints its document; with no printer here Mono refuses
                                    ' the job, so its page is drawn as a printer would get it.
                                    Dim guetteur As EventHandler = Nothing
@@ -428,7 +428,7 @@ Public Class OutilsTests
                                    f.Close()
                                End Sub)
             principale.MIDeveloppement.PerformClick()
-            Assert.Equal(2, lignes.Count)
+            Assert.Equal(4, lignes.Count)
             Assert.StartsWith("ANID(1) ", lignes(0))
             Assert.Contains("_101_@1|/", lignes(0))
             Assert.Equal(1, pages)
