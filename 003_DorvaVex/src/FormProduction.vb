@@ -288,11 +288,11 @@ Public Class FormProduction
             If TBLait.Text <> "" And duree < 306 And duree > 0 Then
 
                 If duree < 45 Then
-                    PourcentageParAn = CInt(7300 * CDbl(TBLait.Text) / (28 + duree / 7.5))
+                    PourcentageParAn = CInt(Math.Floor(7300 * CDbl(TBLait.Text) / (28 + duree / 7.5)))
                 End If
 
                 If duree > 44 Then
-                    PourcentageParAn = CInt(7300 * CDbl(TBLait.Text) / (34 - (duree - 45) / 13))
+                    PourcentageParAn = CInt(Math.Floor(7300 * CDbl(TBLait.Text) / (34 - (duree - 45) / 13)))
                 End If
 
             End If
@@ -376,12 +376,12 @@ Public Class FormProduction
             If TBLait.Text <> "" And duree < 306 And duree > 0 Then
 
                 If duree < 45 Then
-                    PourcentageParAn = CInt(7300 * CDbl(TBLait.Text) / (28 + duree / 7.5))
+                    PourcentageParAn = CInt(Math.Floor(7300 * CDbl(TBLait.Text) / (28 + duree / 7.5)))
 
                 End If
 
                 If duree > 44 Then
-                    PourcentageParAn = CInt(7300 * CDbl(TBLait.Text) / (34 - (duree - 45) / 13))
+                    PourcentageParAn = CInt(Math.Floor(7300 * CDbl(TBLait.Text) / (34 - (duree - 45) / 13)))
                 End If
 
             End If
@@ -705,7 +705,7 @@ Public Class FormProduction
         Dim myTable As DataTable
         myTable = das1.Tables("animal")
         For count0 = 0 To myTable.Rows.Count - 1
-            If DGrid.Item(DGrid.CurrentRowIndex, 1) = CStr(myTable.Rows(count0)(0)) Then
+            If DGrid.Item(DGrid.CurrentRowIndex, 1) = CStr(myTable.Rows(count0)("ID")) Then
                 CBListe.SelectedIndex = count0
                 Exit For
 

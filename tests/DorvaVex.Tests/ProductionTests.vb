@@ -62,7 +62,7 @@ Public Class ProductionTests
                                         End Sub)
             principale.MenuItem4.PerformClick()
             Dim ligne As DataRow = Lire("SELECT * FROM Production WHERE RAnID = 1 AND DateP = " & Aujourdhui).Rows(0)
-            Assert.Equal(New Object() {650.0, 40.0, 3.9, 120.0, Aujourdhui - 100, CInt(7300 * 40 / (34 - (100 - 45) / 13))},
+            Assert.Equal(New Object() {650.0, 40.0, 3.9, 120.0, Aujourdhui - 100, CInt(Math.Floor(7300 * 40 / (34 - (100 - 45) / 13)))},
                          New Object() {ligne("Poids"), ligne("Lait"), ligne("Gras"), ligne("CCS"), CInt(ligne("DateV")), CInt(ligne("PC305"))})
             ' The cow's production record lists it first; a double-click opens it, and Supprimer
             ' (confirmed) removes it.
