@@ -29,6 +29,7 @@ Partial Public Class FormRapp
             Me.Cursor = Cursors.WaitCursor
             LBRapp.Enabled = False
             FlagRAPPaffiche = False
+            If printFont IsNot Nothing Then printFont.Dispose()
             printFont = New System.Drawing.Font("Arial", 10)
             ' The title strip image is painted over in white so the new report draws on a blank
             ' strip.
@@ -37,6 +38,7 @@ Partial Public Class FormRapp
 
             MonGraphic.FillRectangle(Brushes.Black, New Rectangle(0, 0, PBRappTitre.Image.Width, PBRappTitre.Image.Height))
             MonGraphic.FillRectangle(Brushes.White, New Rectangle(0, 0, PBRappTitre.Image.Width, PBRappTitre.Image.Height))
+            MonGraphic.Dispose()
 
             Try
 
