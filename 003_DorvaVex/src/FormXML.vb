@@ -797,9 +797,9 @@ Public Class FormXML
         SQL = SQL & " WHERE evenement.eve in ('VELA','AVOR') and ((evenement.datee>" & DateDebutRAPP & ")and(evenement.datee<=" & DateFinRAPP & ")) "
         ' The second SELECT adds a row for the other calf of each twin calving (info like %JU\%).
         ' It reads that calf's codes from the COM|infoVeau2\ marker onward, or from fixed offsets
-        ' 20, 30 and 42 when the marker is missing. UNION drops rows that are identical in every
-        ' column, so a twin row survives only if it differs from the first calf's row.
-        SQL = SQL & " UNION "
+        ' 20, 30 and 42 when the marker is missing. UNION ALL keeps every row, so a twin row is
+        ' kept even when it is identical to the first calf's row.
+        SQL = SQL & " UNION ALL "
         SQL = SQL & " SELECT ranid as tri,eve,Format(CDate([datee]-21548),'yyyy-mm-dd') as ldatee," & ClauseSF & ", "
         SQL = SQL & " iif( instr('\'&Mid(info,iif(instr(info,'COM|infoVeau2\')>0,instr(info,'COM|infoVeau2\'),20)),'\MA')>0,'[MA]', "
         SQL = SQL & " iif( instr('\'&Mid(info,iif(instr(info,'COM|infoVeau2\')>0,instr(info,'COM|infoVeau2\'),20)),'\FE')>0,'[FE]','[     ]')) & '-' & "
@@ -942,12 +942,12 @@ Public Class FormXML
         ' ", "MER#: ", "MERN: " and "TAU#: " values found in info. For ELIM rows the full info
         ' text follows, which the cull-code and "\MORT\" searches rely on.
         SQL = SQL & "iif(eve='TAR','Tarissement','') &  iif(eve='ELIM','Élimination','') &  iif(eve='ACH','Achat','') & "
-        SQL = SQL & "iif(instr('\' &info,'JU')>0,'JU: ' & mid('\'&info,instr('\'&info,'JU|')+3, instr(mid('\'&info,instr('\'&info,'JU|')+4),'\'))& '   ')  &  "
+        SQL = SQL & "iif(instr('\' &info,'JU|')>0,'JU: ' & mid('\'&info,instr('\'&info,'JU|')+3, instr(mid('\'&info,instr('\'&info,'JU|')+4),'\'))& '   ')  &  "
         SQL = SQL & "iif(instr('\' &info,'MER#')>0,'MER#: ' & mid('\'&info,instr('\'&info,'MER#|')+5, instr(mid('\'&info,instr('\'&info,'MER#|')+6),'\'))& '   ')  &  "
         SQL = SQL & "iif(instr('\' &info,'MERN')>0,'MERN: ' & mid('\'&info,instr('\'&info,'MERN|')+5, instr(mid('\'&info,instr('\'&info,'MERN|')+6),'\'))& '   ') & "
         SQL = SQL & "iif(instr('\' &info,'TAU#')>0,'TAU#: ' & mid('\'&info,instr('\'&info,'TAU#|')+5, instr(mid('\'&info,instr('\'&info,'TAU#|')+6),'\'))) "
         SQL = SQL & " & '     ' & iif([evenement].[eve]='ELIM', "
-        SQL = SQL & " [evenement].[info] ,'') "
+        SQL = SQL & " '\' & [evenement].[info] ,'') "
         SQL = SQL & " "
         SQL = SQL & " as SX_VEAU_DIF_CODE  , '' as MALEATQ "
         SQL = SQL & "FROM Evenement RIGHT JOIN Animal ON Evenement.RAnID = Animal.AnID "
