@@ -132,11 +132,15 @@ Public Class FormZ
     Private Sub FormZ_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Draws through a Graphics taken from the window handle, not e.Graphics, and the rectangle
         ' runs 100 pixels past the form height.
-        Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
-        Dim rect As New Rectangle(0, 0, Me.Width, Me.Height + 100)
-        g.DrawRectangle(New Pen(Color.Black), rect)
-        Dim lgBrush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, cool, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
-        g.FillRectangle(lgBrush, rect)
+        Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+            Dim rect As New Rectangle(0, 0, Me.Width, Me.Height + 100)
+            Using p As New Pen(Color.Black)
+                g.DrawRectangle(p, rect)
+            End Using
+            Using lgBrush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, cool, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal)
+                g.FillRectangle(lgBrush, rect)
+            End Using
+        End Using
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Point size steps by 2 and wraps once past 10: 10 becomes 12, which resets to TresPetit.
