@@ -595,12 +595,14 @@ Public Class Form_AssistantEntreRegie
                     End If
 
                     Dim QueMedic As String
-                    ' LigneMedic shows its own message on a bad dose and returns "ERR"; only a
-                    ' result other than "ERR" is appended to the line.
+                    ' LigneMedic shows its own message on a bad dose and returns "ERR"; the save
+                    ' then stops so the user can correct the dose.
                     QueMedic = LigneMedic()
-                    If QueMedic <> "ERR" Then
-                        RX = RX & QueMedic
+                    If QueMedic = "ERR" Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
                     End If
+                    RX = RX & QueMedic
                     AEnregResult = "ACPT|" + Detail + "\"
                     If Me.LPROTOCOLES.Text <> "" Then
                         RX = RX & "RX\" & Extraire(Me.LPROTOCOLES.Text, Chr(1), 3) & "\"
@@ -1099,6 +1101,7 @@ Public Class Form_AssistantEntreRegie
                 Catch exp As System.Exception
                     Me.Cursor = Cursors.Default
                     MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
+                    LeProtoVoir.Dispose()
                     Exit Sub
                 End Try
 
@@ -1114,6 +1117,7 @@ Public Class Form_AssistantEntreRegie
             End With
 
             LeProtoVoir.ShowDialog()
+            LeProtoVoir.Dispose()
         End Sub
 
     End Class
