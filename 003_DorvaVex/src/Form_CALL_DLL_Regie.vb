@@ -23,10 +23,11 @@ Public Class Form_CALL_DLL_Regie
         Try
             c = getfile2(cc)
         Catch ex As Exception
+            Return ex.Message
         End Try
 
-        ' A thrown call leaves c as Nothing, which VB compares equal to "", so failures also
-        ' return "Ok".
+        ' A failed call returns its error message above; only an empty result from the DLL
+        ' returns "Ok".
         If c = "" Then
             c = "Ok"
         End If
