@@ -298,10 +298,10 @@ Public Class Form_Creation_Inven
 				MyValue = "La date du dernier :" & CBCodeS.Text & ": et son détail"
 			End If
 			For i = 0 To ListBox1.Items.Count - 1
-				' A substring search catches both the plain and the detail form of the entry.
+				' An exact comparison against both the plain and the detail form of the entry.
 				' Toggling the checkbox and pressing Inclure therefore replaces the old entry at
 				' the end of the list.
-				If InStr(ListBox1.Items(i), MyValueRechercher) > 0 Then
+				If ListBox1.Items(i) = MyValueRechercher Or ListBox1.Items(i) = MyValueRechercher & ": et son détail" Then
 					ListBox1.SelectedIndex = i
 					ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
 					Exit For
@@ -586,7 +586,7 @@ suite:
 			' text are removed, forbidden characters are stripped, and the result is placed back
 			' in the fixed folder with a single "Custom_" prefix. Example: "Custom_Vaches.xml"
 			' becomes "Custom_Vaches.xml" in that folder, and nom becomes "Custom_Vaches".
-			NomfichierSortie = Extraire(nomCustoms, "C:\DorvaVex\Inven\", 2)
+			NomfichierSortie = System.IO.Path.GetFileName(nomCustoms)
 			NomfichierSortie = Replace(NomfichierSortie, "Custom_", "")
 			NomfichierSortie = Replace(NomfichierSortie, "Custom", "")
 			NomfichierSortie = SansLesInterdits(NomfichierSortie, True)
@@ -612,7 +612,7 @@ suite:
 			Next
 		End If
 
-		fichierSortie = System.IO.File.CreateText(nomCustoms)
+		fichierSortie = New System.IO.StreamWriter(nomCustoms, False, System.Text.Encoding.GetEncoding("ISO-8859-1"))
 		fichierSortie.WriteLine("<?xml version=""1.0"" encoding=""ISO-8859-1""?>")
 		fichierSortie.WriteLine(" <Inventaire NomInven=""" & nom & """>")
 		fichierSortie.WriteLine("  <NomInven>" & nom & "</NomInven>")
@@ -1016,7 +1016,7 @@ suite:
 			fichierSortie.WriteLine("       Order by " & pointeurTri.ToString & "")
 		End If
 		fichierSortie.WriteLine("  </SQL>")
-		fichierSortie.WriteLine("<Description>" & TBDesc.Text & "</Description>")
+		fichierSortie.WriteLine("<Description>" & Replace(Replace(TBDesc.Text, "&", "&amp;"), "<", "&lt;") & "</Description>")
 		' The column count is written as an attribute and as an element. LoaderUnInven sizes its
 		' array from the element, which must come before the first <Colonne>.
 		fichierSortie.WriteLine("<LESColonnes NBColonnes=""" & nombrecol.ToString & """> ")
