@@ -209,9 +209,9 @@ Public Class Form_CreerAnimal
 
         If Me.TBNum1.Text <> "" Then
             CreerAnimal(Me.TBNum1.Text, Me.TBNom1.Text, Me.TBcontrol.Text, Me.TBATQ1.Text, NaisFinale.ToString(), CStr(jac), Vinfo)
-            ' The dialog closes even when CreerAnimal returns early on a failed insert; the caller
-            ' can tell the two cases apart only through RafraichirLaListe.
-            Me.Close()
+            ' The dialog closes only when CreerAnimal ran to its end; after a failed insert it stays
+            ' open so the user can retry or cancel.
+            If RafraichirLaListe Then Me.Close()
         End If
         Me.Cursor = Cursors.Default
 
@@ -233,11 +233,13 @@ Public Class Form_CreerAnimal
             sSQL = "INSERT INTO Animal (ANID,Numero,Nom,Controle,ATQ,Nais,Statut,Lact,Sexe,VelaDepart) "
             sSQL = sSQL & "Values (" & Anid & ",'" & Replace(numero, "'", "''") & "','" & Replace(nom, "'", "''") & "','" & Replace(control, "'", "''") & "','" & Replace(ATQ, "'", "''") & "'," & nais & ",'L',0,'F',0)"
         End If
-        ' If the Animal insert throws, the method leaves silently: no events are written and
-        ' RafraichirLaListe stays False.
+        ' If the Animal insert throws, a message is shown and the method leaves: no events are
+        ' written and RafraichirLaListe stays False.
         Try
             Call FetchUneLigne(sSQL)
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MsgBox("L'animal n'a pas pu être créé : " & ex.Message, MsgBoxStyle.Critical, "Erreur")
             Exit Sub
         End Try
         ' The event inserts sit outside the Try, so an exception from them leaves the method
