@@ -377,8 +377,8 @@ Partial Public Class Form_EntreesMultiple
     ''' </summary>
     Private Sub ToutDecocher()
         Try
-            ' FlagToutCocher stays True for the whole bulk change. Any exception is swallowed, and
-            ' the steps after it are skipped, including the reset to False.
+            ' FlagToutCocher stays True for the whole bulk change. Any exception is logged, and the
+            ' grids, the selection table and the flag are then restored.
             Me.FlagToutCocher = True
             DataGrid1.Enabled = False
             DataGrid2.Enabled = False
@@ -399,7 +399,16 @@ Partial Public Class Form_EntreesMultiple
 
             Me.AjouterUneRow_TableMultiple()
             Me.FlagToutCocher = False
-        Catch
+        Catch ex As Exception
+            ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutDecocher()")
+            DataGrid1.Enabled = True
+            DataGrid2.Enabled = True
+            Try
+                Me.AjouterUneRow_TableMultiple()
+            Catch ex2 As Exception
+                ClasseDSA.Outils.ErrorLOG(ex2.Message & ex2.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutDecocher()")
+            End Try
+            Me.FlagToutCocher = False
         End Try
     End Sub
     ''' <summary>
@@ -427,7 +436,16 @@ Partial Public Class Form_EntreesMultiple
             Me.AjouterUneRow_TableMultiple()
 
             Me.FlagToutCocher = False
-        Catch
+        Catch ex As Exception
+            ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutRecocher()")
+            DataGrid1.Enabled = True
+            DataGrid2.Enabled = True
+            Try
+                Me.AjouterUneRow_TableMultiple()
+            Catch ex2 As Exception
+                ClasseDSA.Outils.ErrorLOG(ex2.Message & ex2.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutRecocher()")
+            End Try
+            Me.FlagToutCocher = False
         End Try
     End Sub
 
