@@ -88,7 +88,9 @@ Partial Public Class Form_EntreesMultiple
         ' A code equal to EveEnEvidance turns magenta, and this applies whether or not
         ' NVASTE_EnEvidance is set.
         If Fdate = EveEnEvidance Then unBrush = Brushes.Magenta
-        e.Graphics.DrawString(Fdate, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), unBrush, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using fntDate As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(Fdate, fntDate, unBrush, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
         unBrush = Brushes.Black
 
         '****** EVENEMENT ****** 
@@ -111,7 +113,9 @@ Partial Public Class Form_EntreesMultiple
                 TypeEvent = Mid$(FCode, 1, Jct - 1)
                 If TypeEvent = CodeS_enEvidence Then
                     unBrush = Brushes.Red
-                    e.Graphics.DrawString(TypeEvent & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Bold), unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using fntType As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                        e.Graphics.DrawString(TypeEvent & ": ", fntType, unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
 
                 Else
                     e.Graphics.DrawString(TypeEvent & ": ", e.Font, unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
@@ -133,7 +137,9 @@ Partial Public Class Form_EntreesMultiple
             ' matches is drawn in bold red.
             If Fdetails = CodeS_enEvidence Then
                 unBrush = Brushes.Red
-                e.Graphics.DrawString(Fdetails, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using fntDetails As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                    e.Graphics.DrawString(Fdetails, fntDetails, unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             Else
                 e.Graphics.DrawString(Fdetails, e.Font, Brushes.Crimson, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
                 e.Graphics.DrawString(Fdetails, e.Font, unBrush, New RectangleF(e.Bounds.X + Ich, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
