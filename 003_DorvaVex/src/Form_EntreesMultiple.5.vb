@@ -41,30 +41,32 @@ Partial Public Class Form_EntreesMultiple
         ' Walks from the last row to the first, so a row removed by Delete cannot shift the index
         ' of a row not yet visited.
         For I = DataT.Rows.Count - 1 To 0 Step -1
-            ' If anything in this block throws, the row is counted neither as recorded nor as
-            ' failed, and it stays in the grid unchanged.
+            ' If anything in this block throws, the row is counted as failed and the exception
+            ' message is written into its Message column.
             Try
                 ' Column 0 holds the animal identifier. An empty return from ENG_Regie means the
                 ' entry was recorded; any other text is the reason it was refused.
                 MsgERR = ENG_Regie(CStr(DataT.Rows(I).Item(0)), TBDate.Text, TBEnter.Text & TB_Detail.Text, "")
                 If MsgERR = "" Then
-                    CompteurOK = CompteurOK + 1
                     ' The log entry is written only after ENG_Regie succeeds and only when
                     ' TableEXISTE is true. An empty message marks a success in the log.
                     If DsaEntreeMultiple.TableEXISTE Then DsaEntreeMultiple.ajouterUnEnregistrement(CStr(DataT.Rows(I).Item(0)), JulianDateForMySql, TBEnter.Text & TB_Detail.Text, "")
+                    CompteurOK = CompteurOK + 1
                     ' Successful rows leave the grid, so after a partial failure only the failed
                     ' animals remain for a later attempt.
                     DataT.Rows(I).Delete()
                 Else
-                    CompteurERR = CompteurERR + 1
                     ' Failed rows are logged too, with the same message prefix that is written
                     ' into the grid.
                     If DsaEntreeMultiple.TableEXISTE Then DsaEntreeMultiple.ajouterUnEnregistrement(CStr(DataT.Rows(I).Item(0)), JulianDateForMySql, TBEnter.Text & TB_Detail.Text, "--ERREUR!! : " & MsgERR)
                     ' Column 4 is the "Message" column named in the error dialog below. The
                     ' attempted code is appended so the user can see which action failed.
                     DataT.Rows(I).Item(4) = "--ERREUR!! : " & MsgERR & " (" & TBEnter.Text & TB_Detail.Text & ")"
+                    CompteurERR = CompteurERR + 1
                 End If
-            Catch
+            Catch ex As Exception
+                CompteurERR = CompteurERR + 1
+                DataT.Rows(I).Item(4) = "--ERREUR!! : " & ex.Message & " (" & TBEnter.Text & TB_Detail.Text & ")"
             End Try
         Next I
 
