@@ -570,7 +570,12 @@ Public Class Form_ProtocolCreer
             Dim PremCode As Integer = ListBox1.SelectedIndex
             Me.Cursor = Cursors.WaitCursor
             Dim s As String = ListBox1.Items(ListBox1.SelectedIndex)
-            Dim p As Integer = CInt(Replace(Extraire(s, ";", 2), "\", ""))
+            Dim jj As String = Replace(Extraire(s, ";", 2), "\", "")
+            If Not IsNumeric(jj) Then
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End If
+            Dim p As Integer = CInt(jj)
             Dim n1 As Integer
             If IsNumeric(p) Then
                 Try
