@@ -173,7 +173,7 @@ Public Class Form_reproduction
         dsaLn += Ligne
         ' The comment box rejects backslash and pipe, so the comment cannot add separators of its
         ' own.
-        If CBcom.Text <> "" Then dsaLn += "\COM|" & CBcom.Text
+        If CBcom.Text <> "" Then dsaLn += "COM|" & CBcom.Text
         result = ecverif(dsaLn, "", "", DateEnregistrement.ToString, vaani)
 
         ' ecverif's reply is a status character followed by a message. "0" means saved and closes
