@@ -255,7 +255,7 @@ Public Class Form_Velages
         End If
         ' Rejects a first-calf number that ValidUniciteNumero refuses or that equals the second
         ' calf's number.
-        If TBNum1.Text <> "" And Not ValidUniciteNumero(TBNum1.Text) Or TBnum2.Text = TBNum1.Text Then
+        If TBNum1.Text <> "" And (Not ValidUniciteNumero(TBNum1.Text) Or TBnum2.Text = TBNum1.Text) Then
             MsgBox("Le numéro du veau doit être unique dans la base de donnée.", MsgBoxStyle.Exclamation)
             TBNum1.Focus()
             Me.Cursor = Cursors.Default
@@ -368,7 +368,7 @@ Public Class Form_Velages
 
             ' This repeats the uniqueness test without the female and live conditions, so a male
             ' second calf's number must also be new and differ from the first calf's.
-            If TBnum2.Text <> "" And Not ValidUniciteNumero(TBnum2.Text) Or TBnum2.Text = TBNum1.Text Then
+            If TBnum2.Text <> "" And (Not ValidUniciteNumero(TBnum2.Text) Or TBnum2.Text = TBNum1.Text) Then
                 MsgBox("Le numéro du veau doit être unique dans la base de donnée.", MsgBoxStyle.Exclamation)
                 TBnum2.Focus()
                 Me.Cursor = Cursors.Default

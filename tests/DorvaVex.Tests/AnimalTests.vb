@@ -363,6 +363,15 @@ Public Class AnimalTests
                 Assert.Equal("CES\", Info(1, "DYST", j(300)))
                 Dim veau As Object = Executer("SELECT AnID FROM Animal WHERE Numero = '201' AND Nais = ?", Jour(j(300)))
                 Assert.Contains("MER#|101\", CStr(Info(CInt(veau), "NAIS", j(300))))
+                ' A bull calf needs no number.
+                Assistant(Of Form_Velages)(r, f.LBVelage, Sub(a)
+                                                           a.TBDate.Text = Format(j(700), "dd-MM-yyyy")
+                                                           a.CBsex1.Text = "Mâle"
+                                                           a.cbvig1.Text = "Vigoureux"
+                                                           a.BT_OK.PerformClick()
+                                                           a.Close()
+                                                       End Sub)
+                Assert.Contains("MA| [ATQ=]\", CStr(Info(1, "VELA", j(700))))
 
                 Assistant(Of Form_SAIL)(r, f.LBSaillie, Sub(a)
                                                          a.TBDate.Text = Format(j(60), "dd-MM-yyyy")
