@@ -309,6 +309,12 @@ Public Class Form_Zone
         '**********************
         '***** Creating a new instance for the graphics class
 
+        Do While Me.PictureBox1.Controls.Count > 0
+            Dim oldCtl As Control = Me.PictureBox1.Controls(0)
+            Dim oldFont As Font = oldCtl.Font
+            oldCtl.Dispose()
+            If oldFont IsNot Me.PictureBox1.Font Then oldFont.Dispose()
+        Loop
         Me.PictureBox1.Controls.Clear()
         ' Repaints the whole view: point buttons from the previous draw are removed first, then
         ' the grid, the headers and one row per TableListe record are drawn onto
@@ -316,7 +322,9 @@ Public Class Form_Zone
         Dim largeur As Integer = Me.Width
         Dim Haut As Integer = Me.Height
         Dim gr As Graphics = Graphics.FromImage(Me.PictureBox1.Image)
-        gr.FillRectangle(New Drawing.SolidBrush(cool), New Rectangle(0, 0, Me.Width, Me.Height))
+        Using fondBrush As New Drawing.SolidBrush(cool)
+            gr.FillRectangle(fondBrush, New Rectangle(0, 0, Me.Width, Me.Height))
+        End Using
 
         '************* Variables to hold the trackbar value, and width and height of a month 
         Dim adde, belle, NewDate As Integer
@@ -475,6 +483,8 @@ Public Class Form_Zone
                         End If
                     Next
                     pasY2 = pasY2 + 120
+                    f3.Dispose()
+                    f4.Dispose()
                 Else
                     ' White is the colour for any code not listed below.
                     pen2Col = Color.White
@@ -530,10 +540,24 @@ Public Class Form_Zone
                     gr.DrawString(Eve2, newPt, Drawing.Brushes.Black, position + 14, haut1 - 2, New StringFormat)
 
                 End If
+                newPt.Dispose()
+                newPt1.Dispose()
             End If
             ' Advances to the next row for every record.
             pasY2 = pasY2 + 15
         Next
+        pen1.Dispose()
+        pen.Dispose()
+        pen2.Dispose()
+        line1.Dispose()
+        polePen.Dispose()
+        pen3.Dispose()
+        f.Dispose()
+        f1.Dispose()
+        f2.Dispose()
+        f5.Dispose()
+        f6.Dispose()
+        gr.Dispose()
         Me.Refresh()
     End Sub
     ''' <summary>
