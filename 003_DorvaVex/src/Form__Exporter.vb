@@ -11,7 +11,7 @@ Imports VB = Microsoft.VisualBasic
 Public Class Form__Exporter
     ''' <summary>
     ''' Must be set before OK is clicked. Its first character is dropped and ".dsa" is removed to
-    ''' build the file-name key, so "x123.dsa" matches "Synchro_OUT_123*". If it is shorter than one
+    ''' build the file-name key, so "x123.dsa" matches "Synchro_OUT_123_*". If it is shorter than one
     ''' character, Substring throws, and BT_OK's handler catches and logs it.
     ''' </summary>
     Public letroup As String
@@ -61,7 +61,7 @@ Public Class Form__Exporter
             Dim fi As FileInfo
             Dim fii As FileInfo
             ' For the key "123", this matches names such as Synchro_OUT_123_1.zip.
-            For Each fi In DirInfo.GetFiles("Synchro_OUT_" & VB.Replace(letroup.Substring(1), ".dsa", "") & "*.zip")
+            For Each fi In DirInfo.GetFiles("Synchro_OUT_" & VB.Replace(letroup.Substring(1), ".dsa", "") & "_*.zip")
                 fii = New FileInfo(fi.FullName)
                 fii.Delete()
             Next fi
@@ -108,7 +108,7 @@ Public Class Form__Exporter
                 TBREpertoire.Text = TBREpertoire.Text & "\"
             End If
             'transfert du fichier
-            For Each fi In DirInfo.GetFiles("Synchro_OUT_" & VB.Replace(letroup.Substring(1), ".dsa", "") & "*.txt")
+            For Each fi In DirInfo.GetFiles("Synchro_OUT_" & VB.Replace(letroup.Substring(1), ".dsa", "") & "_*.txt")
                 fii = New FileInfo(fi.FullName)
                 Valeur = Valeur + 1
                 ' Each text file is zipped alone into an archive of the same name, so

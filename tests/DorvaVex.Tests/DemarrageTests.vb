@@ -140,6 +140,9 @@ Public Class DemarrageTests
         ModuleSYNCHRO.ProduireFichierSynChro()
         DernierTroupeau("a41.dsa")
         Dim cle As String = Directory.CreateDirectory(Path.Combine(dossier, "cle")).FullName
+        ' Herd 411's archive on the same key is not herd 41's.
+        Dim autre As String = Path.Combine(cle, "Synchro_OUT_411_2026-01-01_1.zip")
+        File.WriteAllText(autre, "")
         Dim importPossible As Boolean, exportPossible As Boolean = True
         Repondre(Of Form__Exporter)(Sub(f)
                                         f.TBREpertoire.Text = cle
@@ -153,6 +156,7 @@ Public Class DemarrageTests
         Dialogue(New FormOuvrir)
         Assert.Equal(Directory.GetFiles("C:\DorvaVex\Synchro", "Synchro_OUT_41_*.txt").Length, Directory.GetFiles(cle, "Synchro_OUT_41_*.zip").Length)
         Assert.Single(Directory.GetFiles(cle, "Synchro_OUT_41_*.zip"))
+        Assert.True(File.Exists(autre))
         Assert.Equal("OUI", ModuleSYNCHRO.LireDANSINI("Synchro", "BARRE"))
         Assert.True(importPossible)
         Assert.False(exportPossible)
