@@ -55,6 +55,7 @@ Public Class Form__Importer
         If Not Directory.Exists("C:\DorvaVex\Synchro\") Then
             MsgBox("Le répertoire pour les fichier de synchronisation n'existe pas.", MsgBoxStyle.Critical)
             Me.Close()
+            Exit Sub
         End If
 
         Me.Cursor = Cursors.WaitCursor
@@ -76,11 +77,11 @@ Public Class Form__Importer
         Dim date_synchro_courant As Integer
         Dim version As String
         Dim Compteur As Integer
-        ' Example: letroup "X123.dsa" gives the pattern "Synchro_IN_123*.zip". Date and version
+        ' Example: letroup "X123.dsa" gives the pattern "Synchro_IN_123_*.zip". Date and version
         ' are cut from the file name by Extraire, using the "_", "(", " " and ")" separators. If
         ' several files match, the last one's values are kept, but the count check below refuses
         ' that case.
-        For Each fi As FileInfo In di.GetFiles("Synchro_IN_" & Replace(letroup.Substring(1), ".dsa", "") & "*.zip")
+        For Each fi As FileInfo In di.GetFiles("Synchro_IN_" & Replace(letroup.Substring(1), ".dsa", "") & "_*.zip")
             Dim fi1 As New FileInfo(fi.FullName)
             Compteur += 1
             Date_Synchro = extraire(extraire(fi1.Name, "_", 4), "(", 1)
@@ -146,7 +147,7 @@ Public Class Form__Importer
 
             ' Lists the folder again with the same pattern as BT_OK_Click, which has already
             ' ensured there is exactly one match.
-            For Each fi As FileInfo In di.GetFiles("Synchro_IN_" & Replace(letroup.Substring(1), ".dsa", "") & "*.zip")
+            For Each fi As FileInfo In di.GetFiles("Synchro_IN_" & Replace(letroup.Substring(1), ".dsa", "") & "_*.zip")
                 Dim fi1 As New FileInfo(fi.FullName)
                 Counter += 1
 
