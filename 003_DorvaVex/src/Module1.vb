@@ -890,7 +890,7 @@ erreur:
             End If
             interval = DernierVELAOUAVORapres - CInt(dateentre)
             If interval < 220 Then
-                dat = ClassDsadate.JulienToDate(DernierVELAOUAVORapres + 220)
+                dat = ClassDsadate.JulienToDate(DernierVELAOUAVORapres - 220)
                 tt = "L'intervalle entre cet avortement et le vêlage suivant doit être d'au moins 220 jours." & Chr(13) & _
                 "L'intervalle est présentement de " & interval.ToString & " jours. " & Chr(13) & _
                 "Vous pouvez l'inscrire à partir du " & dat
