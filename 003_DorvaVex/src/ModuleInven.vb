@@ -516,6 +516,7 @@ Module ModuleInven
             Gtroupeau = ev.Graphics
         End If
         If ouca = "ecran" Then
+            Gtroupeau.Dispose()
             Gtroupeau = Graphics.FromImage(PBDossier.Image)
         End If
         ' The 940 px frame starts at G3 = 30 and ends at 970, just above the footer line at y =
@@ -1029,6 +1030,9 @@ Module ModuleInven
             End Try
         End If
         ' fin rsume ----------------------------------
+        If ouca = "ecran" Then Gtroupeau.Dispose()
+        p.Dispose() : pc.Dispose() : pg.Dispose()
+        fo.Dispose() : fo2.Dispose() : f2.Dispose()
     End Sub
     ''' <summary>
     ''' Fills a late-bound list view with the XML files of the inventory folder. Names are shown
