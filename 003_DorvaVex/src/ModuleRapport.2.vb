@@ -185,7 +185,7 @@ Partial Module ModuleRapport
                 CrSqlCmd = CrSqlCmd & "SELECT 70 as tri,eve,Format(CDate([datee]-21548),'yyyy-mm-dd') as "
                 CrSqlCmd = CrSqlCmd & "ldatee," & champsSelect & ","
                 CrSqlCmd = CrSqlCmd & "iif(eve='TAR','Tarissement','') &  iif(eve='ELIM','Élimination','') &  iif(eve='ACH','Achat','') & "
-                CrSqlCmd = CrSqlCmd & "iif(instr('\' &info,'JU')>0,'JU: ' & mid('\'&info,instr('\'&info,'JU|')+3, instr(mid('\'&info,instr('\'&info,'JU|')+4),'\'))& '   ')  &  "
+                CrSqlCmd = CrSqlCmd & "iif(instr('\' &info,'JU|')>0,'JU: ' & mid('\'&info,instr('\'&info,'JU|')+3, instr(mid('\'&info,instr('\'&info,'JU|')+4),'\'))& '   ')  &  "
                 CrSqlCmd = CrSqlCmd & "iif(instr('\' &info,'MER#')>0,'MER#: ' & mid('\'&info,instr('\'&info,'MER#|')+5, instr(mid('\'&info,instr('\'&info,'MER#|')+6),'\'))& '   ')  &  "
                 CrSqlCmd = CrSqlCmd & "iif(instr('\' &info,'MERN')>0,'MERN: ' & mid('\'&info,instr('\'&info,'MERN|')+5, instr(mid('\'&info,instr('\'&info,'MERN|')+6),'\'))& '   ') & "
                 CrSqlCmd = CrSqlCmd & "iif(instr('\' &info,'TAU#')>0,'TAU#: ' & mid('\'&info,instr('\'&info,'TAU#|')+5, instr(mid('\'&info,instr('\'&info,'TAU#|')+6),'\'))) "
