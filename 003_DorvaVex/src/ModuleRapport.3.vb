@@ -70,7 +70,7 @@ Partial Module ModuleRapport
         Requete = Requete & "AND ((eb.DateE)>=All "
         Requete = Requete & "(SELECT last(eeb.datee) AS Expr3 "
         Requete = Requete & "FROM selecteurs, Animal as aab INNER JOIN Evenement as eeb ON Aab.AnID = Eeb.RAnID "
-        Requete = Requete & "WHERE (((Aab.Lact)=0) AND ((Aab.Statut)<>'E') AND ((eeb.Eve) In ('GST','SAILF','SAwefIL')) AND ((CLng(Date()+21548)-[nais])>=CLng([selecteurs].[ChaleurTaure]))))) AND ((ab.AnID)=[anid])) "
+        Requete = Requete & "WHERE (((Aab.Lact)=0) AND ((Aab.Statut)<>'E') AND ((eeb.Eve) In ('GST','SAILF','SAwefIL')) AND (eeb.RAnID=ab.AnID) AND ((CLng(Date()+21548)-[nais])>=CLng([selecteurs].[ChaleurTaure]))))) AND ((ab.AnID)=[anid])) "
         Requete = Requete & "GROUP BY [Ab.AnID], eb.DateE;"
         CNN = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
