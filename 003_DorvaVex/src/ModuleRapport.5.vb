@@ -68,6 +68,7 @@ Partial Module ModuleRapport
             If TempDate = "" Then
                 g.DrawString("Pour pouvoir produire le Calendrier des chaleurs des vaches,", printFontTitre, Brushes.Black, bas1, 15)
                 g.DrawString("vous devez initialiser la variable dans l'écran Sélecteurs.", printFontTitre, Brushes.Black, bas1, 35)
+                LibererObjetsChaleur(g, FontAnimaux, printFontTitre, printFontAnimal, Printinformationpeuplement, printFontLegende, printFontTitre1)
                 Exit Sub
             End If
             ' Each row becomes a single backslash-led string: the code later reads position 2 as
@@ -109,6 +110,7 @@ Partial Module ModuleRapport
             If TempDate = "" Then
                 g.DrawString("Pour pouvoir produire le Calendrier des chaleurs des taures,", printFontTitre, Brushes.Black, bas1, 15)
                 g.DrawString("vous devez initialiser la variable dans l'écran Sélecteurs.", printFontTitre, Brushes.Black, bas1, 35)
+                LibererObjetsChaleur(g, FontAnimaux, printFontTitre, printFontAnimal, Printinformationpeuplement, printFontLegende, printFontTitre1)
                 Exit Sub
             End If
             chainechal = "SELECT  '\' & ID & '\' & RANID & '\' & datee & '\' & CODECHAL & '\' & IIF(DERNSAIL<>0,Format(CDate(DERNSAIL-21548),'dd-MM-yyyy'),'')  & CODERXChAL  AS [TABLE] "
@@ -219,7 +221,7 @@ Partial Module ModuleRapport
 
         g.DrawLine(myPen, gapY, posY, HauteurTotal, posY)
 
-        ' Page sizing uses 38 rows, but the row window below advances by 37.
+        ' LigneParPage is 38, but the page count and the row window below both use 37 rows.
         LigneParPage = 38
         ' FirstRUN is shared state: only the first call after it is set to 1 counts the rows and
         ' rebuilds the page list; it is then set to 2, so later page switches keep the list.
@@ -230,10 +232,10 @@ Partial Module ModuleRapport
                     FirstRUN = 2
                     MAXLIGNE = TableResul.GetUpperBound(0)
                     cbpages.Items.Clear()
-                    ' Decimal division then truncation plus one: 50 rows gives 50/38 = 1.31, which
-                    ' becomes 2 pages.
-                    Dim x As Decimal = MAXLIGNE / LigneParPage
-                    MAXPAGE = CInt(Decimal.Add(Decimal.Truncate(x), 1))
+                    ' Decimal division by the 37 rows a page shows, rounded up: 50 rows gives
+                    ' 50/37 = 1.35, which becomes 2 pages.
+                    Dim x As Decimal = MAXLIGNE / (LigneParPage - 1)
+                    MAXPAGE = CInt(Decimal.Ceiling(x))
                     For y = 1 To MAXPAGE
                         cbpages.Items.Add(y.ToString)
                     Next y
@@ -296,27 +298,27 @@ Partial Module ModuleRapport
             ' Builds the abbreviation legend: a label is added as its first four characters, "=",
             ' then the full label, but only when its upper-case form does not already appear in
             ' TEXTCAL.
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & LibFeconder.Substring(0, 4) & "=" & tmp & "   "
             End If
             tmp = Extraire(cmpl3, "\", 2)
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & LibRX.Substring(0, 4) & "=" & tmp & "   "
             End If
             tmp = Extraire(cmpl4, "\", 2)
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & Libprog.Substring(0, 4) & "=" & tmp & "   "
             End If
             tmp = Extraire(cmpl5, "\", 2)
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & LibExam.Substring(0, 4) & "=" & tmp & "   "
             End If
             tmp = Extraire(cmp6, "\", 2)
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & LibTarisse.Substring(0, 4) & "=" & tmp & "   "
             End If
             tmp = Extraire(cmp7, "\", 2)
-            If tmp <> "" And InStr(TEXTCAL, tmp.ToUpper) = 0 Then
+            If tmp <> "" And InStr(UCase(TEXTCAL), tmp.ToUpper) = 0 Then
                 TextClendar = TextClendar & LibLastLig.Substring(0, 4) & "=" & tmp
             End If
 
@@ -368,6 +370,7 @@ Partial Module ModuleRapport
 
                 ' en couleurs 
                 Dates = Date.Now.AddDays(y)
+                FILL1.Dispose()
                 ' FILL1 is gray on weekend columns and white elsewhere, so an event box repaints
                 ' the cell in its own background and covers any dot or heat letter under it.
                 If Dates.DayOfWeek = DayOfWeek.Sunday Or Dates.DayOfWeek = DayOfWeek.Monday Then
@@ -493,6 +496,7 @@ Partial Module ModuleRapport
                     End If
                 End If
             Next y
+            FILL1.Dispose()
             ' One row is done; the next row is drawn 18 pixels lower.
             ColJour = ColJour + 1
         Loop
@@ -551,5 +555,12 @@ Partial Module ModuleRapport
         ' DrawRectangle takes a width and a height, so bas2 and haut2 act as sizes here and the
         ' frame reaches x=686 and y=788.
         g.DrawRectangle(Pens.Black, New Rectangle(bas1, haut1 - 12, bas2, haut2))
+        LibererObjetsChaleur(myPen, FILL, FontAnimaux, printFontTitre, printFontAnimal, Printinformationpeuplement, printFontLegende, printFontTitre1, g)
+    End Sub
+
+    Private Sub LibererObjetsChaleur(ByVal ParamArray objets() As IDisposable)
+        For Each o As IDisposable In objets
+            If o IsNot Nothing Then o.Dispose()
+        Next
     End Sub
 End Module
