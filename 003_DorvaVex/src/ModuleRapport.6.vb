@@ -142,6 +142,9 @@ Partial Module ModuleRapport
         If strNoVache = "" And strNoTAureau = "" Then
             tres.DrawString("Pour pouvoir produire le Calendrier de visite,", Police, Brushes.Black, marge, 12)
             tres.DrawString("Il faut initialiser les variables dans l'écran Sélecteurs.", Police, Brushes.Black, marge, 12 + 23)
+            tres.Dispose()
+            CType(Police, IDisposable).Dispose()
+            CType(PetitePolice, IDisposable).Dispose()
             Exit Sub
         End If
 
@@ -215,8 +218,8 @@ Partial Module ModuleRapport
         ' blank cells before day 1 in the Sunday-first grid.
         laPs = CInt(lePremier.DayOfWeek)
         ' Example: the first falls on a Wednesday (laPs = 3) at julian J in a 30-day month. Then
-        ' julianDu3 = J + 3 and julianAu3 = J + 32.
-        julianDu3 = CInt(julianAu2 + lapS)
+        ' julianDu3 = J and julianAu3 = J + 29.
+        julianDu3 = CInt(julianAu2)
         julianAu3 = CInt(julianDu3 + (nbjour - 1))
 
         ' julianAu2 becomes the julian of grid cell 1, so cell n is julianAu2 + n - 1. Example: a
@@ -275,6 +278,7 @@ Partial Module ModuleRapport
         strDate = ""
         stradise = ""
         compt = 1
+        ReDim TableResulTAUREAU(0)
 
         ' For the next month, the grid origin becomes the Sunday before its first (first - laPs).
         ' Rolling then starts from laDateDu: today, or the first of next month when the window was
@@ -679,6 +683,12 @@ Partial Module ModuleRapport
             tres.DrawLine(Stylo, marge, Y2 + 16, Longueur + 50, Y2 + 16)
             '--
         Next
+        tres.Dispose()
+        Stylo.Dispose()
+        Brosse.Dispose()
+        HVSP.Dispose()
+        CType(Police, IDisposable).Dispose()
+        CType(PetitePolice, IDisposable).Dispose()
 
     End Sub
 
