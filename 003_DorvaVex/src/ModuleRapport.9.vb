@@ -263,8 +263,8 @@ Partial Module ModuleRapport
         ' the number of empty leading cells. A month starting on Wednesday gives 3, so day 1 falls
         ' in cell 4.
         JoursOuvresSemaine = PremierDuMois.DayOfWeek
-        debmoisCalendrier = moisDebJuli + JoursOuvresSemaine
-        ' Example: an offset of 3 and a 30-day month give finMoisCalendrier = moisDebJuli + 32.
+        debmoisCalendrier = moisDebJuli
+        ' Example: a 30-day month gives finMoisCalendrier = moisDebJuli + 29.
         finMoisCalendrier = debmoisCalendrier + (Moishdeb - 1)
         ' After this shift, a day number d maps to cell d - moisDebJuli + 1. With an offset of 3,
         ' the first of the month lands in cell 4.
@@ -274,7 +274,7 @@ Partial Module ModuleRapport
 
         moiDeb = ClassDSADate.DateToJulien(Format(Date.Today, "dd-MM-yyyy"))
 
-        ' Today is clamped up to the first grid day. Past the month it becomes 99999, which is
+        ' Today is clamped up to the first day of the month. Past the month it becomes 99999, which is
         ' above every day number in range, so the date filters below match nothing.
         If CBool(moiDeb < debmoisCalendrier) Then moiDeb = debmoisCalendrier ' S'il est ou avant le premier du premier mois
         If CBool(moiDeb > finMoisCalendrier) Then moiDeb = 99999 ' sil depasse le dernier jour
@@ -751,6 +751,12 @@ Partial Module ModuleRapport
             g.DrawLine(Calutil, XrectDeb, YrectDeb + 16, LargeurLigneRectLg + 50, YrectDeb + 16)
 
         Next
+
+        fontTitre.Dispose()
+        Petitfont.Dispose()
+        fontCalendriers.Dispose()
+        Calutil.Dispose()
+        BrushVache.Dispose()
 
     End Sub
 
