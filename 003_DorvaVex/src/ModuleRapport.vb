@@ -22,7 +22,7 @@ Partial Module ModuleRapport
     ''' </summary>
     Public MAXLIGNE As Int32 = 0
     ''' <summary>
-    ''' Batir_Table sets this to 54 for "patlq" before counting pages, and both drawing routines set
+    ''' Batir_Table sets this to 59 for "patlq" before counting pages, and both drawing routines set
     ''' it to 59 for "patlq".
     ''' </summary>
     Public LigneParPage As Int32 = 59
@@ -91,7 +91,7 @@ Partial Module ModuleRapport
 
         MAXLIGNE = myTableTemp.Rows.Count() - 1
 
-        If NomDas = "patlq" Then LigneParPage = 54
+        If NomDas = "patlq" Then LigneParPage = 59
 
         cbpages.Items.Clear()
 
@@ -233,8 +233,8 @@ Partial Module ModuleRapport
         End While
 
         ' The page ends either because it is full or because the rows ran out; only the first case
-        ' asks for another page.
-        If Not strline Is Nothing Then
+        ' asks for another page, and only while rows remain.
+        If Not strline Is Nothing AndAlso IndRowIMP < page.Rows.Count Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
@@ -356,6 +356,10 @@ Partial Module ModuleRapport
             lineCount = lineCount + 1
 
         End While
+
+        nomfont.Dispose()
+        G_Titre.Dispose()
+        G.Dispose()
 
 
     End Sub
