@@ -33,8 +33,11 @@ Module ModuleSYNCHRO
             ' time or version suffix.
             For Each f In monDIR.GetFiles("Synchro_OUT_" & sTroupeau & "*" & ".txt")
 
-                ff = New FileInfo(f.FullName)
-                ff.Delete()
+                ' Only names whose herd part is followed directly by the yyyy-MM-dd date belong to this herd.
+                If Regex.IsMatch(f.Name, "^Synchro_OUT_" & Regex.Escape(sTroupeau) & "_\d{4}-\d{2}-\d{2}_", RegexOptions.IgnoreCase) Then
+                    ff = New FileInfo(f.FullName)
+                    ff.Delete()
+                End If
 
             Next
         End If
@@ -133,16 +136,16 @@ Module ModuleSYNCHRO
         sw = File.AppendText("C:\DorvaVex\Synchro\" & "Synchro_OUT_" & Replace(LeTroup.Substring(1), ".dsa", "") & "_" & Replace(VB.Format(Date.Today, "yyyy-MM-dd"), ":", "") & "_" & heureDuJour & numeroVersionDorvaVex & ".txt")
 
         ' Every export starts with three header lines (date, time and julian day; registration
-        ' key; herd name) and ends with FIN and a dashed line.
+        ' key; herd name) and, once every table is exported, ends with FIN and a dashed line.
         sw.WriteLine("DSA-SYNCHRO DATE DU FICHIER: " & VB.Format(Date.Today, "yyyy-MM-dd") & " " & heureDuJour & " $h=" & julienDuJour)
         sw.WriteLine("^va(cle)=" & Module1.CleEnregistrement)
         sw.WriteLine("^va=" & Replace(LeTroup.Substring(1), ".dsa", ""))
 
-        connSynchro.Open()
         ' All four tables share one Try: the first failing query or row stops the remaining tables
-        ' and the error is discarded, while Finally still closes the connection and writes the
-        ' trailer.
+        ' and the error is logged; the trailer is written only when every table was exported, and
+        ' Finally closes the connection and the file.
         Try
+            connSynchro.Open()
             'TABLE RESERVOIR
             requete = "SELECT * FROM(Reservoir) order by dater"
             commande = New OleDb.OleDbCommand(requete, connSynchro)
@@ -212,18 +215,19 @@ Module ModuleSYNCHRO
             lecteur = Nothing
             commande = Nothing
 
-        Catch
-            'Rien Faire en cas d'erreur et On Continue
-        Finally
-            connSynchro.Close()
             sw.WriteLine("FIN")
             sw.WriteLine("--------------------------------------")
+        Catch ex As Exception
+            'On journalise l'erreur et On Continue, sans FIN
+            Call ClasseDSA.Outils.ErrorLOG("Production du fichier de synchronisation. " & ex.Message & " " & ex.Source)
+        Finally
+            connSynchro.Close()
             sw.Close()
         End Try
 
 
         ' The independent tables are exported after every synchronisation file, even when the Try
-        ' above discarded an error.
+        ' above caught an error.
         ProduireFichierTableIndependantes()
 
     End Sub
@@ -241,6 +245,7 @@ Module ModuleSYNCHRO
         Dim numeroVersionDorvaVex As String
         Dim sw As StreamWriter
         Dim fichierBAK As IO.FileInfo
+        Dim erreurExport As Boolean = False
 
         'Si la Table Medic et Taureaux n'existe pas dans la BD DSA on sort.
         If Not ClassMedic.TableEXISTE Or Not ClassTaureaux.TableEXISTE Then
@@ -270,9 +275,9 @@ Module ModuleSYNCHRO
         sw.WriteLine("^va(cle)=" & Module1.CleEnregistrement)
         sw.WriteLine("^va=" & Replace(LeTroup.Substring(1), ".dsa", ""))
 
-        connSynchro.Open()
         'TAUREAUX
         Try
+            connSynchro.Open()
             requete = "SELECT * FROM Taureaux order by ind"
             commande = New OleDb.OleDbCommand(requete, connSynchro)
             lecteur = commande.ExecuteReader
@@ -287,8 +292,10 @@ Module ModuleSYNCHRO
             End While
             lecteur.Close()
 
-        Catch
-
+        Catch ex As Exception
+            If lecteur IsNot Nothing Then lecteur.Close()
+            erreurExport = True
+            Call ClasseDSA.Outils.ErrorLOG("Production des Tables Independantes. " & ex.Message & " " & ex.Source)
         End Try
 
 
@@ -305,8 +312,10 @@ Module ModuleSYNCHRO
             End While
             lecteur.Close()
 
-        Catch
-
+        Catch ex As Exception
+            If lecteur IsNot Nothing Then lecteur.Close()
+            erreurExport = True
+            Call ClasseDSA.Outils.ErrorLOG("Production des Tables Independantes. " & ex.Message & " " & ex.Source)
         End Try
 
         'PROTOCOLE
@@ -324,8 +333,10 @@ Module ModuleSYNCHRO
             End While
             lecteur.Close()
 
-        Catch
-
+        Catch ex As Exception
+            If lecteur IsNot Nothing Then lecteur.Close()
+            erreurExport = True
+            Call ClasseDSA.Outils.ErrorLOG("Production des Tables Independantes. " & ex.Message & " " & ex.Source)
         End Try
 
 
@@ -339,7 +350,12 @@ Module ModuleSYNCHRO
 
         'DANS LE REPERTOIR ON DOIT AVOIR UN NOUVEAU BACKUP DES TABLE INDEPENDANTES on VA DONC LE COPIER.
         fichierBAK = New IO.FileInfo("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".txt")
-        ' A .bak copy of the fresh export is kept beside it and overwritten on each run.
+        ' After an error the previous export is put back from its .bak copy, which is kept.
+        If erreurExport Then
+            If File.Exists("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak") Then File.Copy("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak", "C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".txt", True)
+            Exit Sub
+        End If
+        ' A .bak copy of the fresh export is kept beside it and overwritten on each successful run.
         fichierBAK.CopyTo("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak", True)
 
     End Sub
@@ -391,10 +407,10 @@ Module ModuleSYNCHRO
 
         'ON VA REINTEGRER POUR RECUPERER LA DOUBLE
         connSynchro = ClassDSAConnextion.ConnectToTroupeau
-        connSynchro.Open()
         commande.Connection = connSynchro
 
         Try
+            connSynchro.Open()
 
             ligneLue = lecteur.ReadLine()
             While ligneLue IsNot Nothing
