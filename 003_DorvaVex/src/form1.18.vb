@@ -325,15 +325,15 @@ Partial Public Class Form1
             DGAnimaux.UnSelect(0)
             Dim IndexIDEleve As Integer = -1
             ' Searches the reloaded grid for the saved key, assuming grid rows line up with the
-            ' animal table's rows. If no row matches, IndexIDEleve stays -1 and that value is
-            ' assigned as the current row.
+            ' animal table's rows. If no row matches, IndexIDEleve stays -1 and the current row
+            ' is left as the refresh set it.
             For ttt As Integer = 0 To das1.Tables("animal").Rows.Count - 1
                 If IDEleve = DGAnimaux.Item(ttt, 0) Then
                     IndexIDEleve = ttt
                     Exit For
                 End If
             Next
-            DGAnimaux.CurrentRowIndex = IndexIDEleve
+            If IndexIDEleve >= 0 Then DGAnimaux.CurrentRowIndex = IndexIDEleve
         End If
         CBfiltre.SelectedIndex = 0
         Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
@@ -477,13 +477,21 @@ Partial Public Class Form1
         Dim FAC As New Form_CreerAnimal
         Dim IndexVaani As Integer = DGAnimaux.CurrentRowIndex
         FAC.vaani = vaani
+        Dim IDEleve As String = vaani
         FAC.ShowDialog()
         If FAC.RafraichirLaListe = True Then
             BTActualiserRoulette_Click(sender, e)
             DGAnimaux.UnSelect(0)
-            ' After a refresh the previous row is restored by its position, not by the animal's
-            ' key, so the same index may now hold a different animal.
-            DGAnimaux.CurrentRowIndex = IndexVaani
+            ' After a refresh the previous animal is found again by its key, since the same
+            ' index may now hold a different animal.
+            IndexVaani = -1
+            For ttt As Integer = 0 To das1.Tables("animal").Rows.Count - 1
+                If IDEleve = DGAnimaux.Item(ttt, 0) Then
+                    IndexVaani = ttt
+                    Exit For
+                End If
+            Next
+            If IndexVaani >= 0 Then DGAnimaux.CurrentRowIndex = IndexVaani
         End If
         ' Let go of here: under Mono, finalized later, it lets go of the message boxes it owns and lays
         ' itself out again with its fonts already finalized, which ends the program.
@@ -532,14 +540,15 @@ Partial Public Class Form1
                         Try
                             ChaineStockage = ChaineStockage & (DGAnimaux.GetCellBounds(0, MVS).Width + 1).ToString & "/"
                         Catch
-                            ' Exit Sub leaves the whole handler. A failed measurement therefore
-                            ' also skips the Production widths and the automatic backup.
-                            Exit Sub
+                            ' A failed measurement leaves the animal widths unsaved; the
+                            ' Production widths and the automatic backup still run.
+                            ChaineStockage = Nothing
+                            Exit For
                         End Try
                     Next
 
                     Try
-                        EnregistreDANSINI("CONFIG", "DGANIMAUX", ChaineStockage)
+                        If ChaineStockage IsNot Nothing Then EnregistreDANSINI("CONFIG", "DGANIMAUX", ChaineStockage)
                     Catch ex As Exception
                     End Try
                 End If
@@ -554,12 +563,13 @@ Partial Public Class Form1
                         Try
                             ChaineS = ChaineS & (DGProduction.GetCellBounds(0, MVS).Width + 1).ToString & "/"
                         Catch
-                            Exit Sub
+                            ChaineS = Nothing
+                            Exit For
                         End Try
                     Next
 
                     Try
-                        EnregistreDANSINI("CONFIG", "DGProduction", ChaineS)
+                        If ChaineS IsNot Nothing Then EnregistreDANSINI("CONFIG", "DGProduction", ChaineS)
                     Catch ex As Exception
                     End Try
                 End If
