@@ -16,10 +16,12 @@ Public Class Medic
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim mIndex As Long = 0
         objConnection.Open()
-        objCommand = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", objConnection)
-        mIndex = CInt(objCommand.ExecuteScalar())
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", objConnection)
+            mIndex = CInt(objCommand.ExecuteScalar())
+        Finally
+            objConnection.Close()
+        End Try
         Return mIndex
     End Function
     '*****************************************************
@@ -31,10 +33,12 @@ Public Class Medic
 
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         objConnection.Open()
-        objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
-        objCommand.ExecuteNonQuery()
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
+            objCommand.ExecuteNonQuery()
+        Finally
+            objConnection.Close()
+        End Try
 
     End Sub
     '*****************************************************
@@ -150,10 +154,12 @@ Public Class Protocole
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim mIndex As Long = 0
         objConnection.Open()
-        objCommand = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", objConnection)
-        mIndex = CInt(objCommand.ExecuteScalar())
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", objConnection)
+            mIndex = CInt(objCommand.ExecuteScalar())
+        Finally
+            objConnection.Close()
+        End Try
         Return mIndex
     End Function
     '*****************************************************
@@ -166,10 +172,12 @@ Public Class Protocole
 
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         objConnection.Open()
-        objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
-        objCommand.ExecuteNonQuery()
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
+            objCommand.ExecuteNonQuery()
+        Finally
+            objConnection.Close()
+        End Try
 
     End Sub
     '*****************************************************
@@ -284,10 +292,12 @@ Public Class REGIE
 
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         objConnection.Open()
-        objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
-        objCommand.ExecuteNonQuery()
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
+            objCommand.ExecuteNonQuery()
+        Finally
+            objConnection.Close()
+        End Try
 
     End Sub
     '*****************************************************
@@ -400,7 +410,7 @@ Public Class Limbes
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim mIndex As Long = 0
         objConnection.Open()
-        objCommand = New OleDbCommand("SELECT Max(Cle)+1 FROM " & NomDelaTable & " ", objConnection)
+        objCommand = New OleDbCommand("SELECT  iif(( Max(Cle)+1) is null ,1, Max(Cle)+1) FROM " & NomDelaTable & " ", objConnection)
         mIndex = CInt(objCommand.ExecuteScalar())
 
         objConnection.Close()
@@ -435,7 +445,7 @@ Public Class ActesRegie
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim mIndex As Long = 0
         objConnection.Open()
-        objCommand = New OleDbCommand("SELECT Max(Cle)+1 FROM " & NomDelaTable & " ", objConnection)
+        objCommand = New OleDbCommand("SELECT  iif(( Max(Cle)+1) is null ,1, Max(Cle)+1) FROM " & NomDelaTable & " ", objConnection)
         mIndex = CInt(objCommand.ExecuteScalar())
 
         objConnection.Close()
@@ -499,10 +509,12 @@ Public Class EntreesMultiple
 
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         objConnection.Open()
-        objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
-        objCommand.ExecuteNonQuery()
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", objConnection)
+            objCommand.ExecuteNonQuery()
+        Finally
+            objConnection.Close()
+        End Try
 
     End Sub
     Public Sub ajouterUnEnregistrement(ByVal vaani As String, ByVal ladate As String, ByVal lecode As String, ByVal mess As String)
@@ -549,10 +561,12 @@ Public Class ListeDeChoix
 
         objConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         objConnection.Open()
-        objCommand = New OleDbCommand("DROP TABLE ListeDeChoix  ", objConnection)
-        objCommand.ExecuteNonQuery()
-
-        objConnection.Close()
+        Try
+            objCommand = New OleDbCommand("DROP TABLE ListeDeChoix  ", objConnection)
+            objCommand.ExecuteNonQuery()
+        Finally
+            objConnection.Close()
+        End Try
 
     End Sub
     '*****************************************************
