@@ -46,9 +46,10 @@ Public Class InfoTroupeau : Inherits DSA
 
         Dim OleCnt As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim OleCmd As OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
 
         OleCnt.Open()
+        Try
         OleCmd = New OleDbCommand("SELECT * FROM InfoTroupeau", OleCnt)
         dr = OleCmd.ExecuteReader()
 
@@ -91,8 +92,10 @@ Public Class InfoTroupeau : Inherits DSA
             If dr.IsDBNull(35) = False Then V_TraiteDesc = dr.GetString(35)
             If dr.IsDBNull(36) = False Then V_NombreAnimaux = dr.GetInt32(36)
         End While
-        dr.Close()
-        OleCnt.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            OleCnt.Close()
+        End Try
 
     End Sub
 
@@ -110,12 +113,15 @@ Public Class InfoTroupeau : Inherits DSA
         Dim OleCmd As New OleDbCommand
 
         OleCnt.Open()
+        Try
         OleCmd.Connection = OleCnt
         CommandStr = "UPDATE InfoTroupeau" & " Set " & NomColonne & "=?"
         OleCmd.CommandText = CommandStr
         OleCmd.Parameters.AddWithValue("?", If(Valeur, ""))
         OleCmd.ExecuteNonQuery()
-        OleCnt.Close()
+        Finally
+            OleCnt.Close()
+        End Try
     End Sub
 
     Public Property Indicatif() As String
