@@ -5,6 +5,7 @@ Public Class Outils
 		' Opens the fixed log path in append mode, creating the file if it is absent but not
 		' its folder, then writes a timestamp, the message and a separator.
 		log = System.IO.File.AppendText("C:\DorvaVex\Erreurs.txt")
+		Try
 
 		log.Write(" ")
 		log.Write("DATE DU MESSAGE D'ERREUR: ")
@@ -12,6 +13,8 @@ Public Class Outils
 		log.Write(" ")
 		log.WriteLine(messageERR)
 		log.WriteLine("--------------------------------------")
+		Finally
 		log.Close()
+		End Try
 	End Sub
 End Class
