@@ -41,9 +41,10 @@ Public Class Selecteurs : Inherits DSA
 
         Dim OleCnt As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         Dim OleCmd As OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
 
         OleCnt.Open()
+        Try
         OleCmd = New OleDbCommand("SELECT * FROM Selecteurs", OleCnt)
         dr = OleCmd.ExecuteReader()
 
@@ -81,8 +82,10 @@ Public Class Selecteurs : Inherits DSA
             If dr.IsDBNull(30) = False Then V_CCSAugmentation = dr.GetString(30)
             If dr.IsDBNull(31) = False Then V_CCSMaximum = dr.GetString(31)
         End While
-        dr.Close()
-        OleCnt.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            OleCnt.Close()
+        End Try
 
     End Sub
 
@@ -92,6 +95,7 @@ Public Class Selecteurs : Inherits DSA
         Dim CommandStr As String
 
         OleCnt.Open()
+        Try
         OleCmd.Connection = OleCnt
         If Not Valeur = "" Then
             CommandStr = "UPDATE Selecteurs" & " Set " & NomColonne & "=?"
@@ -99,7 +103,9 @@ Public Class Selecteurs : Inherits DSA
             OleCmd.Parameters.AddWithValue("?", Valeur)
             OleCmd.ExecuteNonQuery()
         End If
-        OleCnt.Close()
+        Finally
+            OleCnt.Close()
+        End Try
     End Sub
 
     Public Property Cle() As String
