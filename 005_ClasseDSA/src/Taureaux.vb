@@ -15,9 +15,12 @@ Public Class Taureaux : Inherits DSA
         Dim ncl As Long = 0
 
         OleCnt.Open()
-        OleCmd = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", OleCnt)
-        ncl = CInt(OleCmd.ExecuteScalar)
-        OleCnt.Close()
+        Try
+            OleCmd = New OleDbCommand("SELECT  iif(( Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", OleCnt)
+            ncl = CInt(OleCmd.ExecuteScalar)
+        Finally
+            OleCnt.Close()
+        End Try
 
         Return ncl
 
@@ -30,9 +33,12 @@ Public Class Taureaux : Inherits DSA
 
         cnt = ConnectFichierTroupeau(NomFichierTroupeau)
         cnt.Open()
-        OleCmd = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cnt)
-        OleCmd.ExecuteNonQuery()
-        cnt.Close()
+        Try
+            OleCmd = New OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cnt)
+            OleCmd.ExecuteNonQuery()
+        Finally
+            cnt.Close()
+        End Try
 
 
     End Sub
