@@ -111,8 +111,8 @@ Public Class Util
 		'traduction page 131
 		'livre porte sur les donnes de l' analyste
 		Do
-			'cherche le separteur a partir de la position pos
-			pos = InStr(pos, ligne, sep, CompareMethod.Text)
+			'cherche le separteur dans le reste de la ligne
+			pos = InStr(1, ligne2, sep, CompareMethod.Text)
 			ExtraireOLD = Mid(ligne2, 1, pos - 1)
 			ligne2 = Mid(ligne2, pos + longsep, 500)
 			cpt += 1
@@ -295,6 +295,7 @@ Public Class DSA
 		' Asks the provider for the column schema, restricted by catalog, schema and table
 		' name. Any returned column row means the table exists.
 		tableau = oudbTroupeau.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, NomTableCourante})
+		oudbTroupeau.Close()
 
 		If tableau.Rows.Count > 0 Then Res = True
 
@@ -324,6 +325,7 @@ Public Class DSA
 
 		' Same schema lookup as the parameterless overload, but for the table name passed in.
 		tableau = oudbTroupeau.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, NomTable})
+		oudbTroupeau.Close()
 
 		If tableau.Rows.Count > 0 Then Res = True
 
@@ -491,7 +493,7 @@ Public Class ANIMAL
 		ocomStat = New OleDbCommand(ANIND, oudbTroupeau)
 		ocomStat.Parameters.AddWithValue("@anid", anid)
 
-		ANIND = CType(ocomStat.ExecuteScalar, String)
+		ANIND = Convert.ToString(ocomStat.ExecuteScalar)
 		oudbTroupeau.Close()
 		' When no row matches, ExecuteScalar yields Nothing, which equals "" in a VB
 		' comparison, so the caller receives "@" followed by the anid.
