@@ -18,7 +18,7 @@ namespace ClassText
        /// name they mean.
        /// </summary>
        public static string OK = "OK";
-       public static string Annuler = "Anuler";
+       public static string Annuler = "Annuler";
        /// <summary>
        /// EcranSelecteurs.jours holds a second copy of this text, and the two can drift apart if
        /// either is reassigned.
