@@ -88,7 +88,7 @@ namespace VISMLib
 				try
 				{
 					// Search for the sinkHelper that holds this callback. 
-					int size = m_aEventSinkHelpers.Count;
+					int size = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 					for (int index = 0; index < size; ++index)
 					{
 						_DVisMEvents_SinkHelper sinkHelper = (_DVisMEvents_SinkHelper)(m_aEventSinkHelpers[index]);
@@ -156,7 +156,7 @@ namespace VISMLib
 				try
 				{
 					// Search for the sinkHelper that holds this callback. 
-					int size = m_aEventSinkHelpers.Count;
+					int size = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
 					for (int index = 0; index < size; ++index)
 					{
 						_DVisMEvents_SinkHelper sinkHelper = (_DVisMEvents_SinkHelper)(m_aEventSinkHelpers[index]);
