@@ -559,6 +559,7 @@ Public Class DSAGraphProdPanel
                     MsgBox("Impossible d'identifier les lactations de l'animal " & CStr(charte.NumeroAnimal))
                 End Try
             End If 'If
+            choisirAnimalDialoque.Dispose()
         End If 'If
 
     End Sub 'ButtonChoisirAnimal_Click
