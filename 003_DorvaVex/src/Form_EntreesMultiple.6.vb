@@ -63,6 +63,7 @@ Partial Public Class Form_EntreesMultiple
                 Me.Cursor = Cursors.Default
                 MsgBox("Argument incorrect pour l'encodage de date.", 16, "Date erronée")
                 Me.TBDate.Focus()
+                frm.Dispose()
                 Exit Sub
             End Try
         Else
@@ -73,6 +74,7 @@ Partial Public Class Form_EntreesMultiple
             .Text = .Text + (" : " + Trim(Extraire(Me.CBprotocoles.Text, Chr(1), 1)) + "    Description : " & Extraire(Me.CBprotocoles.Text, Chr(1), 2))
         End With
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub CBprotocoles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBprotocoles.SelectedIndexChanged

@@ -362,6 +362,7 @@ Public Class Form_REGIE
                 Cursor = Cursors.Default
                 MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
                 DTDate.Focus()
+                leshowP.Dispose()
                 Exit Sub
             End Try
         Else
@@ -372,6 +373,7 @@ Public Class Form_REGIE
         leshowP.LigneProtocol = Extraire(CBprotocoles.Text, Chr(1), 3)
         leshowP.Text += " : " + Trim(Extraire(CBprotocoles.Text, Chr(1), 1)) + "    Description : " & Extraire(CBprotocoles.Text, Chr(1), 2)
         leshowP.ShowDialog()
+        leshowP.Dispose()
     End Sub
 
     Private Sub CBVacc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBVacc.SelectedIndexChanged
