@@ -592,8 +592,8 @@ Partial Module ModuleRapport
         g.DrawLine(MonPen, mylargTot, X2, myLargTab, X2)
         g.DrawRectangle(Pens.Black, New Rectangle(myMargeX, myMargeY, myLargPrint, myHautPrint))
         ' TmpAnimalLigneRAs is still set only when the row loop stopped on a full page, so the
-        ' printer calls this method again; IndRowIMP already points to the next row.
-        If TmpAnimalLigneRAs IsNot Nothing Then
+        ' printer calls this method again while rows remain; IndRowIMP already points to the next row.
+        If TmpAnimalLigneRAs IsNot Nothing AndAlso IndRowIMP <= TableResul.GetUpperBound(0) Then
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False
