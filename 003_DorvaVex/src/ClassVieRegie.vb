@@ -484,6 +484,7 @@ Public Class ClassVieRegie
 
             fch.vaani = Trim(sender.text)
             fch.ShowDialog(Me)
+            fch.Dispose()
             Me.Cursor = System.Windows.Forms.Cursors.Default
 
         End If
@@ -581,6 +582,7 @@ Public Class ClassVieRegie
             fAssistant.Label4.Text &= " " & fAssistant.Detail
             fAssistant.ShowDialog()
             ListeAjustement = fAssistant.GetListePourAjustementDeLaGrille()
+            fAssistant.Dispose()
             DGRegie.Visible = False
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             For x = 0 To ListeAjustement.ItemsCount - 1

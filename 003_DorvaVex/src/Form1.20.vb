@@ -300,6 +300,7 @@ Partial Public Class Form1
         Dim FormZ As New FormZ
         FormZ.vaani = vaani
         FormZ.ShowDialog(Me)
+        FormZ.Dispose()
 
     End Sub
 
