@@ -1,4 +1,4 @@
-' The animal and its record (issue 7): the main window's jobs on a herd made here, checked
+' The animal and its record: the main window's jobs on a herd made here, checked
 ' against what they showed or wrote.
 
 Public Class AnimalTests

@@ -321,7 +321,7 @@ Public Class RapportTests
         End Try
     End Sub
 
-    ' The issue-3 gaps and the heifers' crosstab, called as the visit calendar (CalendrierMarcel)
+    ' AJOUT_RX, the cows' heat calendar and the heifers' crosstab, called as the visit calendar (CalendrierMarcel)
     ' calls them, once Main has opened the herd.
 
     <Fact>

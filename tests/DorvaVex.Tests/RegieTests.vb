@@ -396,7 +396,7 @@ Public Class RegieTests
         End Try
     End Sub
 
-    ' The Régie parts written for issue 3.
+    ' The Régie grid, its date column, the assistant and the table view.
 
     <Fact>
     Public Sub La_grille_de_regie_se_construit_dans_son_onglet_et_suit_l_animal_et_la_largeur()
