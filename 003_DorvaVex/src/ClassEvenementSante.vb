@@ -329,7 +329,9 @@ Public Class ClassEvenementSante
             Case "CHAL" : CoulTxt = Brushes.Cyan
         End Select
 
-        e.Graphics.DrawString(Evenement, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(Evenement, police, CoulTxt, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
 
         ' ======= on dessine l'information  ===============
 
@@ -352,11 +354,15 @@ Public Class ClassEvenementSante
                 Info = Mid(Champ, 1, Position - 1)
                 If Info = Module1.CodeS_enEvidence Then
                     CoulTxt = Brushes.Red
-                    e.Graphics.DrawString(Info & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                        e.Graphics.DrawString(Info & ": ", police, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                 Else
                     ' A label that is not highlighted is drawn in Crimson first and then redrawn
                     ' in blue with the list font at the same spot.
-                    e.Graphics.DrawString(Info & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Regular), Brushes.Crimson, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+                        e.Graphics.DrawString(Info & ": ", police, Brushes.Crimson, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                     e.Graphics.DrawString(Info & ": ", e.Font, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
                 End If
                 Info = Info & ": "
@@ -372,7 +378,9 @@ Public Class ClassEvenementSante
             Info = Champ
             If Info = Module1.CodeS_enEvidence Then
                 CoulTxt = Brushes.Red
-                e.Graphics.DrawString(Info, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                    e.Graphics.DrawString(Info, police, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             Else
                 e.Graphics.DrawString(Info, e.Font, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             End If

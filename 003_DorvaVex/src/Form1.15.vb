@@ -102,10 +102,14 @@ Partial Public Class Form1
                 ' but the record text is not, so only upper-case record text can match.
                 If LigneMessage = CodeS_enEvidence Then
                     StriColor = Brushes.Red
-                    e.Graphics.DrawString(LigneMessage & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Bold), StriColor, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                        e.Graphics.DrawString(LigneMessage & ": ", police, StriColor, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                 Else
                     If CBfiltre_sec.Text <> "" And InStr(LigneMessage, CBfiltre_sec.Text.ToUpper) > 0 Then
-                        e.Graphics.DrawString(LigneMessage & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Regular), Brushes.Crimson, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                        Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+                            e.Graphics.DrawString(LigneMessage & ": ", police, Brushes.Crimson, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                        End Using
                     Else
                         e.Graphics.DrawString(LigneMessage & ": ", e.Font, StriColor, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
                     End If
@@ -127,7 +131,9 @@ Partial Public Class Form1
             ValStr = TagStr
             If ValStr = CodeS_enEvidence Then
                 StriColor = Brushes.Red
-                e.Graphics.DrawString(ValStr, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), StriColor, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                    e.Graphics.DrawString(ValStr, police, StriColor, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             Else
                 If CBfiltre_sec.Text <> "" And InStr(ValStr, CBfiltre_sec.Text.ToUpper) > 0 Then
                     e.Graphics.DrawString(ValStr, e.Font, Brushes.Crimson, New RectangleF(e.Bounds.X + XStr, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
