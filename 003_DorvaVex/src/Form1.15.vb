@@ -159,7 +159,7 @@ Partial Public Class Form1
         frmProduction.ShowDialog()
         ' Disposed here: left to Mono's finalizer, it or a check message it owned crashed the program's end.
         frmProduction.Dispose()
-        Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
+        If das1.Tables("animal").Rows.Count > 0 Then Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
     End Sub
 
     ''' <summary>

@@ -497,7 +497,7 @@ Partial Public Class Form1
         ' itself out again with its fonts already finalized, which ends the program.
         FAC.Dispose()
         CBfiltre.SelectedIndex = 0
-        Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
+        If das1.Tables("animal").Rows.Count > 0 Then Faire_Dossier_Sante(DGAnimaux.Item(DGAnimaux.CurrentRowIndex, 0))
         DGAnimaux.Focus()
         Me.Cursor = Cursors.Default
     End Sub
