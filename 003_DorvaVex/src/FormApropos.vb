@@ -54,6 +54,7 @@ Public Class FormApropos
 			OuvrirDansSonProgramme(LaSiteweb.Text)
 		    Me.Cursor = Cursors.Default
 		Catch ex As Exception
+			Me.Cursor = Cursors.Default
 			MessageBox.Show(ex.Message)
 		End Try
 	End Sub
