@@ -46,6 +46,7 @@ Public Class ClassEvenementSante
     ''' cleared, stays disabled and the error is shown and logged.
     ''' </summary>
     Public Sub Faire_Dossier(ByVal vaani As String, ByVal Type As TYPE_DOSSIER)
+        Dim Conn As OleDbConnection = Nothing
         Try
             Enabled = False
             Dim str As String
@@ -97,7 +98,6 @@ Public Class ClassEvenementSante
             ElseIf Type = TYPE_DOSSIER.DONNEES_PRODUCTION Then
 
             End If
-            Dim Conn As OleDbConnection
             Dim myDS As DataSet
             Dim CmdDSA As OleDbCommand
             Dim odcommand As OleDbCommandBuilder
@@ -140,6 +140,8 @@ Public Class ClassEvenementSante
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & ex.Source & " error dans la procedure dossier()", MsgBoxStyle.Critical)
             Outils.ErrorLOG(ex.Message & ex.Source & " Error dans la procedure dossier()")
+        Finally
+            If Conn IsNot Nothing Then Conn.Close()
         End Try
 
     End Sub
@@ -265,6 +267,7 @@ Public Class ClassEvenementSante
     Public Sub Interne_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
         DrawMode = DrawMode.OwnerDrawFixed
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         Dim DateString As String
         Dim ColDate As String
         Dim LigneAdate As String
@@ -326,7 +329,9 @@ Public Class ClassEvenementSante
             Case "CHAL" : CoulTxt = Brushes.Cyan
         End Select
 
-        e.Graphics.DrawString(Evenement, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            e.Graphics.DrawString(Evenement, police, CoulTxt, New RectangleF(e.Bounds.X + 75, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        End Using
 
         ' ======= on dessine l'information  ===============
 
@@ -349,11 +354,15 @@ Public Class ClassEvenementSante
                 Info = Mid(Champ, 1, Position - 1)
                 If Info = Module1.CodeS_enEvidence Then
                     CoulTxt = Brushes.Red
-                    e.Graphics.DrawString(Info & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                        e.Graphics.DrawString(Info & ": ", police, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                 Else
                     ' A label that is not highlighted is drawn in Crimson first and then redrawn
                     ' in blue with the list font at the same spot.
-                    e.Graphics.DrawString(Info & ": ", New Font("Microsoft Sans Serif", 8, FontStyle.Regular), Brushes.Crimson, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+                        e.Graphics.DrawString(Info & ": ", police, Brushes.Crimson, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                     e.Graphics.DrawString(Info & ": ", e.Font, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
                 End If
                 Info = Info & ": "
@@ -369,7 +378,9 @@ Public Class ClassEvenementSante
             Info = Champ
             If Info = Module1.CodeS_enEvidence Then
                 CoulTxt = Brushes.Red
-                e.Graphics.DrawString(Info, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using police As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+                    e.Graphics.DrawString(Info, police, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
             Else
                 e.Graphics.DrawString(Info, e.Font, CoulTxt, New RectangleF(e.Bounds.X + InfoX, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             End If

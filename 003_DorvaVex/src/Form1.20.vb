@@ -300,6 +300,7 @@ Partial Public Class Form1
         Dim FormZ As New FormZ
         FormZ.vaani = vaani
         FormZ.ShowDialog(Me)
+        FormZ.Dispose()
 
     End Sub
 
@@ -508,6 +509,7 @@ Partial Public Class Form1
                 OuvrirDansSonProgramme(MaNoteDialog.FileName)
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 MessageBox.Show(ex.Message)
             End Try
         End If
