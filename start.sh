@@ -8,9 +8,9 @@ racine=$(cd "$(dirname "$0")" && pwd)
 mkdir -p "${1:-$racine/data}"
 donnees=$(cd "${1:-$racine/data}" && pwd)
 [ $# -gt 0 ] && shift
-dotnet build "$racine/003_DorvaVex/src/DorvaVex.vbproj" -nologo -v q
+dotnet build "$racine/DorvaVex/src/DorvaVex.vbproj" -nologo -v q
 mkdir -p "$donnees/C:/DorvaVex/bin"
-cp -r "$racine/003_DorvaVex/src/bin/Debug/." "$donnees/C:/DorvaVex/bin/"
-cp -n "$racine/003_DorvaVex/install/"* "$donnees/C:/DorvaVex/"
+cp -r "$racine/DorvaVex/src/bin/Debug/." "$donnees/C:/DorvaVex/bin/"
+cp -n "$racine/DorvaVex/install/"* "$donnees/C:/DorvaVex/"
 cd "$donnees"
-LD_PRELOAD="$racine/003_DorvaVex/src/bin/Debug/libiomap.so" MONO_IOMAP=all exec mono "C:/DorvaVex/bin/DorvaVex.exe" "$@"
+LD_PRELOAD="$racine/DorvaVex/src/bin/Debug/libiomap.so" MONO_IOMAP=all exec mono "C:/DorvaVex/bin/DorvaVex.exe" "$@"

@@ -9,7 +9,7 @@ Public Module Donnees
     Public Function NouveauDossier() As String
         Dim dossier As String = Path.Combine(Path.GetTempPath(), "dorvavex-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(dossier, "C:/DorvaVex"))
-        Dim installes As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../003_DorvaVex/install")
+        Dim installes As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../DorvaVex/install")
         For Each f As String In Directory.GetFiles(installes)
             File.Copy(f, Path.Combine(dossier, "C:/DorvaVex", Path.GetFileName(f)))
         Next
