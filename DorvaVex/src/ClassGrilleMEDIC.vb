@@ -174,14 +174,14 @@ Public Class ClassGrilleMEDIC
 	End Sub
 
 	Protected Function IndexSuivant() As Long
-		Dim LacBDE As OleDb.OleDbCommand
+		Dim cmd As OleDb.OleDbCommand
 		Dim cn As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 		Dim ProchainIndex As Long = 0
 
 		cn.Open()
 		Try
-			LacBDE = New OleDb.OleDbCommand("SELECT  iif((Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", cn)
-			ProchainIndex = CInt(LacBDE.ExecuteScalar())
+			cmd = New OleDb.OleDbCommand("SELECT  iif((Max(Ind)+1) is null ,1, Max(Ind)+1) FROM " & NomDelaTable & " ", cn)
+			ProchainIndex = CInt(cmd.ExecuteScalar())
 		Finally
 			cn.Close()
 		End Try
@@ -190,12 +190,12 @@ Public Class ClassGrilleMEDIC
 	End Function
 
 	Sub EffacerTousLesEnregistrements()
-		Dim LacBDE As OleDb.OleDbCommand
+		Dim cmd As OleDb.OleDbCommand
 		Dim cn As OleDb.OleDbConnection = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 		cn.Open()
 		Try
-			LacBDE = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cn)
-			LacBDE.ExecuteNonQuery()
+			cmd = New OleDb.OleDbCommand("DELETE * FROM " & NomDelaTable & " ", cn)
+			cmd.ExecuteNonQuery()
 		Finally
 			cn.Close()
 		End Try
@@ -203,8 +203,8 @@ Public Class ClassGrilleMEDIC
 	End Sub
 	Sub ajouterUnEnregistrement(ByVal ValIndex As String, ByVal ValDesc As String)
 
-		Dim safetynet As OleDb.OleDbConnection
-		Dim LacBDE As OleDb.OleDbCommand
+		Dim cn As OleDb.OleDbConnection
+		Dim cmd As OleDb.OleDbCommand
 		Dim SQL As String = ""
 		Dim IndexProchain As String = IndexSuivant()
 
@@ -213,47 +213,47 @@ Public Class ClassGrilleMEDIC
 
 
 		SQL = SQL & "Values (""" & IndexProchain & """,?,?,'x')"
-		safetynet = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
+		cn = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
-		safetynet.Open()
-		LacBDE = New OleDb.OleDbCommand(SQL, safetynet)
-		LacBDE.CommandText = SQL
-		LacBDE.Parameters.AddWithValue("@Index", ValIndex)
-		LacBDE.Parameters.AddWithValue("@Desc", ValDesc)
+		cn.Open()
+		cmd = New OleDb.OleDbCommand(SQL, cn)
+		cmd.CommandText = SQL
+		cmd.Parameters.AddWithValue("@Index", ValIndex)
+		cmd.Parameters.AddWithValue("@Desc", ValDesc)
 		'Éxécuter l'Insert SQL
 		Try
-			LacBDE.ExecuteNonQuery()
+			cmd.ExecuteNonQuery()
 
 		Catch ex As OleDb.OleDbException
 			MsgBox(ex.Message & " " & ex.Source & vbCrLf & " La fonction ajouterUnEnregistrement() a échoué. " & vbCrLf & "SQL: " & SQL, MsgBoxStyle.Critical, "Message d'erreur")
 			ClasseDSA.Outils.ErrorLOG(ex.Message & " " & ex.Source & " La fonction ajouterUnEnregistrement() a échoué. SQL: " & SQL)
 
 		Finally
-			safetynet.Close()
+			cn.Close()
 		End Try
 
 	End Sub
 	Sub modifierUnEnregistrement(ByVal ValIndex As String, ByVal ValDesc As String)
 		GetCleActuel()
 
-		Dim safetynet As OleDb.OleDbConnection
-		Dim LacBDE As OleDb.OleDbCommand
+		Dim cn As OleDb.OleDbConnection
+		Dim cmd As OleDb.OleDbCommand
 		Dim SQL As String = ""
 		SQL = "UPDATE " & NomDelaTable & " "
 		SQL = SQL & "Set [Index]=? , [Desc]=?  "
 		SQL = SQL & "Where Ind=" & cleActuel & ""
 
-		safetynet = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
+		cn = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
 
-		safetynet.Open()
-		LacBDE = New OleDb.OleDbCommand(SQL, safetynet)
-		LacBDE.CommandText = SQL
-		LacBDE.Parameters.AddWithValue("@Index", ValIndex)
-		LacBDE.Parameters.AddWithValue("@Desc", ValDesc)
+		cn.Open()
+		cmd = New OleDb.OleDbCommand(SQL, cn)
+		cmd.CommandText = SQL
+		cmd.Parameters.AddWithValue("@Index", ValIndex)
+		cmd.Parameters.AddWithValue("@Desc", ValDesc)
 		'Éxécuter l'Update SQL
 		Try
-			LacBDE.ExecuteNonQuery()
+			cmd.ExecuteNonQuery()
 
 		Catch ex As OleDb.OleDbException
 			MsgBox(ex.Message & " " & ex.Source & vbCrLf & " La fonction modifierUnEnregistrement() a échoué. " & vbCrLf & "SQL: " & SQL, MsgBoxStyle.Critical, "Message d'erreur")
@@ -261,34 +261,34 @@ Public Class ClassGrilleMEDIC
 
 
 		Finally
-			safetynet.Close()
+			cn.Close()
 		End Try
 	End Sub
 
 	Sub supprimerUnEnregistrement()
 		GetCleActuel()
 
-		Dim safetynet As OleDb.OleDbConnection
-		Dim LacBDE As OleDb.OleDbCommand
+		Dim cn As OleDb.OleDbConnection
+		Dim cmd As OleDb.OleDbCommand
 		Dim SQL As String
 
 		SQL = "DELETE * FROM " & NomDelaTable & " WHERE (Ind=" & cleActuel & ") "
 
-		safetynet = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
+		cn = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
 
-		safetynet.Open()
-		LacBDE = New OleDb.OleDbCommand(SQL, safetynet)
-		LacBDE.CommandText = SQL
+		cn.Open()
+		cmd = New OleDb.OleDbCommand(SQL, cn)
+		cmd.CommandText = SQL
 		'Éxécuter le Delete SQL
 		Try
-			LacBDE.ExecuteNonQuery()
+			cmd.ExecuteNonQuery()
 
 		Catch ex As OleDb.OleDbException
 			MsgBox(ex.Message & " " & ex.Source & vbCrLf & " La fonction supprimerUnEnregistrement() a échoué. " & vbCrLf & "SQL: " & SQL, MsgBoxStyle.Critical, "Message d'erreur")
 			ClasseDSA.Outils.ErrorLOG(ex.Message & " " & ex.Source & " La fonction supprimerUnEnregistrement() a échoué. SQL: " & SQL)
 
 		Finally
-			safetynet.Close()
+			cn.Close()
 		End Try
 	End Sub
 
