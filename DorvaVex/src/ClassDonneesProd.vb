@@ -149,9 +149,9 @@ Public Class ClassDonneesProd
         Dim SAvant As String = ""
         ' Everything after "^", capped at 300 characters.
         SAvant = Mid(CType(Me.Items(e.Index), String), finx + 1, 300)
-        Dim Pourissime As Brush = Brushes.Black
+        Dim brosseMesures As Brush = Brushes.Black
         Dim brushLact As Brush = Nothing
-        Dim PourLesAutre As Brush
+        Dim brosseDate As Brush
 
 
         ' Part 3 of a dd-MM-yyyy date split on "-" is the year, so the date colour alternates by
@@ -159,19 +159,19 @@ Public Class ClassDonneesProd
         Dim num As Integer = Extraire(SDate, "-", 3)
 
         If num Mod 2 = 0 Then
-            PourLesAutre = Brushes.Lime
+            brosseDate = Brushes.Lime
         Else
-            PourLesAutre = Brushes.White
+            brosseDate = Brushes.White
         End If
 
         ' The selected row's date is drawn in white.
         If SelectedIndex = e.Index Then
-            Pourissime = Brushes.White
-            PourLesAutre = Brushes.White
+            brosseMesures = Brushes.White
+            brosseDate = Brushes.White
         End If
-        e.Graphics.DrawString(SDate, font1, PourLesAutre, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(SDate, font1, brosseDate, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         ' Measures start in black, and the lactation colour below replaces it.
-        Pourissime = Brushes.Black
+        brosseMesures = Brushes.Black
         Dim borne As Integer = e.Bounds.X + 70
         ' Each value is the text inside its "Name(...)" tag. Empty parentheses give "".
         Dim Lait As String = Extraire(Extraire(SAvant, "Lait(", 2), ")", 1)
@@ -186,25 +186,25 @@ Public Class ClassDonneesProd
         Select Case Lactation
             Case "1"
                 brushLact = New SolidBrush(cool)
-                Pourissime = brushLact
+                brosseMesures = brushLact
             Case "2"
-                Pourissime = Brushes.LightPink
+                brosseMesures = Brushes.LightPink
             Case "3"
-                Pourissime = Brushes.LightSkyBlue
+                brosseMesures = Brushes.LightSkyBlue
             Case "4"
-                Pourissime = Brushes.LightSalmon
+                brosseMesures = Brushes.LightSalmon
             Case "5"
-                Pourissime = Brushes.LightSeaGreen
+                brosseMesures = Brushes.LightSeaGreen
             Case "6"
-                Pourissime = Brushes.LightCyan
+                brosseMesures = Brushes.LightCyan
             Case "7"
-                Pourissime = Brushes.LightGoldenrodYellow
+                brosseMesures = Brushes.LightGoldenrodYellow
             Case "8"
-                Pourissime = Brushes.LightGreen
+                brosseMesures = Brushes.LightGreen
             Case "9"
-                Pourissime = Brushes.LightGray
+                brosseMesures = Brushes.LightGray
             Case "10"
-                Pourissime = Brushes.LightCoral
+                brosseMesures = Brushes.LightCoral
 
         End Select
 
@@ -249,19 +249,19 @@ Public Class ClassDonneesProd
         ' borne already holds e.Bounds.X + 70, and X is added again here. With X = 0 the columns
         ' start at 70 (lactation), 100 (lait), 140 (CCS), 180 (gras), 220 (urée) and 260
         ' (protein).
-        e.Graphics.DrawString(Lactation, fontLact, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(Lactation, fontLact, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
 
 
         borne += 30
-        e.Graphics.DrawString(Lait, fontLait, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(Lait, fontLait, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         borne += 40
-        e.Graphics.DrawString(CCS, fontCCS, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(CCS, fontCCS, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         borne += 40
-        e.Graphics.DrawString(Gras, fontGras, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(Gras, fontGras, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         borne += 40
-        e.Graphics.DrawString(Uree, fontUree, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(Uree, fontUree, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         borne += 40
-        e.Graphics.DrawString(Proteine, fontProt, Pourissime, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+        e.Graphics.DrawString(Proteine, fontProt, brosseMesures, New RectangleF(e.Bounds.X + borne, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
 
 
         e.DrawFocusRectangle()
