@@ -221,7 +221,7 @@ Public Class FormXML
         Dim Id As String
         Dim modificateur As String
         Dim cpt_veaux As String
-        Dim sensationnel As String
+        Dim leftStatusCd As String
         Dim MethodeEntréeDuVeau As String
         Dim EleveursanID As String
         Dim ut As String
@@ -457,9 +457,9 @@ Public Class FormXML
 
                                 If Id = "05" Then
                                     ' LeftStatusCd is 1 for code 05 and 2 for code 04.
-                                    sensationnel = "1"
+                                    leftStatusCd = "1"
                                 Else
-                                    sensationnel = "2"
+                                    leftStatusCd = "2"
                                 End If
 
 
@@ -474,7 +474,7 @@ Public Class FormXML
                                 End If
 
 
-                                balise_HerdExits(writer, Extraire(LB_Eve.Items(cpt_events), "|", 3), ut, sensationnel, "0", DateCompilation, EnteteUT)
+                                balise_HerdExits(writer, Extraire(LB_Eve.Items(cpt_events), "|", 3), ut, leftStatusCd, "0", DateCompilation, EnteteUT)
                             End If
                             balise_EndLactations(writer, Extraire(LB_Eve.Items(cpt_events), "|", 3), "0", Id, DateCompilation, EnteteUT)
                         End If
