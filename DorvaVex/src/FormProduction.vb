@@ -167,9 +167,9 @@ Public Class FormProduction
         duree = 0
 
         Dim CurrentAniD As String
-        Dim mix As String
-        Dim Aaccord As String
-        Dim mismaj As String
+        Dim sql As String
+        Dim Lait As String
+        Dim Poids As String
         Dim DateDuJour As String
 
         Try
@@ -198,13 +198,13 @@ Public Class FormProduction
             CurrentAniD = vaani
             cnn1.Open()
             cmd1.Connection = cnn1
-            mix = "DELETE * FROM Production WHERE ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & ")) "
-            cmd1.CommandText = mix
+            sql = "DELETE * FROM Production WHERE ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & ")) "
+            cmd1.CommandText = sql
             Try
                 cmd1.ExecuteNonQuery()
             Catch erreur As OleDbException
                 MsgBox(erreur.Message & Chr(13) & erreur.Source, MsgBoxStyle.Exclamation, "Erreur")
-                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & mix)
+                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & sql)
             Finally
                 cnn1.Close()
             End Try
@@ -242,9 +242,9 @@ Public Class FormProduction
             CurrentAniD = animalActu
 
             If TBPoids.Text = "" Then
-                mismaj = "NULL"
+                Poids = "NULL"
             Else
-                mismaj = "'" & TBPoids.Text & "'"
+                Poids = "'" & TBPoids.Text & "'"
             End If
 
             If TBHauteur.Text = "" Then
@@ -260,9 +260,9 @@ Public Class FormProduction
             End If
 
             If TBLait.Text = "" Then
-                Aaccord = "NULL"
+                Lait = "NULL"
             Else
-                Aaccord = "'" & TBLait.Text & "'"
+                Lait = "'" & TBLait.Text & "'"
             End If
 
             If TBCCS.Text = "" Then
@@ -298,26 +298,25 @@ Public Class FormProduction
             End If
 
             If PourcentageParAn <> 0 Then
-                PourcentageParAn = CInt(Math.Floor(PourcentageParAn))
                 lait305 = PourcentageParAn.ToString()
             End If
 
             cnn1.Open()
             cmd1.Connection = cnn1
 
-            mix = "UPDATE Production "
-            mix = mix & "Set Poids=" & mismaj & " , Hauteur=" & Hauteur & " , Lait=" & Aaccord & " , "
-            mix = mix & "Gras=" & Gras & " , Proteine=" & Proteine & " , CCS=" & CCS & " , Uree=" & Uree & " , DateV=" & VelageAvant & " , PC305=" & lait305 & " "
-            mix = mix & "Where ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & "))"
+            sql = "UPDATE Production "
+            sql = sql & "Set Poids=" & Poids & " , Hauteur=" & Hauteur & " , Lait=" & Lait & " , "
+            sql = sql & "Gras=" & Gras & " , Proteine=" & Proteine & " , CCS=" & CCS & " , Uree=" & Uree & " , DateV=" & VelageAvant & " , PC305=" & lait305 & " "
+            sql = sql & "Where ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & "))"
 
-            cmd1.CommandText = mix
+            cmd1.CommandText = sql
             Try
                 cmd1.ExecuteNonQuery()
                 AjouterUneRow()
 
             Catch erreur As OleDbException
-                MsgBox(erreur.Message & Chr(13) & erreur.Source & Chr(13) & "SQL:" & mix, MsgBoxStyle.Critical, "Erreur")
-                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & mix)
+                MsgBox(erreur.Message & Chr(13) & erreur.Source & Chr(13) & "SQL:" & sql, MsgBoxStyle.Critical, "Erreur")
+                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & sql)
             Finally
                 cnn1.Close()
             End Try
@@ -329,9 +328,9 @@ Public Class FormProduction
             CurrentAniD = vaani
 
             If TBPoids.Text = "" Then
-                mismaj = "NULL"
+                Poids = "NULL"
             Else
-                mismaj = "'" & TBPoids.Text & "'"
+                Poids = "'" & TBPoids.Text & "'"
             End If
 
             If TBHauteur.Text = "" Then
@@ -347,10 +346,10 @@ Public Class FormProduction
             End If
 
             If TBLait.Text = "" Then
-                Aaccord = "NULL"
+                Lait = "NULL"
 
             Else
-                Aaccord = "'" & TBLait.Text & "'"
+                Lait = "'" & TBLait.Text & "'"
             End If
 
             If TBCCS.Text = "" Then
@@ -387,7 +386,6 @@ Public Class FormProduction
             End If
 
             If PourcentageParAn <> 0 Then
-                PourcentageParAn = CInt(Math.Floor(PourcentageParAn))
                 lait305 = PourcentageParAn.ToString()
             End If
 
@@ -397,28 +395,28 @@ Public Class FormProduction
 
             '***** Correction Bug 1er Avril 2007
             'il faut insérer aussi la date de vèlage 'dateV' (VelageAvant) qu'on avait déjà (ne pas oublier si c'est null alors que d'autres champs ont des données)
-            mix = "INSERT INTO Production (RANID,DateP,Poids,Hauteur,Lait,Gras,Proteine,CCS,Uree,DateV,PC305) "
-            mix = mix & "Values (" & CurrentAniD & "," & DateDuJour & "," & mismaj & "," & Hauteur & "," & Aaccord & "," & _
+            sql = "INSERT INTO Production (RANID,DateP,Poids,Hauteur,Lait,Gras,Proteine,CCS,Uree,DateV,PC305) "
+            sql = sql & "Values (" & CurrentAniD & "," & DateDuJour & "," & Poids & "," & Hauteur & "," & Lait & "," & _
             Gras & "," & Proteine & "," & CCS & "," & Uree & "," & VelageAvant & "," & lait305 & ")"
 
             qskiexiste = "SELECT Ranid,datep FROM Production WHERE ranid=" & CurrentAniD & " and dateP=" & DateDuJour & " "
 
             If FetchUneLigne(qskiexiste) <> "" Then
 
-                mix = "UPDATE Production "
-                mix = mix & "Set Poids=" & mismaj & " , Hauteur=" & Hauteur & " , Lait=" & Aaccord & " , "
-                mix = mix & "Gras=" & Gras & " , Proteine=" & Proteine & " , CCS=" & CCS & " , Uree=" & Uree & " , DateV=" & VelageAvant & " , PC305=" & lait305 & " "
-                mix = mix & "Where ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & "))"
+                sql = "UPDATE Production "
+                sql = sql & "Set Poids=" & Poids & " , Hauteur=" & Hauteur & " , Lait=" & Lait & " , "
+                sql = sql & "Gras=" & Gras & " , Proteine=" & Proteine & " , CCS=" & CCS & " , Uree=" & Uree & " , DateV=" & VelageAvant & " , PC305=" & lait305 & " "
+                sql = sql & "Where ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & "))"
 
             End If
 
-            cmd1.CommandText = mix
+            cmd1.CommandText = sql
             Try
                 cmd1.ExecuteNonQuery()
                 AjouterUneRow()
             Catch erreur As OleDbException
-                MsgBox(erreur.Message & Chr(13) & erreur.Source & Chr(13) & "SQL:" & mix, MsgBoxStyle.Critical, "Erreur")
-                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & mix)
+                MsgBox(erreur.Message & Chr(13) & erreur.Source & Chr(13) & "SQL:" & sql, MsgBoxStyle.Critical, "Erreur")
+                ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & sql)
             Finally
                 cnn1.Close()
             End Try
@@ -810,7 +808,7 @@ Public Class FormProduction
         Dim cmd1 As New OleDbCommand
 
         Dim CurrentAniD As String
-        Dim mix As String
+        Dim sql As String
         Dim DateDuJour As String
 
         CurrentAniD = vaani
@@ -828,8 +826,8 @@ Public Class FormProduction
         End Try
         cnn1.Open()
         cmd1.Connection = cnn1
-        mix = "DELETE * FROM Production WHERE ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & ")) "
-        cmd1.CommandText = mix
+        sql = "DELETE * FROM Production WHERE ((RanID=" & CurrentAniD & ")and(DateP=" & DateDuJour & ")) "
+        cmd1.CommandText = sql
         Try
             cmd1.ExecuteNonQuery()
 
@@ -837,7 +835,7 @@ Public Class FormProduction
         Catch erreur As OleDbException
 
             MsgBox(erreur.Message & Chr(13) & erreur.Source, 0)
-            ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & mix)
+            ClasseDSA.Outils.ErrorLOG(erreur.Message & erreur.Source & " SQL:" & sql)
         Finally
             cnn1.Close()
 
