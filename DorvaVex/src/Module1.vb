@@ -1883,7 +1883,7 @@ aaafin:
     Private Sub TablePROD(ByVal vaani As String)
         Dim UniteSQL As OleDb.OleDbCommand
         Dim cn2, cd As OleDb.OleDbConnection
-        Dim prdate, pral As String
+        Dim sql, lait305 As String
         Dim cn As ClasseDSA.Animal
         cn = New ClasseDSA.ANIMAL(vaani)
         Dim dif As Integer
@@ -1892,11 +1892,11 @@ aaafin:
         cn2 = ClassDSAConnextion.ConnectToTroupeau
         UniteSQL = New OleDb.OleDbCommand()
         Dim CMP As OleDb.OleDbDataReader
-        prdate = "SELECT Datep,Lait,DateV,PC305 FROM Production WHERE (ranid= " & vaani & ")  "
+        sql = "SELECT Datep,Lait,DateV,PC305 FROM Production WHERE (ranid= " & vaani & ")  "
         cd.Open()
         ' A second connection, cn2, handles the updates because this reader keeps the first
         ' connection busy until the loop ends.
-        Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(prdate, cd)
+        Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql, cd)
         CMP = cmd.ExecuteReader
         Dim datep, Lait As String
         Dim datev As String
@@ -1921,24 +1921,24 @@ aaafin:
                     If dif < 45 Then res = 7300 * CDbl(Lait) / (28 + dif / 7.5)
                     If dif > 44 Then res = 7300 * CDbl(Lait) / (34 - (dif - 45) / 13)
                 End If
-                pral = "NULL"
+                lait305 = "NULL"
                 ' res stays Nothing when no figure applies; CDbl turns that into 0, and NULL is
                 ' stored.
                 If CDbl(res) <> 0 Then
                     res = Math.Floor(CDbl(res))
-                    pral = res.ToString
+                    lait305 = res.ToString
                 End If
                 cn2.Open()
                 UniteSQL.Connection = cn2
-                prdate = "UPDATE Production "
-                prdate = prdate & "Set DateV=" & datevMOINS1 & " , PC305=" & pral & " "
-                prdate = prdate & "Where ((RanID=" & vaani & ")and(DateP=" & datep & "))"
-                UniteSQL.CommandText = prdate
+                sql = "UPDATE Production "
+                sql = sql & "Set DateV=" & datevMOINS1 & " , PC305=" & lait305 & " "
+                sql = sql & "Where ((RanID=" & vaani & ")and(DateP=" & datep & "))"
+                UniteSQL.CommandText = sql
                 Try
                     UniteSQL.ExecuteNonQuery()
                 Catch ex As OleDb.OleDbException
                     ' Update failures are only logged, so the loop goes on with the next test.
-                    ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Mauvaise ajustement de DATEV et PC305 dans table production lors d'un entré dans la table evenement SQL:" & prdate)
+                    ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Mauvaise ajustement de DATEV et PC305 dans table production lors d'un entré dans la table evenement SQL:" & sql)
                 Finally
                     cn2.Close()
                 End Try
