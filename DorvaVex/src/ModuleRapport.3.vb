@@ -40,7 +40,7 @@ Partial Module ModuleRapport
         Dim LigneCecGenre As String
         Dim OK As Boolean
         Dim Inc As Integer, I As Integer, j As Integer
-        Dim Zenid As String
+        Dim etapesRX As String
         Dim dtableStatus As DataTable
 
         TauresSelec = cSelec.Selection
@@ -302,9 +302,9 @@ Partial Module ModuleRapport
 
             If OK Then
                 ' An animal with Statut R and an empty AJOUT_RX result is left out of the list.
-                Zenid = AJOUT_RX(myTable.Rows(I).Item(0))
+                etapesRX = AJOUT_RX(myTable.Rows(I).Item(0))
                 Dim LeAnimal As ClasseDSA.ANIMAL = New ClasseDSA.ANIMAL(myTable.Rows(I).Item(0))
-                If LeAnimal.Statut(myTable.Rows(I).Item(0)) = "R" And Zenid = "" Then
+                If LeAnimal.Statut(myTable.Rows(I).Item(0)) = "R" And etapesRX = "" Then
                     LigneCecGenre = "R"
                     OK = False
                 End If
@@ -318,7 +318,7 @@ Partial Module ModuleRapport
 
                 ' The leading "\" and the IDSelection value first make the final sort order
                 ' records by selection ID, then RAnID, as text.
-                TableResulTAURE(TableResulTAURE_compteur) = "\" & ClassAnimal.IDSelection(myTable.Rows(I).Item(0), ATQ4, TauresSelec) & "\" & myTable.Rows(I).Item(0) & "\" & Extraire(TxtDateLigne(4), "|", 1) & "\" & LigneCecGenre & "\" & rEveNAIS & Chr(13) & Zenid
+                TableResulTAURE(TableResulTAURE_compteur) = "\" & ClassAnimal.IDSelection(myTable.Rows(I).Item(0), ATQ4, TauresSelec) & "\" & myTable.Rows(I).Item(0) & "\" & Extraire(TxtDateLigne(4), "|", 1) & "\" & LigneCecGenre & "\" & rEveNAIS & Chr(13) & etapesRX
 
                 TableResulTAURE_compteur = TableResulTAURE_compteur + 1
             End If
@@ -394,10 +394,10 @@ Partial Module ModuleRapport
             If Genre = "C" And Val(Vache("SPO") & "") = Chal Then Jour = Jour - 2
             If Genre = "P" Then Jour = Jour + 3
 
-            Dim Zenid As String = AJOUT_RX(Vache("AnID"))
-            If Vache("Statut") & "" = "R" And Zenid = "" Then Continue For
+            Dim etapesRX As String = AJOUT_RX(Vache("AnID"))
+            If Vache("Statut") & "" = "R" And etapesRX = "" Then Continue For
             ReDim Preserve TableResulVACHE(Compteur + 1)
-            TableResulVACHE(Compteur) = "\" & ClassAnimal.IDSelection(Vache("AnID"), ATQ4, cSelec.Selection) & "\" & Vache("AnID") & "\" & Jour & "\" & Genre & "\" & If(Sail > 0, ClassDSADate.JulienToDate(Sail), "") & Chr(13) & Zenid
+            TableResulVACHE(Compteur) = "\" & ClassAnimal.IDSelection(Vache("AnID"), ATQ4, cSelec.Selection) & "\" & Vache("AnID") & "\" & Jour & "\" & Genre & "\" & If(Sail > 0, ClassDSADate.JulienToDate(Sail), "") & Chr(13) & etapesRX
             Compteur = Compteur + 1
         Next
         Array.Sort(TableResulVACHE)
