@@ -74,7 +74,7 @@ Partial Module ModuleRapport
 
         Dim CodeVache As String
         Dim PrecCodeVache As String
-        Dim Calutil As System.Drawing.Pen
+        Dim Stylo As System.Drawing.Pen
         Dim BrushVache As System.Drawing.SolidBrush
         Dim valClé As String
 
@@ -241,7 +241,7 @@ Partial Module ModuleRapport
         X = 50 ' pour le positionnement des jours de la semaine.
         Y = 65 ' Pour le positionnement des dates en fonction des jours de la semaine
 
-        Calutil = New System.Drawing.Pen(Color.Black, 1)
+        Stylo = New System.Drawing.Pen(Color.Black, 1)
 
         YrectDeb = 50
         PoslabelY = 65
@@ -590,7 +590,7 @@ Partial Module ModuleRapport
 
         '-----------------------------Positionnement des jours des semaines ( entete +lignes verticales)
 
-        g.DrawLine(Calutil, X, PoslabelY, LargeurLigneRectLg + 50, PoslabelY)
+        g.DrawLine(Stylo, X, PoslabelY, LargeurLigneRectLg + 50, PoslabelY)
 
         Boolio = 0
         BrushVache = New System.Drawing.SolidBrush(Color.LightGray)
@@ -606,7 +606,7 @@ Partial Module ModuleRapport
             g.DrawString(CStr(Extraire(listeEntete, ",", CompteurJours)), fontCalendriers, Brushes.Black, PosXrect, YrectDeb - 17)
             PosXrect = (CompteurJours * 100) + XrectDeb
             PosXrectFin = (CompteurJours * 100) + XrectDeb
-            g.DrawLine(Calutil, PosXrect, YrectDeb, PosXrectFin, 1000)
+            g.DrawLine(Stylo, PosXrect, YrectDeb, PosXrectFin, 1000)
 
         Next
 
@@ -747,15 +747,15 @@ Partial Module ModuleRapport
 
             YrectDeb = (CompteurMoisPrint * 159) + YPosDebut
             PoslabelY = (CompteurMoisPrint * 159) + YPosDebut
-            g.DrawLine(Calutil, XrectDeb, YrectDeb, LargeurLigneRectLg + 50, YrectDeb)
-            g.DrawLine(Calutil, XrectDeb, YrectDeb + 16, LargeurLigneRectLg + 50, YrectDeb + 16)
+            g.DrawLine(Stylo, XrectDeb, YrectDeb, LargeurLigneRectLg + 50, YrectDeb)
+            g.DrawLine(Stylo, XrectDeb, YrectDeb + 16, LargeurLigneRectLg + 50, YrectDeb + 16)
 
         Next
 
         fontTitre.Dispose()
         Petitfont.Dispose()
         fontCalendriers.Dispose()
-        Calutil.Dispose()
+        Stylo.Dispose()
         BrushVache.Dispose()
 
     End Sub
