@@ -197,7 +197,7 @@ Public Class FormEvenement
     End Sub
     Private Sub DGEVE_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGEVE.CurrentCellChanged
         Dim Lecode As String
-        Dim Coco As Integer
+        Dim indexLigne As Integer
         If Not DGEVE.CurrentRowIndex = -1 Then
 
             DGEVE.Enabled = False
@@ -213,10 +213,10 @@ Public Class FormEvenement
             DonneListeDict(Lecode)
 
             Dim DT As DataTable = DGMcode.DataSource
-            For Coco = 0 To DT.Rows.Count - 1
-                If Lecode = DT.Rows(Coco).Item(0) Then
+            For indexLigne = 0 To DT.Rows.Count - 1
+                If Lecode = DT.Rows(indexLigne).Item(0) Then
                     DGMcode.UnSelect(DGMcode.CurrentRowIndex)
-                    DGMcode.CurrentRowIndex = Coco
+                    DGMcode.CurrentRowIndex = indexLigne
                     DGMcode.Select(DGMcode.CurrentRowIndex)
                     Exit For
                 End If
@@ -252,18 +252,18 @@ Public Class FormEvenement
             CBcodeP.Text = CBcodeP.Text.ToUpper()
             Dim Trouve As Integer = 0
             If Not CBcodeP.Text = "" Then
-                Dim Coco As Integer
+                Dim indexLigne As Integer
                 Dim Lecode As String = CBcodeP.Text
                 If Lecode = "" Then Exit Sub
 
                 DonneListeDict(Lecode)
 
                 Dim DT As DataTable = DGMcode.DataSource
-                For Coco = 0 To DT.Rows.Count - 1
-                    If Lecode = DT.Rows(Coco).Item(0) Then
+                For indexLigne = 0 To DT.Rows.Count - 1
+                    If Lecode = DT.Rows(indexLigne).Item(0) Then
                         DGMcode.UnSelect(DGMcode.CurrentRowIndex)
-                        DGMcode.CurrentRowIndex = Coco
-                        Trouve = Coco
+                        DGMcode.CurrentRowIndex = indexLigne
+                        Trouve = indexLigne
                         DGMcode.Select(DGMcode.CurrentRowIndex)
                         CBcodeP.Focus()
                         CBcodeP.SelectionStart = Len(CBcodeP.Text)
@@ -289,17 +289,17 @@ Public Class FormEvenement
     End Sub
     Private Sub CBcodeP_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBcodeP.SelectedValueChanged
         If Not CBcodeP.Text = "" Then
-            Dim Coco As Integer
+            Dim indexLigne As Integer
             Dim Lecode As String = CBcodeP.Text
             If Lecode = "" Then Exit Sub
 
             DonneListeDict(Lecode)
 
             Dim DT As DataTable = DGMcode.DataSource
-            For Coco = 0 To DT.Rows.Count - 1
-                If Lecode = DT.Rows(Coco).Item(0) Then
+            For indexLigne = 0 To DT.Rows.Count - 1
+                If Lecode = DT.Rows(indexLigne).Item(0) Then
                     DGMcode.UnSelect(DGMcode.CurrentRowIndex)
-                    DGMcode.CurrentRowIndex = Coco
+                    DGMcode.CurrentRowIndex = indexLigne
                     DGMcode.Select(DGMcode.CurrentRowIndex)
                     CBcodeP.Focus()
                     CBcodeP.SelectionStart = Len(CBcodeP.Text)
@@ -629,7 +629,7 @@ Public Class FormEvenement
             Dim Liste As String
             'on verifit que la grid a changée depuis le dernier double click sur la liste
             Dim dt As DataTable = DGEVE.DataSource
-            Dim Coco As Integer
+            Dim indexLigne As Integer
             Dim Code As String
             Dim CodeP As String
             Dim Detail As String
@@ -638,10 +638,10 @@ Public Class FormEvenement
             NbLignes = 0
             TBentre.Text = ""
 
-            For Coco = 0 To dt.Rows.Count - 1
-                Code = dt.Rows(Coco).Item(0) + ""
-                CodeP = dt.Rows(Coco).Item(1) + ""  'peut etre 0 ou le Code
-                Detail = dt.Rows(Coco).Item(2) + ""
+            For indexLigne = 0 To dt.Rows.Count - 1
+                Code = dt.Rows(indexLigne).Item(0) + ""
+                CodeP = dt.Rows(indexLigne).Item(1) + ""  'peut etre 0 ou le Code
+                Detail = dt.Rows(indexLigne).Item(2) + ""
 
                 If Not Code = "" Then
                     If InStr("\" & Liste & "\", "\" & Code & "\") > 0 Then
