@@ -165,7 +165,7 @@ Partial Public Class FormImpression
         Dim XPos As Single
         Dim iChars As Integer
         Dim x, y, wm, hm As Integer
-        Dim fayrouze() As Integer
+        Dim positionsColonnes() As Integer
         Dim Laligne() As String
         ' The frame's top-left corner sits 50 units above and to the left of the printer margins.
         ' x and y are its width and height, swapped for landscape.
@@ -197,12 +197,12 @@ Partial Public Class FormImpression
         iChars = 0
         XPos = ev.MarginBounds.Left - 50
         yPos = ev.MarginBounds.Top - 50
-        ' fayrouze holds running positions: each entry is the previous one plus that column's
+        ' positionsColonnes holds running positions: each entry is the previous one plus that column's
         ' Param_Rapp(i, 2) value.
-        ReDim fayrouze(NBCol_Rapp), Laligne(NBCol_Rapp)
-        fayrouze(1) = CInt(XPos + CInt(Param_Rapp(1, 2)))
+        ReDim positionsColonnes(NBCol_Rapp), Laligne(NBCol_Rapp)
+        positionsColonnes(1) = CInt(XPos + CInt(Param_Rapp(1, 2)))
         For i As Integer = 2 To NBCol_Rapp
-            fayrouze(i) = fayrouze(i - 1) + CInt(Param_Rapp(i, 2))
+            positionsColonnes(i) = positionsColonnes(i - 1) + CInt(Param_Rapp(i, 2))
         Next
         For i As Integer = 1 To NBCol_Rapp
             ' On paper, headers go at Param_Rapp(i, 3) scaled by 1.15; the preview uses the offset
@@ -281,7 +281,7 @@ Partial Public Class FormImpression
         Dim XPos As Single
         Dim iChars As Integer
         Dim x, y, wm, hm As Integer
-        Dim fayrouze() As Integer
+        Dim positionsColonnes() As Integer
         Dim Laligne() As String
         'Calcul du point de départ
 
@@ -312,10 +312,10 @@ Partial Public Class FormImpression
         XPos = 50
         yPos = 50
 
-        ReDim fayrouze(NBCol_Rapp + 1), Laligne(NBCol_Rapp + 1)
-        fayrouze(1) = CInt(XPos + CInt(Param_Rapp(1, 2)))
+        ReDim positionsColonnes(NBCol_Rapp + 1), Laligne(NBCol_Rapp + 1)
+        positionsColonnes(1) = CInt(XPos + CInt(Param_Rapp(1, 2)))
         For i As Integer = 2 To NBCol_Rapp
-            fayrouze(i) = fayrouze(i - 1) + CInt(Param_Rapp(i, 3))
+            positionsColonnes(i) = positionsColonnes(i - 1) + CInt(Param_Rapp(i, 3))
         Next
         For i As Integer = 1 To NBCol_Rapp
             If CInt(Param_Rapp(i, 2)) > 15 Then
