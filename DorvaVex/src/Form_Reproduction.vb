@@ -273,13 +273,13 @@ Public Class Form_reproduction
     ''' </summary>
     Public Function LigneTX() As String
         Dim ligne, temp As String
-        Dim SolNoch As Integer
+        Dim doseLue As Integer
         temp = ""
         If TBdose1.Text <> "" Then
             Try
                 ' The converted value is discarded; CInt only proves the text is a whole number,
                 ' since text can reach the box without passing through KeyPress.
-                SolNoch = CInt(TBdose1.Text)
+                doseLue = CInt(TBdose1.Text)
             Catch ex As Exception
                 temp = "ERR"
                 MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
@@ -289,7 +289,7 @@ Public Class Form_reproduction
         End If
         If TBdose2.Text <> "" Then
             Try
-                SolNoch = CInt(TBdose2.Text)
+                doseLue = CInt(TBdose2.Text)
             Catch ex As Exception
                 temp = "ERR"
                 MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
@@ -299,7 +299,7 @@ Public Class Form_reproduction
         End If
         If TBdose3.Text <> "" Then
             Try
-                SolNoch = CInt(TBdose3.Text)
+                doseLue = CInt(TBdose3.Text)
             Catch ex As Exception
                 temp = "ERR"
                 MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
