@@ -97,14 +97,14 @@ Public Class Form_REGIE
         If CBcom.Text <> "" Then
             ledico = ledico & "COM" & "|" & CBcom.Text
         End If
-        Dim fadv As String
+        Dim verif As String
         ' ecverif answers with a status string. A leading "0" closes the dialog; anything else
         ' keeps it open and shows the text after the first character.
-        fadv = ecverif(ledico, "", "", dateJ.ToString, vaani)
-        If fadv.StartsWith("0") Then
+        verif = ecverif(ledico, "", "", dateJ.ToString, vaani)
+        If verif.StartsWith("0") Then
             Close()
         Else
-            MsgBox(fadv.Substring(1), MsgBoxStyle.Critical)
+            MsgBox(verif.Substring(1), MsgBoxStyle.Critical)
         End If
     End Sub
 
