@@ -87,8 +87,8 @@ Public Class Form_Occulaire
         Dim reponse As String
         ' "ERR" means LigneTX has already shown its message and focused the bad dose box, so this
         ' only needs to stop.
-        Dim LaZoul As String = LigneTX()
-        If LaZoul = "ERR" Then Exit Sub
+        Dim tx As String = LigneTX()
+        If tx = "ERR" Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Dim X1 As Object
         Dim scr As String
@@ -126,7 +126,7 @@ Public Class Form_Occulaire
                     oeil = oeil & "SX\OEIL\G\"
             End Select
         Next
-        oeil = oeil & LaZoul
+        oeil = oeil & tx
         ' The KeyPress and KeyUp handlers keep typed backslashes and pipes out of CBcom, so the
         ' comment cannot add extra fields to the line.
         If CBcom.Text <> "" Then oeil = oeil & "\COM|" & CBcom.Text
