@@ -598,11 +598,8 @@ Public Class GraphProdCharte
     ''' after it was invalidated.
     ''' </summary>
     Public Function getPopup(ByRef point As Point) As String
-        Dim msg As String
         If Me.generateurPopup Is Nothing Then Return Nothing
-        msg = Me.generateurPopup.genererPopup(New Point(point.X, point.Y))
-        getPopup = msg
-        Return msg
+        Return Me.generateurPopup.genererPopup(New Point(point.X, point.Y))
     End Function
 End Class
 
