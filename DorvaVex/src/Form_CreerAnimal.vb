@@ -108,10 +108,8 @@ Public Class Form_CreerAnimal
     ''' </summary>
     Public Function ValidUniciteNumero(ByVal Num As String) As Boolean
         Dim sSQLMm As String
-        Dim bTrouve As Boolean = False
         sSQLMm = "SELECT numero FROM Animal WHERE Numero='" & Replace(Num, "'", "''") & "' "
-        bTrouve = CBool(FetchUneLigne(sSQLMm) = "")
-        Return bTrouve
+        Return FetchUneLigne(sSQLMm) = ""
     End Function
 
     ''' <summary>
@@ -120,10 +118,8 @@ Public Class Form_CreerAnimal
     ''' </summary>
     Public Function ValidUniciteATQ(ByVal Atq As String) As Boolean
         Dim sSQLMm As String
-        Dim bTrouve As Boolean = False
         sSQLMm = "SELECT Atq FROM Animal WHERE Atq='" & Replace(Atq, "'", "''") & "' "
-        bTrouve = CBool(FetchUneLigne(sSQLMm) = "")
-        Return bTrouve
+        Return FetchUneLigne(sSQLMm) = ""
     End Function
 
     ''' <summary>
