@@ -429,19 +429,19 @@ Public Class ANIMAL
 		drLecteur = ocomStat.ExecuteReader
 		While drLecteur.Read
 			If Not drLecteur.IsDBNull(0) Then V_Anid = drLecteur.GetInt32(0)
-			If Not drLecteur.IsDBNull(1) Then V_Numero = CType(drLecteur.GetString(1), String)
-			If Not drLecteur.IsDBNull(2) Then V_Nom = CType(drLecteur.GetString(2), String)
-			If Not drLecteur.IsDBNull(3) Then V_Controle = CType(drLecteur.GetString(3), String)
-			If Not drLecteur.IsDBNull(4) Then V_ATQ = CType(drLecteur.GetString(4), String)
+			If Not drLecteur.IsDBNull(1) Then V_Numero = drLecteur.GetString(1)
+			If Not drLecteur.IsDBNull(2) Then V_Nom = drLecteur.GetString(2)
+			If Not drLecteur.IsDBNull(3) Then V_Controle = drLecteur.GetString(3)
+			If Not drLecteur.IsDBNull(4) Then V_ATQ = drLecteur.GetString(4)
 			If Not drLecteur.IsDBNull(5) Then V_Nais = drLecteur.GetInt32(5)
-			If Not drLecteur.IsDBNull(6) Then V_Statut = CType(drLecteur.GetString(6), String)
+			If Not drLecteur.IsDBNull(6) Then V_Statut = drLecteur.GetString(6)
 			If Not drLecteur.IsDBNull(7) Then V_Lact = drLecteur.GetByte(7)
 			If Not drLecteur.IsDBNull(8) Then V_Achat = drLecteur.GetInt32(8)
-			If Not drLecteur.IsDBNull(9) Then V_Autre = CType(drLecteur.GetString(9), String)
+			If Not drLecteur.IsDBNull(9) Then V_Autre = drLecteur.GetString(9)
 			If Not drLecteur.IsDBNull(10) Then V_IndexMere = drLecteur.GetInt32(10)
 			If Not drLecteur.IsDBNull(11) Then V_IndexPere = drLecteur.GetInt32(11)
-			If Not drLecteur.IsDBNull(12) Then V_Sexe = CType(drLecteur.GetString(12), String)
-			If Not drLecteur.IsDBNull(13) Then V_Photo = CType(drLecteur.GetString(13), String)
+			If Not drLecteur.IsDBNull(12) Then V_Sexe = drLecteur.GetString(12)
+			If Not drLecteur.IsDBNull(13) Then V_Photo = drLecteur.GetString(13)
 			If Not drLecteur.IsDBNull(14) Then V_VelaDepart = drLecteur.GetByte(14)
 		End While
 
@@ -519,7 +519,7 @@ Public Class ANIMAL
 
 			drLecteur = ocomStat.ExecuteReader
 			While drLecteur.Read
-				If Not drLecteur.IsDBNull(0) Then resultat = CType(drLecteur.GetString(0), String)
+				If Not drLecteur.IsDBNull(0) Then resultat = drLecteur.GetString(0)
 			End While
 			drLecteur.Close()
 			oudbTroupeau.Close()
