@@ -371,7 +371,7 @@ Partial Public Class Form1
         Catch ex As Exception
             If dr IsNot Nothing Then dr.Close()
             cnn1.Close()
-            MsgBox(ex.Message + Chr(13) + ex.Source + " error dans la procedure dossier()", 16)
+            MsgBox(ex.Message + Chr(13) + ex.Source + " error dans la procedure dossier()", MsgBoxStyle.Critical)
             ClasseDSA.Outils.ErrorLOG(ex.Message + ex.Source + " Error dans la procedure dossier()")
         End Try
     End Sub

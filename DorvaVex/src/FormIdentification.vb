@@ -426,7 +426,7 @@ Public Class FormIdentification
             cmd.ExecuteNonQuery()
             Me.Close()
         Catch myerror As OleDb.OleDbException
-            MsgBox(myerror.Message & vbCr & myerror.Source, 48, "Erreur")
+            MsgBox(myerror.Message & vbCr & myerror.Source, MsgBoxStyle.Exclamation, "Erreur")
             ClasseDSA.Outils.ErrorLOG(myerror.Message & myerror.Source & " SQL: " & SQLupdateevenement)
         Finally
             Me.cnn1.Close()

@@ -174,13 +174,13 @@ Public Class Form_CreerAnimal
         'comparaison avec la base de donnée................
 
         If Me.TBNum1.Text = "" Then
-            MsgBox("Vous devez remplir la case Numéro pour pouvoir créer un nouvel animal.", 48)
+            MsgBox("Vous devez remplir la case Numéro pour pouvoir créer un nouvel animal.", MsgBoxStyle.Exclamation)
             Me.TBNum1.Focus()
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
         If Me.TBNum1.Text <> "" And ValidUniciteNumero(Me.TBNum1.Text) = False Then
-            MsgBox("Le numéro de l'animal doit être unique dans la base de donnée.", 48)
+            MsgBox("Le numéro de l'animal doit être unique dans la base de donnée.", MsgBoxStyle.Exclamation)
             Me.TBNum1.Focus()
             Me.Cursor = Cursors.Default
             Exit Sub
@@ -189,7 +189,7 @@ Public Class Form_CreerAnimal
         ' can be saved with an empty ATQ.
         If Me.TBATQ1.Text <> "" Then
             If ValidUniciteATQ(Me.TBATQ1.Text) = False Then
-                MsgBox("Le numéro ATQ de l'animal doit être unique dans la base de donnée.", 48)
+                MsgBox("Le numéro ATQ de l'animal doit être unique dans la base de donnée.", MsgBoxStyle.Exclamation)
                 Me.TBATQ1.Focus()
                 Me.Cursor = Cursors.Default
                 Exit Sub

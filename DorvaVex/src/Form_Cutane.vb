@@ -92,7 +92,7 @@ Public Class Form_Cutane
       date1 = ClassDSADate.DateToJulien(TBDate.Text)
     Catch
       Me.Cursor = Cursors.Default
-      MsgBox("Argument incorrect pour l'encodage de date.", 16, "Date erronée")
+      MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
       TBDate.Focus()
       TBDate.SelectionStart = 0
       TBDate.SelectionLength = 0
@@ -139,7 +139,7 @@ Public Class Form_Cutane
       Me.Close()
     Else
       ' The first character is a status flag; the message after it is shown.
-      MsgBox(Justif_C.Substring(1), 16)
+      MsgBox(Justif_C.Substring(1), MsgBoxStyle.Critical)
     End If
     Me.Cursor = Cursors.Default
 

@@ -33,9 +33,9 @@ Partial Public Class Form_EntreesMultiple
                     Me.DataGrid1.Select(NumeroLigne)
                     Me.DataGrid1.Focus()
                     Me.DataGrid1.Refresh()
-                    ' Style 1 shows OK and Cancel. Only OK (return 1) clears the selection and
-                    ' resumes the scan; Cancel leaves the found row selected.
-                    If MsgBox("Voulez-vous continuer la recherche plus loin dans la liste ?", 1) <> 1 Then
+                    ' Only OK clears the selection and resumes the scan; Cancel leaves the found row
+                    ' selected.
+                    If MsgBox("Voulez-vous continuer la recherche plus loin dans la liste ?", MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then
                         Exit Sub
                     Else
                         Me.DataGrid1.UnSelect(NumeroLigne)
@@ -45,7 +45,7 @@ Partial Public Class Form_EntreesMultiple
             Next
         Next
         If TrouvePresent = 0 Then
-            MsgBox("Aucune occurrence de la chaîne recherchée n'a été trouvée dans la liste.", 64)
+            MsgBox("Aucune occurrence de la chaîne recherchée n'a été trouvée dans la liste.", MsgBoxStyle.Information)
         End If
     End Sub
 
@@ -61,7 +61,7 @@ Partial Public Class Form_EntreesMultiple
                 Cp = CInt(Module1.ClassDSADate.DateToJulien(Me.TBDate.Text))
             Catch
                 Me.Cursor = Cursors.Default
-                MsgBox("Argument incorrect pour l'encodage de date.", 16, "Date erronée")
+                MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
                 Me.TBDate.Focus()
                 frm.Dispose()
                 Exit Sub

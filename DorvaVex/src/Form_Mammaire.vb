@@ -316,7 +316,7 @@ Public Class Form_Mammaire
                 Med = TBdose1.Text
             Catch ex As Exception
                 LigneTX = "ERR"
-                MsgBox("L'information inscrite dans la case dose n'est pas valide", 48)
+                MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
                 TBdose1.Focus()
                 Exit Function
             End Try
@@ -326,7 +326,7 @@ Public Class Form_Mammaire
                 Med = TBdose2.Text
             Catch ex As Exception
                 LigneTX = "ERR"
-                MsgBox("L'information inscrite dans la case dose n'est pas valide", 48)
+                MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
                 TBdose2.Focus()
                 Exit Function
             End Try
@@ -337,7 +337,7 @@ Public Class Form_Mammaire
                 Med = TBdose3.Text
             Catch ex As Exception
                 LigneTX = "ERR"
-                MsgBox("L'information inscrite dans la case dose n'est pas valide", 48)
+                MsgBox("L'information inscrite dans la case dose n'est pas valide", MsgBoxStyle.Exclamation)
                 TBdose3.Focus()
                 Exit Function
             End Try

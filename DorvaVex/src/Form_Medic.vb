@@ -48,9 +48,8 @@ Public Class Form_Medic
     Private Sub BTDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTDelete.Click
         DGMedic.GetCleActuel()
         If DGMedic.cleActuel = "" Then Exit Sub
-        ' 36 asks a question with Yes and No buttons, and 6 is the Yes answer. The table is
-        ' reloaded whichever button is pressed.
-        If MsgBox("Voulez-vous vraiment effacer cet enregistrement ?", 36, "Confirmation") = 6 Then
+        ' The table is reloaded whichever button is pressed.
+        If MsgBox("Voulez-vous vraiment effacer cet enregistrement ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Confirmation") = MsgBoxResult.Yes Then
             DGMedic.supprimerUnEnregistrement()
         End If
         DGMedic.ChargerLaTable()

@@ -13,7 +13,7 @@ Public Class Form_Medic_Edition
 
     Private Sub BT_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BT_OK.Click
         If TB_medicament.Text = "" Or CB_Desc.Text = "" Then
-            MsgBox("Les deux champs doivent contenir de l'information.", 48)
+            MsgBox("Les deux champs doivent contenir de l'information.", MsgBoxStyle.Exclamation)
             ' When both fields are empty, the second Focus call wins, so the category combo ends
             ' up focused.
             If TB_medicament.Text = "" Then TB_medicament.Focus()
@@ -25,7 +25,7 @@ Public Class Form_Medic_Edition
             ' 'D''OR'. The count comes back as text, hence the string comparison with "0".
             x = Extraire(FetchUneLigne("SELECT count(*) FROM dict Where index='" & Replace(TB_medicament.Text, "'", "''") & "'"), vbNullChar, 1)
             If x <> "0" Then
-                MsgBox("Le médicament indiqué porte le même nom qu'un autre médicament de la liste des médicaments." & Chr(13) & "Choisissez un autre nom pour votre médicament.", 48)
+                MsgBox("Le médicament indiqué porte le même nom qu'un autre médicament de la liste des médicaments." & Chr(13) & "Choisissez un autre nom pour votre médicament.", MsgBoxStyle.Exclamation)
                 If TB_medicament.Text = "" Then TB_medicament.Focus()
             Else
                 Me.signal = "OK"

@@ -77,7 +77,7 @@ Public Class Form_Occulaire
             ladate = ClassDSADate.DateToJulien(TBDate.Text)
         Catch
             Me.Cursor = Cursors.Default
-            MsgBox("Argument incorrect pour l'encodage de date.", 16, "Date erronée")
+            MsgBox("Argument incorrect pour l'encodage de date.", MsgBoxStyle.Critical, "Date erronée")
             TBDate.Focus()
             TBDate.SelectionStart = 0
             TBDate.SelectionLength = 0
@@ -139,7 +139,7 @@ Public Class Form_Occulaire
         Else
             ' The dialog stays open after a rejected submit, so the user can fix the entry and
             ' press OK again.
-            MsgBox(reponse.Substring(1), 16)
+            MsgBox(reponse.Substring(1), MsgBoxStyle.Critical)
         End If
         Me.Cursor = Cursors.Default
     End Sub

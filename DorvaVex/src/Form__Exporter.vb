@@ -131,7 +131,7 @@ Public Class Form__Exporter
         Catch objException As Exception
             ' The form stays open, so the user can correct the folder and try again.
             Cursor = Cursors.Default
-            MsgBox(objException.Message & Chr(13) & objException.Source, 16)
+            MsgBox(objException.Message & Chr(13) & objException.Source, MsgBoxStyle.Critical)
             ClasseDSA.Outils.ErrorLOG(objException.Message & " " & objException.Source & " Erreur lors de l'exportation du fichier pour la synchonisation")
             Exit Sub
         End Try
