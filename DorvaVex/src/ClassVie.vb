@@ -521,8 +521,7 @@ Public Class ClassVie
         Dim AjusAxeX As Integer = 1
         Dim EpaiseurTraitY As Integer = 2
         Dim LargeurH As Integer
-        Dim tictac As Integer
-        Dim ZeProd As Double
+        Dim joursParTick As Integer
         Dim LargeurPetitTraitY As Integer
         Dim GrandeurPetitTrait, GrandeurGrandTrait As Integer
         Dim rx As Integer
@@ -531,7 +530,6 @@ Public Class ClassVie
         Dim LeCrayon, LeCrayon2, LeCrayon3, LePton, LePton2 As Pen
 
         Dim Lagauche As Integer = 5
-        ZeProd = 0.67
         LargeurH = 745
         coef = 2
         GrandeurPetitTrait = 245
@@ -556,25 +554,25 @@ Public Class ClassVie
         f4 = New Font("Arial", TailleTexteMoisBis)
         fontsaaann = New Font("Arial", LeTailleTexte)
 
-        Dim kjk As String
+        Dim moisAbreges As String
         Dim mois As String
         Dim f
-        Dim lasdiffer As Integer
+        Dim nbJoursAffiches As Integer
         Dim r As Integer
         Dim couleurAGere As Color
         Dim Ivieaprixible As Integer
         Dim LigneVieControle As String
 
 
-        kjk = "jan,fev,mar,avr,mai,jun,jul,aou,sep,oct,nov,dec"
+        moisAbreges = "jan,fev,mar,avr,mai,jun,jul,aou,sep,oct,nov,dec"
         mois = "dd/MMM"
 
         ' Every 3 days a tick advances moch by 1 and x by coef=2, so 1 px stands for 1.5 days: day
         ' 300 gives moch 100 and x = 5+100*2 = 205. Points use (day-LE_ER)/1.5+2 plus 2 for Left,
         ' giving 204 for the same day.
-        tictac = 3
+        joursParTick = 3
         '1095 = 365 * 3 nombre de jours pour les 3 ans a tracer
-        lasdiffer = 1095
+        nbJoursAffiches = 1095
 
         ' Example: AnDepart 2018 with vers "Plus" gives 2019; if anDernier is 2018, the clamp sets
         ' it back to 2018.
@@ -604,8 +602,8 @@ Public Class ClassVie
 
         ' Covers 1096 days (0 to 1095). The short ticks sit at the top and on the axis line at
         ' AxEchelleTemps=230.
-        For JOUR = 0 To lasdiffer
-            If JOUR Mod tictac = 0 Then
+        For JOUR = 0 To nbJoursAffiches
+            If JOUR Mod joursParTick = 0 Then
                 moch = moch + rx
                 If JOUR = 0 Then moch = moch - rx
                 DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * coef, Attent + TailleTexteMoisBis, Lagauche + (moch) * coef, Attent + TailleTexteMoisBis + LargeurPetitTraitY)
@@ -628,51 +626,51 @@ Public Class ClassVie
             ' year line is already there.
             Select Case JOUR
                 Case 0, 365, 730, 1096, 1460
-                    DessinerG.DrawString(Extraire(kjk, ",", 1), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 1), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 31, 395, 761, 1126, 1491
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 2), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 2), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 59, 424, 789, 1154, 1515
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 3), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 3), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 90, 455, 820, 1185, 1550
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 4), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 4), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 120, 485, 850, 1215, 1580
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 5), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 5), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 151, 516, 881, 1246, 1611
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 6), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 6), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 181, 546, 911, 1276, 1641
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 7), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 7), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 212, 577, 942, 1307, 1672
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 8), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 8), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 243, 606, 973, 1338, 1703
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 9), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 9), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 273, 638, 1003, 1368, 1733
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 10), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 10), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 304, 669, 1034, 1399, 1764
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 11), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 11), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
                 Case 335, 700, 1065, 1430, 1795
                     DessinerG.DrawLine(LeCrayon, Lagauche + (moch) * 2, Attent + 10, Lagauche + (moch) * coef, Attent + 20)
                     DessinerG.DrawLine(LePton, Lagauche + (moch) * 2, Attent + 20, Lagauche + (moch) * coef, AxEchelleTemps)
-                    DessinerG.DrawString(Extraire(kjk, ",", 12), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
+                    DessinerG.DrawString(Extraire(moisAbreges, ",", 12), f3, Brushes.Black, Lagauche + 1 + (moch) * coef, Attent + 9, New StringFormat)
             End Select
 
         Next
