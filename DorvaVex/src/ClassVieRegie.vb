@@ -675,7 +675,6 @@ Public Class ClassVieRegie
         Dim H1 As Integer = 490
 
         Dim ecartHoriz As Integer = 2
-        Dim punch As Integer = 10
         Dim ecartH_donnee As Integer = 2
         Dim ecart_axe As Integer = 100
         Dim EcartBas As Integer = 5

@@ -633,7 +633,6 @@ Public Class FormEvenement
             Dim Code As String
             Dim CodeP As String
             Dim Detail As String
-            Dim Yahoo As Boolean = False
             Dim NbLignes As Integer
             NbLignes = 0
             TBentre.Text = ""

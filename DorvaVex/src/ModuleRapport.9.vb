@@ -139,7 +139,6 @@ Partial Module ModuleRapport
         Dim reste As Integer
         Dim moiDebPrint As String
         Dim YYMoisTaure As String
-        Dim Boolio As Integer
         Dim Moistauress As Date
         Dim Moishdeb As Integer
         Dim Moishfin As Integer
@@ -592,7 +591,6 @@ Partial Module ModuleRapport
 
         g.DrawLine(Stylo, X, PoslabelY, LargeurLigneRectLg + 50, PoslabelY)
 
-        Boolio = 0
         BrushVache = New System.Drawing.SolidBrush(Color.LightGray)
 
         ' Names run from Sunday to match DayOfWeek = 0 in the first column.
