@@ -140,49 +140,38 @@ Public Class ClassInfoCodes
                 ' with field 1, the Blue set inside the next If overrides the Black.
                 TreeViewInfo.Nodes.Item(x).ForeColor = Color.Blue
                 If x = 0 Then TreeViewInfo.Nodes.Item(x).ForeColor = Color.Black
-                ' Each child's colour is set on the child just added.
+                ' Each child's colour is set on the node that Add returns.
                 If lcode <> "" Then
                     TreeViewInfo.Nodes.Item(x).Nodes.Add(lcode)
                     TreeViewInfo.Nodes.Item(x).ForeColor = Color.Blue
                 End If
                 If detail <> "" Then
-                    TreeViewInfo.Nodes.Item(x).Nodes.Add(detail)
-                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes.Add(detail).ForeColor = Color.Green
                 End If
                 If zvelage <> "" Then
-                    TreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage)
-                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage).ForeColor = Color.Green
                 End If
                 If fluob <> "" Then
-                    TreeViewInfo.Nodes.Item(x).Nodes.Add(fluob)
-                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes.Add(fluob).ForeColor = Color.Green
                 End If
                 ' Children for fields 5 to 12 follow the same chain as their reads above, so they
                 ' always appear as an unbroken run.
                 If BDat <> "" Then
-                    TreeViewInfo.Nodes.Item(x).Nodes.Add(BDat)
-                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    TreeViewInfo.Nodes.Item(x).Nodes.Add(BDat).ForeColor = Color.Green
                     If batate_fin <> "" Then
-                        TreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin)
-                        TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                        TreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin).ForeColor = Color.Green
                         If Bheure_debu <> "" Then
-                            TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu)
-                            TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                            TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu).ForeColor = Color.Green
                             If Bheure_fin <> "" Then
-                                TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin)
-                                TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                TreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin).ForeColor = Color.Green
                                 If GA <> "" Then
-                                    TreeViewInfo.Nodes.Item(x).Nodes.Add(GA)
-                                    TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                    TreeViewInfo.Nodes.Item(x).Nodes.Add(GA).ForeColor = Color.Green
                                     If represent <> "" Then
-                                        TreeViewInfo.Nodes.Item(x).Nodes.Add(represent)
-                                        TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                        TreeViewInfo.Nodes.Item(x).Nodes.Add(represent).ForeColor = Color.Green
                                         If internet <> "" Then
-                                            TreeViewInfo.Nodes.Item(x).Nodes.Add(internet)
-                                            TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                            TreeViewInfo.Nodes.Item(x).Nodes.Add(internet).ForeColor = Color.Green
                                             If lblo <> "" Then
-                                                TreeViewInfo.Nodes.Item(x).Nodes.Add(lblo)
-                                                TreeViewInfo.Nodes.Item(x).Nodes(TreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                                TreeViewInfo.Nodes.Item(x).Nodes.Add(lblo).ForeColor = Color.Green
                                             End If
                                         End If
                                     End If
@@ -257,44 +246,33 @@ Public Class ClassInfoCodes
                     LTreeViewInfo.Nodes.Item(x).ForeColor = Color.Blue
                 End If
                 If detail <> "" Then
-                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(detail)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(detail).ForeColor = Color.Green
                 End If
                 If zvelage <> "" Then
-                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(zvelage).ForeColor = Color.Green
                 End If
                 If fluob <> "" Then
-                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(fluob)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(fluob).ForeColor = Color.Green
                 End If
                 If BDat <> "" Then
-                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(BDat)
-                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(BDat).ForeColor = Color.Green
                     If batate_fin <> "" Then
-                        LTreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin)
-                        LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                        LTreeViewInfo.Nodes.Item(x).Nodes.Add(batate_fin).ForeColor = Color.Green
                         If Bheure_debu <> "" Then
-                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu)
-                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_debu).ForeColor = Color.Green
                             If Bheure_fin <> "" Then
-                                LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin)
-                                LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                LTreeViewInfo.Nodes.Item(x).Nodes.Add(Bheure_fin).ForeColor = Color.Green
                                 If GA <> "" Then
-                                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(GA)
-                                    LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                    LTreeViewInfo.Nodes.Item(x).Nodes.Add(GA).ForeColor = Color.Green
                                     If represent <> "" Then
-                                        LTreeViewInfo.Nodes.Item(x).Nodes.Add(represent)
-                                        LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                        LTreeViewInfo.Nodes.Item(x).Nodes.Add(represent).ForeColor = Color.Green
                                         If internet <> "" Then
-                                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(internet)
-                                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(internet).ForeColor = Color.Green
                                         End If
                                         ' Unlike the shared version, field 12 is added whenever it
                                         ' is non-empty, even when field 11 was empty.
                                         If lblo <> "" Then
-                                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(lblo)
-                                            LTreeViewInfo.Nodes.Item(x).Nodes(LTreeViewInfo.Nodes.Item(x).Nodes.Count - 1).ForeColor = Color.Green
+                                            LTreeViewInfo.Nodes.Item(x).Nodes.Add(lblo).ForeColor = Color.Green
                                         End If
                                     End If
                                 End If
