@@ -25,8 +25,8 @@ Public Class ClassVie
     Event PlacerDansDossierProd(ByVal sender As Object)
     Event PlacerDansDossierSante(ByVal sender As Object)   ' (envoi bidon )
     ''' <summary>
-    ''' Chooses which measure the Prod bars show. Point_MouseHover reads the matching field of
-    ''' the tag for it.
+    ''' Chooses which measure the Prod bars show. Its name followed by "(" (the tag writes PROTEINE
+    ''' as "Prot(") is also what Point_MouseHover looks for in the tag.
     ''' </summary>
     Enum DONNEE_PROD
         LAIT = 0
@@ -438,13 +438,7 @@ Public Class ClassVie
         Dim Evaleu As String
         If Lactation <> "" Then
             Lactation = "   Lactation : " & Lactation
-            Select Case TypeDonnProd
-                Case DONNEE_PROD.LAIT : Evaleu = Extraire(Extraire(sender.tag, "Lait(", 2), ")", 1)
-                Case DONNEE_PROD.GRAS : Evaleu = Extraire(Extraire(sender.tag, "Gras(", 2), ")", 1)
-                Case DONNEE_PROD.CCS : Evaleu = Extraire(Extraire(sender.tag, "CCS(", 2), ")", 1)
-                Case DONNEE_PROD.PROTEINE : Evaleu = Extraire(Extraire(sender.tag, "Prot(", 2), ")", 1)
-                Case DONNEE_PROD.UREE : Evaleu = Extraire(Extraire(sender.tag, "Uree(", 2), ")", 1)
-            End Select
+            Evaleu = Extraire(Extraire(sender.tag, If(TypeDonnProd = DONNEE_PROD.PROTEINE, "Prot", TypeDonnProd.ToString) & "(", 2), ")", 1)
             LB_flotProd.Text = Replace(sender.TAG, " ", "")
             LB_flotProd.Text = "    " & TypeDonnProd.ToString & " : " & Evaleu & "   " & Lactation
             LB_dateFProd.Text = "    " & Extraire(sender.TAG, "@@", 2)
