@@ -400,15 +400,7 @@ Partial Public Class Form_EntreesMultiple
             Me.AjouterUneRow_TableMultiple()
             Me.FlagToutCocher = False
         Catch ex As Exception
-            ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutDecocher()")
-            DataGrid1.Enabled = True
-            DataGrid2.Enabled = True
-            Try
-                Me.AjouterUneRow_TableMultiple()
-            Catch ex2 As Exception
-                ClasseDSA.Outils.ErrorLOG(ex2.Message & ex2.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutDecocher()")
-            End Try
-            Me.FlagToutCocher = False
+            RetablirApresErreur(ex, "ToutDecocher")
         End Try
     End Sub
     ''' <summary>
@@ -437,16 +429,23 @@ Partial Public Class Form_EntreesMultiple
 
             Me.FlagToutCocher = False
         Catch ex As Exception
-            ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutRecocher()")
-            DataGrid1.Enabled = True
-            DataGrid2.Enabled = True
-            Try
-                Me.AjouterUneRow_TableMultiple()
-            Catch ex2 As Exception
-                ClasseDSA.Outils.ErrorLOG(ex2.Message & ex2.Source & " Erreur dans la procédure Form_EntreeMultiple.ToutRecocher()")
-            End Try
-            Me.FlagToutCocher = False
+            RetablirApresErreur(ex, "ToutRecocher")
         End Try
+    End Sub
+    ''' <summary>
+    ''' After a failed bulk change: logs the error, gives the grids back, rebuilds the selection
+    ''' table and lowers FlagToutCocher.
+    ''' </summary>
+    Private Sub RetablirApresErreur(ByVal ex As Exception, ByVal procedure As String)
+        ClasseDSA.Outils.ErrorLOG(ex.Message & ex.Source & " Erreur dans la procédure Form_EntreeMultiple." & procedure & "()")
+        DataGrid1.Enabled = True
+        DataGrid2.Enabled = True
+        Try
+            Me.AjouterUneRow_TableMultiple()
+        Catch ex2 As Exception
+            ClasseDSA.Outils.ErrorLOG(ex2.Message & ex2.Source & " Erreur dans la procédure Form_EntreeMultiple." & procedure & "()")
+        End Try
+        Me.FlagToutCocher = False
     End Sub
 
     ''' <summary>
