@@ -406,8 +406,8 @@ Partial Public Class Form1
             ErrorLOG(strFrom & " " & ex.Message)
             Me.Cursor = Cursors.Default
         Finally
-            If monreader IsNot Nothing AndAlso Not monreader.IsClosed Then monreader.Close()
-            If cnn1.State <> ConnectionState.Closed Then cnn1.Close()
+            If monreader IsNot Nothing Then monreader.Close()
+            cnn1.Close()
         End Try
         Dessine_Roulette_Fond()
         Me.Cursor = Cursors.Default
