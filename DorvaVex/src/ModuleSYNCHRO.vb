@@ -352,7 +352,8 @@ Module ModuleSYNCHRO
         fichierBAK = New IO.FileInfo("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".txt")
         ' After an error the previous export is put back from its .bak copy, which is kept.
         If erreurExport Then
-            If File.Exists("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak") Then File.Copy("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak", "C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".txt", True)
+            Dim copieBAK As String = "C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(LeTroup.Substring(1), ".dsa", "") & ".bak"
+            If File.Exists(copieBAK) Then File.Copy(copieBAK, Path.ChangeExtension(copieBAK, ".txt"), True)
             Exit Sub
         End If
         ' A .bak copy of the fresh export is kept beside it and overwritten on each successful run.
