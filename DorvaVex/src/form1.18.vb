@@ -475,23 +475,13 @@ Partial Public Class Form1
     Private Sub menuCreerUnAnimal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuCreerUnAnimal.Click
         Me.Cursor = Cursors.WaitCursor
         Dim FAC As New Form_CreerAnimal
-        Dim IndexVaani As Integer = DGAnimaux.CurrentRowIndex
         FAC.vaani = vaani
-        Dim IDEleve As String = vaani
         FAC.ShowDialog()
         If FAC.RafraichirLaListe = True Then
+            ' The refresh puts the list back on the current animal by its key, since the same index
+            ' may now hold a different animal.
             BTActualiserRoulette_Click(sender, e)
             DGAnimaux.UnSelect(0)
-            ' After a refresh the previous animal is found again by its key, since the same
-            ' index may now hold a different animal.
-            IndexVaani = -1
-            For ttt As Integer = 0 To das1.Tables("animal").Rows.Count - 1
-                If IDEleve = DGAnimaux.Item(ttt, 0) Then
-                    IndexVaani = ttt
-                    Exit For
-                End If
-            Next
-            If IndexVaani >= 0 Then DGAnimaux.CurrentRowIndex = IndexVaani
         End If
         ' Let go of here: under Mono, finalized later, it lets go of the message boxes it owns and lays
         ' itself out again with its fonts already finalized, which ends the program.
