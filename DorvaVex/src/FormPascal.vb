@@ -42,8 +42,8 @@ Public Class FormPascal
     ''' </summary>
     Public flagTableMontee As Boolean = False
     ''' <summary>
-    ''' Highest tableR index that paging, drawing and printing treat as a row; Monter_Table sets it
-    ''' to the array's upper bound minus 1.
+    ''' One below the last tableR row that paging, drawing and printing show (their rows run to F + 1,
+    ''' with F capped at MAXLIGNE); Monter_Table sets it to the array's upper bound minus 1.
     ''' </summary>
     Public MAXLIGNE As Integer = 0
     ''' <summary>
