@@ -52,7 +52,7 @@ Public Class Medic
 
 
         stm = "INSERT INTO " & NomDelaTable & "  ( [Ind],[Index], [Desc], Flag ) " & _
-            "Values (""" & IndSuiv & """," & ValIndex & "," & ValDesc & ",'x')"
+            "Values (""" & IndSuiv & """,?,?,'x')"
 
 
         Dim objConnection As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
@@ -61,6 +61,8 @@ Public Class Medic
         '    Create a command object
         Dim objCommand As New OleDbCommand(stm, objConnection)
         objCommand.CommandText = stm
+        objCommand.Parameters.AddWithValue("@Index", ValIndex)
+        objCommand.Parameters.AddWithValue("@Desc", ValDesc)
         Try
 
             '    Execute the query
@@ -82,14 +84,17 @@ Public Class Medic
 
         Dim stm As String
         stm = "UPDATE " & NomDelaTable & " "
-        stm = stm & "Set [Index]=" & ValIndex & " , [Desc]=" & ValDesc & "  "
-        stm = stm & "Where Ind=" & indActiv & ""
+        stm = stm & "Set [Index]=? , [Desc]=?  "
+        stm = stm & "Where Ind=?"
         Dim objConnection As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         '    Open the connection
         objConnection.Open()
         '    Create a command object
         Dim objCommand As New OleDbCommand(stm, objConnection)
         objCommand.CommandText = stm
+        objCommand.Parameters.AddWithValue("@Index", ValIndex)
+        objCommand.Parameters.AddWithValue("@Desc", ValDesc)
+        objCommand.Parameters.AddWithValue("@Ind", CLng(indActiv))
         Try
 
             '    Execute the query
@@ -191,7 +196,7 @@ Public Class Protocole
 
 
         stm = "INSERT INTO " & NomDelaTable & "  ( [Ind],[Nom],[Description],[Protocole], Flag ) " & _
-            "Values (""" & IndSuiv & """," & ValNom & "," & ValDesc & "," & ValProtocol & "," & ValFlag & ")"
+            "Values (""" & IndSuiv & """,?,?,?,?)"
 
 
         Dim objConnection As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
@@ -200,6 +205,10 @@ Public Class Protocole
         '    Create a command object
         Dim objCommand As New OleDbCommand(stm, objConnection)
         objCommand.CommandText = stm
+        objCommand.Parameters.AddWithValue("@Nom", ValNom)
+        objCommand.Parameters.AddWithValue("@Description", ValDesc)
+        objCommand.Parameters.AddWithValue("@Protocole", ValProtocol)
+        objCommand.Parameters.AddWithValue("@Flag", ValFlag)
         Try
 
             '    Execute the query
@@ -221,14 +230,19 @@ Public Class Protocole
 
         Dim stm As String
         stm = "UPDATE " & NomDelaTable & " "
-        stm = stm & "Set [Nom]=" & ValNom & " , [Description]=" & ValDesc & " , [Protocole]=" & ValProtocol & "  , [Flag]=" & ValFlag & " "
-        stm = stm & "Where Ind=" & indActiv & ""
+        stm = stm & "Set [Nom]=? , [Description]=? , [Protocole]=?  , [Flag]=? "
+        stm = stm & "Where Ind=?"
         Dim objConnection As OleDbConnection = ConnectFichierTroupeau(NomFichierTroupeau)
         '    Open the connection
         objConnection.Open()
         '    Create a command object
         Dim objCommand As New OleDbCommand(stm, objConnection)
         objCommand.CommandText = stm
+        objCommand.Parameters.AddWithValue("@Nom", ValNom)
+        objCommand.Parameters.AddWithValue("@Description", ValDesc)
+        objCommand.Parameters.AddWithValue("@Protocole", ValProtocol)
+        objCommand.Parameters.AddWithValue("@Flag", ValFlag)
+        objCommand.Parameters.AddWithValue("@Ind", CLng(indActiv))
         Try
 
             '    Execute the query

@@ -47,7 +47,7 @@ Public Class Taureaux : Inherits DSA
 
         Dim ncl As String = CStr(IndexSuivant)
         Dim strSQLInsert As String = "INSERT INTO " & NomDelaTable & "  ( [Ind],[ID], [Desc], Flag ) "
-        strSQLInsert &= "Values (""" & ncl & """," & ValIndex & "," & ValDesc & "," & ValFlag & ")"
+        strSQLInsert &= "Values (""" & ncl & """,?,?,?)"
         Dim oleConn As OleDbConnection
         Dim oleCmd As OleDbCommand
 
@@ -56,6 +56,9 @@ Public Class Taureaux : Inherits DSA
 
         oleCmd = New OleDbCommand(strSQLInsert, oleConn)
         oleCmd.CommandText = strSQLInsert
+        oleCmd.Parameters.AddWithValue("@ID", ValIndex)
+        oleCmd.Parameters.AddWithValue("@Desc", ValDesc)
+        oleCmd.Parameters.AddWithValue("@Flag", ValFlag)
 
         Try
             oleCmd.ExecuteNonQuery()
@@ -75,8 +78,8 @@ Public Class Taureaux : Inherits DSA
     Public Sub modifierUnEnregistrement(ByVal ValID As String, ByVal ValDesc As String, ByVal indActiv As String, ByVal ValFlag As String)
 
         Dim strSQLUPDATE As String = "UPDATE " & NomDelaTable & " "
-        strSQLUPDATE &= "Set [ID]=" & ValID & " , [Desc]=" & ValDesc & "  , [Flag]=" & ValFlag & " "
-        strSQLUPDATE &= "Where Ind=" & indActiv & ""
+        strSQLUPDATE &= "Set [ID]=? , [Desc]=?  , [Flag]=? "
+        strSQLUPDATE &= "Where Ind=?"
 
         Dim oleConn As OleDbConnection
         Dim oleCmd As OleDbCommand
@@ -87,6 +90,10 @@ Public Class Taureaux : Inherits DSA
 
         oleCmd = New OleDbCommand(strSQLUPDATE, oleConn)
         oleCmd.CommandText = strSQLUPDATE
+        oleCmd.Parameters.AddWithValue("@ID", ValID)
+        oleCmd.Parameters.AddWithValue("@Desc", ValDesc)
+        oleCmd.Parameters.AddWithValue("@Flag", ValFlag)
+        oleCmd.Parameters.AddWithValue("@Ind", CLng(indActiv))
 
 
         Try

@@ -229,8 +229,7 @@ Public Class ClassGrilleProtocol
         Dim Sql As String
 
         Sql = "INSERT INTO " & NomDelaTable & "  ( [Ind],[Nom],[Description],[Protocole], Flag ) "
-        Sql += "Values (" & Chr(34) & DS_Id_Suivant & Chr(34) & "," & ValNom & "," & ValDesc & "," & ValProtocole _
-               & "," & ValFlag & ")"
+        Sql += "Values (" & Chr(34) & DS_Id_Suivant & Chr(34) & ",?,?,?,?)"
         Dim tgtCo As OleDbConnection
 
         tgtCo = ClassDSAConnextion.connectFichierTroupeauDSA(LeTroup)
@@ -238,6 +237,10 @@ Public Class ClassGrilleProtocol
 
         Dim tgtCmd As New OleDbCommand(Sql, tgtCo)
         tgtCmd.CommandText = Sql
+        tgtCmd.Parameters.AddWithValue("@Nom", ValNom)
+        tgtCmd.Parameters.AddWithValue("@Description", ValDesc)
+        tgtCmd.Parameters.AddWithValue("@Protocole", ValProtocole)
+        tgtCmd.Parameters.AddWithValue("@Flag", ValFlag)
 
         Try
             tgtCmd.ExecuteNonQuery()
@@ -257,9 +260,8 @@ Public Class ClassGrilleProtocol
         Dim Sql As String
 
         Sql = "UPDATE " & NomDelaTable & " "
-        Sql += "Set [Nom]=" & ValNom & " , " & "[Description]=" & ValDesc & " , " & "[Protocole]=" & ValProtocole _
-               & "  , [Flag]=" & ValFlag & " "
-        Sql += "Where Ind=" & indActiv & ""
+        Sql += "Set [Nom]=? , [Description]=? , [Protocole]=?  , [Flag]=? "
+        Sql += "Where Ind=?"
         Dim tgtCo As OleDbConnection
 
         tgtCo = ClassDSAConnextion.connectFichierTroupeauDSA(LeTroup)
@@ -267,6 +269,11 @@ Public Class ClassGrilleProtocol
         ' exécuter la commande sql
         Dim tgtCmd As New OleDbCommand(Sql, tgtCo)
         tgtCmd.CommandText = Sql
+        tgtCmd.Parameters.AddWithValue("@Nom", ValNom)
+        tgtCmd.Parameters.AddWithValue("@Description", ValDesc)
+        tgtCmd.Parameters.AddWithValue("@Protocole", ValProtocole)
+        tgtCmd.Parameters.AddWithValue("@Flag", ValFlag)
+        tgtCmd.Parameters.AddWithValue("@Ind", CLng(indActiv))
 
         Try
             tgtCmd.ExecuteNonQuery()

@@ -235,8 +235,7 @@ Public Class ClassGrilleTaureaux
         Dim strinsert As String
         strinsert = "INSERT INTO " & NomDelaTable & _
         "  ( [Ind],[ID], [Desc], Flag ) "
-        strinsert = strinsert & "Values (""" & S & """," & ValIndex _
-        & "," & ValDesc & "," & ValFlag & ")"
+        strinsert = strinsert & "Values (""" & S & """,?,?,?)"
         Dim CN As OleDbConnection
 
         CN = ClassDSAConnextion.ConnectFichierTroupeauDSA(LeTroup)
@@ -244,6 +243,9 @@ Public Class ClassGrilleTaureaux
         CN.Open()
         Dim CMD11 As New OleDbCommand(strinsert, CN)
         CMD11.CommandText = strinsert
+        CMD11.Parameters.AddWithValue("@ID", ValIndex)
+        CMD11.Parameters.AddWithValue("@Desc", ValDesc)
+        CMD11.Parameters.AddWithValue("@Flag", ValFlag)
 
         Try ' Essayer d'executer le sql
             CMD11.ExecuteNonQuery()
@@ -268,7 +270,7 @@ Public Class ClassGrilleTaureaux
         Dim strupdate As String
 
         strupdate = "UPDATE " & NomDelaTable & " "
-        strupdate = strupdate & "Set [ID]=" & ValID & " , [Desc]=" & ValDesc & "  , [Flag]=" & ValFlag & " "
+        strupdate = strupdate & "Set [ID]=? , [Desc]=?  , [Flag]=? "
         strupdate = strupdate & "Where Ind=" & cleActuel & ""
 
 
@@ -280,6 +282,9 @@ Public Class ClassGrilleTaureaux
         CN.Open()
         Dim CMD11a As New OleDbCommand(strupdate, CN)
         CMD11a.CommandText = strupdate
+        CMD11a.Parameters.AddWithValue("@ID", ValID)
+        CMD11a.Parameters.AddWithValue("@Desc", ValDesc)
+        CMD11a.Parameters.AddWithValue("@Flag", ValFlag)
         Try ' Essayer d'executer le sql
             CMD11a.ExecuteNonQuery()
         Catch ex As OleDbException ' Il y a une erreur d'execution

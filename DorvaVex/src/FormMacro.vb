@@ -472,12 +472,11 @@ Partial Public Class FormMacro
         If frm2.signal = "OK" Then
             Dim code1, code3, code4 As String
             Dim code2 As String
-            ' Each value is wrapped in single quotes with any quote inside it doubled. For
-            ' example, O'Neil becomes 'O''Neil'.
-            code1 = "'" & Replace(frm2.TB_titre.Text & "", "'", "''") & "'"
-            code2 = "'" & Replace(frm2.tb_desc.Text & "", "'", "''") & "'"
-            code3 = "'" & Replace(frm2.LigneProtocol & "", "'", "''") & "'"
-            code4 = "'" & "x'"
+            ' The values are passed as parameters, so O'Neil is stored as typed.
+            code1 = frm2.TB_titre.Text & ""
+            code2 = frm2.tb_desc.Text & ""
+            code3 = frm2.LigneProtocol & ""
+            code4 = "x"
             ClassProtocole.ajouterUnEnregistrement(code1, code2, code3, code4)
             ' The shared grid is created on first use so that ChargerLaTable can reload it.
             If DGProtocole Is Nothing Then

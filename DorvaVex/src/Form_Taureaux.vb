@@ -39,18 +39,15 @@ Public Class Form_Taureaux
 
             Dim flagAEnregistrer As String
             If leForm.CBFlag.Checked = True Then
-                ' The flag is passed as the literal 'x' when checked and as the empty literal ''
-                ' otherwise, and the update path builds it the same way.
-                flagAEnregistrer = "'x'"
+                ' The flag is passed as x when checked and as the empty text otherwise, and the
+                ' update path builds it the same way.
+                flagAEnregistrer = "x"
             Else
-                flagAEnregistrer = "''"
+                flagAEnregistrer = ""
             End If
+            ' ajouterUnEnregistrement passes the texts as parameters, so O'Neil is passed as typed.
             Dim descAEnregistrer As String = leForm.TBDesc.Text
-            ' Apostrophes are doubled and the text is wrapped in quotes, so O'Neil is passed as
-            ' 'O''Neil', and ajouterUnEnregistrement receives values that are already quoted.
-            descAEnregistrer = "'" & Replace(descAEnregistrer, "'", "''") & "'"
             Dim IDTaureauAEnregistrer As String = leForm.TB_IDTaureau.Text
-            IDTaureauAEnregistrer = "'" & Replace(IDTaureauAEnregistrer, "'", "''") & "'"
 
             DGTaureaux.ajouterUnEnregistrement(IDTaureauAEnregistrer, descAEnregistrer, flagAEnregistrer)
 
@@ -109,16 +106,14 @@ Public Class Form_Taureaux
             If DGTaureaux.cleActuel = "" Then Exit Sub
 
             Dim descAEnregistrer As String = leForm.TBDesc.Text
-            descAEnregistrer = "'" & Replace(descAEnregistrer, "'", "''") & "'"
 
             Dim flagAEnregistrer As String
             Dim IDTaureauAEnregistrer As String = leForm.TB_IDTaureau.Text
-            IDTaureauAEnregistrer = "'" & Replace(IDTaureauAEnregistrer, "'", "''") & "'"
 
             If leForm.CBFlag.Checked = True Then
-                flagAEnregistrer = "'x'"
+                flagAEnregistrer = "x"
             Else
-                flagAEnregistrer = "''"
+                flagAEnregistrer = ""
             End If
 
             ' modifierUnEnregistrement takes no key argument, so it relies on the row that was

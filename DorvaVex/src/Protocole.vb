@@ -140,12 +140,11 @@ Public Class Form_Protocol
             Dim newligne As String
             Dim actif As String
 
-            ' Each value is wrapped in single quotes with each apostrophe doubled, so a title
-            ' O'Neil is passed as 'O''Neil'.
-            donnee = "'" & Replace(newform.TB_titre.Text, "'", "''") & "'"
-            description = "'" & Replace(newform.tb_desc.Text, "'", "''") & "'"
-            newligne = "'" & Replace(newform.LigneProtocol, "'", "''") & "'"
-            actif = "'x'"
+            ' The values are passed as parameters, so a title O'Neil is passed as typed.
+            donnee = newform.TB_titre.Text
+            description = newform.tb_desc.Text
+            newligne = newform.LigneProtocol
+            actif = "x"
 
             ClassProtocole.modifierUnEnregistrement(donnee, description, newligne, cle, actif)
 
@@ -210,10 +209,10 @@ Public Class Form_Protocol
             Dim newligne As String
             Dim actif As String
 
-            donnee = "'" & Replace(newform.TB_titre.Text, "'", "''") & "'"
-            description = "'" & Replace(newform.tb_desc.Text, "'", "''") & "'"
-            newligne = "'" & Replace(newform.LigneProtocol, "'", "''") & "'"
-            actif = "'x'"
+            donnee = newform.TB_titre.Text
+            description = newform.tb_desc.Text
+            newligne = newform.LigneProtocol
+            actif = "x"
 
             ClassProtocole.ajouterUnEnregistrement(donnee, description, newligne, actif)
 

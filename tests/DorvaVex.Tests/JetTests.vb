@@ -17,16 +17,18 @@ Public Class JetTests
     Public Sub Medic_et_Taureaux_numerotent_a_la_suite_et_se_vident()
         NouveauTroupeau("7")
         Module1.start()
-        ' iif(Max(Ind)+1 is null, 1, ...) starts at 1 on an empty table; the values come quoted.
+        ' iif(Max(Ind)+1 is null, 1, ...) starts at 1 on an empty table; the values go in as typed.
         Dim medic As New ClasseDSA.Medic
-        medic.ajouterUnEnregistrement("'INFM'", "'INFM|Pénicilline'")
-        medic.ajouterUnEnregistrement("'VACC'", "'VACC|Bovi'")
+        medic.ajouterUnEnregistrement("INFM", "INFM|Pénicilline")
+        medic.ajouterUnEnregistrement("VACC", "VACC|Bovi")
         Assert.Equal(New String() {"1|INFM|Pénicilline", "2|VACC|Bovi"}, Lire("SELECT Ind, [Desc] FROM Medic ORDER BY Ind").ToArray())
 
         Dim taureaux As New ClasseDSA.Taureaux
-        taureaux.ajouterUnEnregistrement("'HO123'", "'Taureau A'", "'x'")
-        taureaux.ajouterUnEnregistrement("'HO456'", "'Taureau B'", "'x'")
+        taureaux.ajouterUnEnregistrement("HO123", "Taureau A", "x")
+        taureaux.ajouterUnEnregistrement("HO456", "Taureau d'Alsace", "x")
         Assert.Equal(New String() {"1|HO123", "2|HO456"}, Lire("SELECT Ind, ID FROM Taureaux ORDER BY Ind").ToArray())
+        taureaux.modifierUnEnregistrement("HO456", "Taureau d'Anjou", "2", "x")
+        Assert.Equal("2|Taureau d'Anjou", Lire("SELECT Ind, [Desc] FROM Taureaux WHERE Ind = 2")(0))
 
         ' DELETE * empties the table.
         taureaux.EffacerTousLesEnregistrements()
@@ -37,7 +39,7 @@ Public Class JetTests
     Public Sub La_liste_de_choix_se_construit_par_SELECT_INTO()
         NouveauTroupeau("8")
         Module1.start()
-        Call New ClasseDSA.Medic().ajouterUnEnregistrement("'INFM'", "'INFM|Pénicilline'")
+        Call New ClasseDSA.Medic().ajouterUnEnregistrement("INFM", "INFM|Pénicilline")
 
         LOV.ChoixDateRechercher = ClassListeDeChoix.TYPE_DATE.TOUT_LES_DONNEES
         LOV.CreerTable_ListeDeChoix()
