@@ -388,18 +388,6 @@ Module ModuleSYNCHRO
         End If
 
 
-        Try
-            'On efface
-            ClassTaureaux.EffacerTousLesEnregistrements()
-            ClassMedic.EffacerTousLesEnregistrements()
-
-        Catch Fichiers As Exception
-            ' A failure while emptying is logged and stops the restore before any insert.
-            Call ClasseDSA.Outils.ErrorLOG("Reintegration des Tables Independantes. " & Fichiers.Message & " " & Fichiers.Source & " " & " SQL: Delete * Form ? ")
-            Exit Sub
-        End Try
-
-
         'ON VA LIRE LE FICHIER 
         lecteur = New StreamReader("C:\DorvaVex\Synchro\" & "TablesIndependantes_" & Replace(nomFichiertroupeau.Substring(1), ".dsa", "") & ".txt")
 
@@ -412,6 +400,14 @@ Module ModuleSYNCHRO
 
         Try
             connSynchro.Open()
+            ' Emptying and refilling run in one transaction: a line that fails leaves both tables
+            ' as they were, as closing the connection uncommitted rolls the transaction back.
+            commande.Transaction = connSynchro.BeginTransaction()
+            'On efface
+            commande.CommandText = "DELETE * FROM Taureaux"
+            commande.ExecuteNonQuery()
+            commande.CommandText = "DELETE * FROM Medic"
+            commande.ExecuteNonQuery()
 
             ligneLue = lecteur.ReadLine()
             While ligneLue IsNot Nothing
@@ -419,8 +415,8 @@ Module ModuleSYNCHRO
                 'COMMANDE 
                 If InStr(ligneLue, "INSERT INTO") > 0 Then
                     ' A line that does not exactly match an expected INSERT shape raises
-                    ' FormatException, which the Catch logs with that line; rows inserted before
-                    ' it stay in place because no transaction is used.
+                    ' FormatException, which the Catch logs with that line; nothing of the
+                    ' restore is kept.
                     If Not EstInsertionValide(ligneLue) Then
                         Throw New FormatException("Ligne d'insertion invalide.")
                     End If
@@ -430,6 +426,7 @@ Module ModuleSYNCHRO
 
                 ligneLue = lecteur.ReadLine()
             End While
+            commande.Transaction.Commit()
 
         Catch Fichiers As Exception
             Call ClasseDSA.Outils.ErrorLOG("Reintegration des Tables Independantes. " & Fichiers.Message & " " & Fichiers.Source & " " & " SQL:" & ligneLue)

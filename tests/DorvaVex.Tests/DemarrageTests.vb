@@ -195,6 +195,12 @@ Public Class DemarrageTests
             Assert.Equal(1, CInt(Executer("SELECT COUNT(*) FROM Taureaux WHERE ID = 'HOUSA1'")))
             Assert.Empty(Directory.GetFiles(cle))
             Assert.Equal("NON", ModuleSYNCHRO.LireDANSINI("Synchro", "BARRE"))
+            ' A file cut short in its bull line leaves the bulls as they were.
+            Dim independantes As String = "C:\DorvaVex\Synchro\TablesIndependantes_51.txt"
+            Dim texte As String = File.ReadAllText(independantes)
+            File.WriteAllText(independantes, texte.Substring(0, texte.IndexOf("INSERT INTO Taureaux") + 30))
+            ModuleSYNCHRO.ReintegrerTableIndependantes("a51.dsa")
+            Assert.Equal(1, CInt(Executer("SELECT COUNT(*) FROM Taureaux WHERE ID = 'HOUSA1'")))
         Finally
             principale.Dispose()
         End Try
