@@ -20,6 +20,8 @@ Public Class InstallationTests
         ' The next animal number follows the reserved one, and a new animal reads back.
         Dim animal As New ClasseDSA.ANIMAL
         Assert.Equal(1L, animal.IndexSuivant())
+        Executer("DELETE FROM Animal")
+        Assert.Equal(1L, animal.IndexSuivant())
 
         ' A herd file is never overwritten.
         Assert.ThrowsAny(Of IOException)(Sub() Call New Form_InstalFichier().CreerFichierTroupeau("123", "x", "y"))

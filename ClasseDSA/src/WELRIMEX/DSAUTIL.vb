@@ -449,8 +449,8 @@ Public Class ANIMAL
 		oudbTroupeau.Close()
 	End Sub
 	''' <summary>
-	''' The next free Anid is the current maximum plus one, read on its own connection. The
-	''' scalar is converted to Int32 before being widened to the Int64 result.
+	''' The next free Anid is the current maximum plus one, or 1 on an empty table, read on its own
+	''' connection. The scalar is converted to Int32 before being widened to the Int64 result.
 	''' </summary>
 	Public Function IndexSuivant() As Int64
 		Dim oudbTroupeau As OleDbConnection
@@ -459,7 +459,7 @@ Public Class ANIMAL
 
 		oudbTroupeau = ConnectFichierTroupeau(DSA.NomFichierTroupeau)
 		oudbTroupeau.Open()
-		ocomStat = New OleDbCommand("SELECT Max(anid)+1 FROM " & NomDeLaTable & " ", oudbTroupeau)
+		ocomStat = New OleDbCommand("SELECT iif(( Max(anid)+1) is null ,1, Max(anid)+1) FROM " & NomDeLaTable & " ", oudbTroupeau)
 
 		ANIND = CType(ocomStat.ExecuteScalar, Int32)
 
