@@ -1078,11 +1078,13 @@ Public Class ClassListeDeChoix
         cn.Open()
         cmd = New Data.OleDb.OleDbCommand(sql1, cn)
         cmd.CommandText = sql1
-        ' An OleDbException is caught here, and Finally closes the connection whether or not the
-        ' table was created.
+        ' An OleDbException is shown and logged, and Finally closes the connection whether or not
+        ' the table was created.
         Try
             cmd.ExecuteNonQuery()
         Catch ex As OleDbException
+            MsgBox(ex.Message & " " & ex.Source & vbCrLf & " La fonction CreerTable_ListeDeChoix() a échoué. ", MsgBoxStyle.Critical, "Message d'erreur")
+            ClasseDSA.Outils.ErrorLOG(ex.Message & " " & ex.Source & " La fonction CreerTable_ListeDeChoix() a échoué. SQL: " & sql1)
 
         Finally
             cn.Close()
