@@ -432,10 +432,11 @@ Partial Module ModuleRapport
                 End If
 
                 ' Heat projection: steps back one cycle, then forward 21 days at a time until
-                ' reaching Julien + 29, and each step inside the window marks its day and the next
-                ' two with part 5 of the animal field. Example with Julien = 1000 and Rappeler =
-                ' 985: the steps are 985 (outside), 1006 marking columns 6 to 8, 1027 marking 27
-                ' to 29, then 1048, which ends the loop.
+                ' reaching Julien + 29, and each step d inside the window marks columns d - Julien
+                ' to d - Julien + 2, the day before d, d and the day after (as the screen's
+                ' AfficheChaleur does), with part 5 of the animal field. Example with Julien = 1000
+                ' and Rappeler = 985: the steps are 985 (outside), 1006 marking columns 6 to 8,
+                ' 1027 marking 27 to 29, then 1048, which ends the loop.
                 If Rappeler <> 0 Then
                     Rappeler = Rappeler - 21
                     Do While Rappeler < Julien + 29
